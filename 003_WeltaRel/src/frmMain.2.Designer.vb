@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents panelTopMain As System.Windows.Forms.Panel
+    Friend WithEvents sbProgress As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents WindowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWinRTL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsScan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolsValidate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sbText As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuToolsTagScan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlDrag As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEditRemoveDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnDetails As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TimerA As System.Windows.Forms.Timer
+    Friend WithEvents IGrid1DefaultCellStyle As TenTec.Windows.iGridLib.iGCellStyle
+    Friend WithEvents IGrid1DefaultColHdrStyle As TenTec.Windows.iGridLib.iGColHdrStyle
+    Friend WithEvents IGrid1RowTextColCellStyle As TenTec.Windows.iGridLib.iGCellStyle
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelpAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFilterSet As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFilterClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sbDatabaseType As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cmRClick As ContextMenuStrip
+    Friend WithEvents lblFilePath As Label
+    Friend WithEvents txtFilePath As TextBox
+    Friend WithEvents lblAlbum As Label
+    Friend WithEvents txtAlbum As TextBox
+    Friend WithEvents lblAnywhere As Label
+    Friend WithEvents txtAnywhere As TextBox
+    Friend WithEvents lblArtist As Label
+    Friend WithEvents lblTitle As Label
+    Friend WithEvents lblFileName As Label
+    Friend WithEvents txtArtist As TextBox
+    Friend WithEvents txtTitle As TextBox
+    Friend WithEvents txtFileName As TextBox
+    Friend WithEvents tmrRequests As Timer
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents rClickLibrary As ContextMenuStrip
+    Friend WithEvents rmnuFilePath As ToolStripMenuItem
+    Friend WithEvents rmnuFileName As ToolStripMenuItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents rmnuFileExt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdClearAlbum As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents cmdClearArtist As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents cmdClearTitle As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents cmdClearFileName As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents cmdClearFilePath As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents cmdClearAnywhere As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents rmnuFileCreated As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuFIleModified As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuFileSize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuFilePlayLength As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuFileFormat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents rmnuid3TimeStamp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Title As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Artist As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Album As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Track As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Genre As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Comment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3BPM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Encoder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuBitRate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuChannels As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Tag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rmnuid3Year As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UltraToolTips As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewColGroups As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewToolBar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewTool0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewTool1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewTool2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnPlay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSideShow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSideHide As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuViewSideBar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sbBusy As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ImageListBusy As System.Windows.Forms.ImageList
+End Class

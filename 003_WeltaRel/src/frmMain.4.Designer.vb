@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuEditEdit As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As ToolStripSeparator
+    Friend WithEvents PlayToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents EditToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents FileDetailsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btnSearchReset As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents lblFilter As Label
+    Friend WithEvents ToolStripSeparator14 As ToolStripSeparator
+    Friend WithEvents mnuFilterAddArtistContains As ToolStripMenuItem
+    Friend WithEvents mnuFilterClear As ToolStripMenuItem
+    Friend WithEvents rmnuCollection As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents mnuFileDatabase As ToolStripMenuItem
+    Friend WithEvents mnuFileDataSelect As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents mnuFileDataClear As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents mnuFileDataScan As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents mnuFileDataValidate As ToolStripMenuItem
+    Friend WithEvents mnuFileDataAnalyze As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As ToolStripSeparator
+    Friend WithEvents mnuHelpShowHelp As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As ToolStripSeparator
+    Friend WithEvents pnlRight As Panel
+    Friend WithEvents ugMedia As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents ugFilePanel As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents btnFileEdit As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents btnFileInfo As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents chkAutoPreview As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents cmdPreviewPlay As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents txtFileInfo As TextBox
+    Friend WithEvents pnlSideSpacer As Panel
+    Friend WithEvents ugFileTag As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents ugTagPanel As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents lblCollection As Label
+    Friend WithEvents cmbCollection As ComboBox
+    Friend WithEvents chkLocked As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents txtTagComment As TextBox
+    Friend WithEvents lblTagComment As Label
+    Friend WithEvents txtTagYear As TextBox
+    Friend WithEvents lblTagYear As Label
+    Friend WithEvents txtTagAlbum As TextBox
+    Friend WithEvents lblTagAlbum As Label
+    Friend WithEvents lblTagLink As LinkLabel
+    Friend WithEvents txtTagArtist As TextBox
+End Class

@@ -1,0 +1,47 @@
+Option Explicit On
+Imports System.Data.OleDb
+
+Module modDataAccess
+
+    ''' <summary>
+    ''' Builds the MyMedia table and its indexes in an existing Jet database at sPath. Fails if
+    ''' MyMedia already exists.
+    ''' </summary>
+    Public Sub DoMakeAccessTables(ByVal sPath As String)
+        Dim cmd As New OleDbCommand
+        Dim ad As Object = New OleDbConnection("Provider=Microsoft.Jet.OleDb.4.0;data source=" & sPath & "")
+        Dim strSQL As String
+
+        strSQL = ""
+        strSQL = strSQL & "CREATE TABLE MyMedia([ID] COUNTER,[Valid] smallint, [FilePath] longtext,[FileName] text(255),[FileExt] text(6),"
+        strSQL = strSQL & "[Catalog] text(50), [Created] smallDatetime,[Modified] smallDatetime,[FileSize] long,[Filelength] long,[FileFormat] text(100),"
+        strSQL = strSQL & "[Bitrate] text(10),[Channels] text(100),[tag_Stamp] smallDatetime,[tag_Type] text(25),[tag_Title] text(255),[tag_Artist] text(255),[tag_Album] text(255),[tag_Track] text(255),[tag_Year] text(255),"
+        strSQL = strSQL & "[tag_Genre] text(255),[tag_BPM] double,[tag_Comment]  memo, [tag_Encoder] text(255))"
+
+        cmd = New OleDbCommand(strSQL, ad)
+        ad.Open()
+        Dim cmd2 As New OleDbCommand(strSQL, ad)
+        cmd2.ExecuteNonQuery()
+
+        ' Each index needs the table created above, so keep this order. ID is a COUNTER
+        ' (autonumber) and becomes the primary key here.
+        strSQL = "CREATE UNIQUE INDEX idindex ON myMedia(ID) WITH PRIMARY"
+        cmd2 = New OleDbCommand(strSQL, ad)
+        cmd2.ExecuteNonQuery()
+
+        strSQL = "CREATE INDEX FilePathIndex ON MyMedia(FilePath)"
+        cmd2 = New OleDbCommand(strSQL, ad)
+        cmd2.ExecuteNonQuery()
+
+        strSQL = "CREATE INDEX FileNameIndex ON MyMedia(FileName)"
+        cmd2 = New OleDbCommand(strSQL, ad)
+        cmd2.ExecuteNonQuery()
+
+        ad.Close()
+    End Sub
+
+    Public Sub DoMakeSQLITETables(ByVal sPath As String)
+
+    End Sub
+
+End Module

@@ -1,0 +1,57 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents mnuFile As ToolStripMenuItem
+    Friend WithEvents mnuFileExit As ToolStripMenuItem
+    Friend WithEvents ImageListStop As ImageList
+    Friend WithEvents ImageList32 As ImageList
+    Friend WithEvents panelBank As Panel
+    Friend WithEvents Bank9 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank8 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank7 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank6 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank5 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank4 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank3 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank2 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank1 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Bank0 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents panelSection As Panel
+    Friend WithEvents Section9 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section8 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section7 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section6 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section5 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section4 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section3 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section2 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section1 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Section0 As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents pnlTrack0 As Panel
+    Friend WithEvents lblComments0 As Label
+    Friend WithEvents lblTrack0 As Label
+    Friend WithEvents pbTrack0 As PictureBox
+    Friend WithEvents pnlAMPSlogo As Panel
+    Friend WithEvents UltraButton1 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents pnlTrack1 As Panel
+    Friend WithEvents lblComments1 As Label
+    Friend WithEvents lblTrack1 As Label
+    Friend WithEvents pbTrack1 As PictureBox
+    Friend WithEvents UltraButton3 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents pnlTrack2 As Panel
+    Friend WithEvents lblComments2 As Label
+    Friend WithEvents lblTrack2 As Label
+    Friend WithEvents pbTrack2 As PictureBox
+    Friend WithEvents UltraButton5 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents pnlTrack3 As Panel
+    Friend WithEvents lblComments3 As Label
+    Friend WithEvents lblTrack3 As Label
+    Friend WithEvents pbTrack3 As PictureBox
+    Friend WithEvents UltraButton7 As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents pnlTrack7 As Panel
+    Friend WithEvents lblComments7 As Label
+    Friend WithEvents lblTrack7 As Label
+    Friend WithEvents pbTrack7 As PictureBox
+    Friend WithEvents UltraButton9 As Infragistics.Win.Misc.UltraButton
+End Class

@@ -1,0 +1,9 @@
+using System.Windows.Forms;
+
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Fills subItem through an out parameter, so every handler must assign it before returning.
+  /// </summary>
+  public delegate void QuerySubItemHandler(int rowIndex, int colIndex, out ListViewItem.ListViewSubItem subItem);
+}

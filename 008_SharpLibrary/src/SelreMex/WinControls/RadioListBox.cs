@@ -1,0 +1,16 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Names the RadioListBox properties reported through RadioListBoxPropertyChangeEventHandler.
+  /// </summary>
+  public enum RadioListBoxProperty
+  {
+    RadioButtonsImageList,
+    CheckedIndex,
+    XPThemedRadioButtons,
+    SelectCheckedItem,
+    CheckOnSelection 
+  }
+
+  public delegate void RadioListBoxPropertyChangeEventHandler(RadioListBox radioList, RadioListBoxProperty prop);
+}

@@ -1,0 +1,18 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Names the RichTextBoxEx properties that raise a change notification.
+  /// </summary>
+  public enum RichTextBoxExProperty
+  {
+    DrawFlat,
+    DisableHotTrackingWhenReadOnly,
+    DrawBorder,
+    BorderColor,
+    DisableHotTracking,
+    HotTrackingBorderColor,
+    DrawRoundedCorners
+  }
+
+  public delegate void RichTextBoxExPropertyChangedHandler(RichTextBoxEx textBox, RichTextBoxExProperty prop);
+}

@@ -1,0 +1,11 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Shape used to draw the marked dates.
+  /// </summary>
+  public enum SelectedDatesShape
+  {
+    Ellipses,
+    Rectangle
+  }
+}

@@ -1,0 +1,7 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Receives the newly selected drive as a DriveInfo.
+  /// </summary>
+  public delegate void SelectedDriveChangeEventHandler(object sender, DriveInfo driveInfo);
+}

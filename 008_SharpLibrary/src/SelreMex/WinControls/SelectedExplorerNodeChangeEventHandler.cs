@@ -1,0 +1,7 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Passes the tree and the data of the node now selected.
+  /// </summary>
+  public delegate void SelectedExplorerNodeChangeEventHandler(ExplorerTree et, TreeNodeData tnd);
+}

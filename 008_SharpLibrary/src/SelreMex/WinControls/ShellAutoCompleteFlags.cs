@@ -1,0 +1,21 @@
+using System;
+using System.ComponentModel;
+using System.Drawing.Design;
+
+using SelreMex.Designers;
+
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// None is 0x1, not zero, so it can be combined with other flags like any other bit.
+  /// </summary>
+  [Flags]
+  [Editor(typeof(FlagsEditor), typeof(UITypeEditor))]
+  public enum ShellAutoCompleteFlags
+  {
+    None = 0x1,
+    FileSystem = 0x2,
+    URLHistory = 0x4,
+    URLMostRecentList = 0x8
+  }
+}

@@ -1,0 +1,7 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Custom draws the title border in a user-chosen color.
+  /// </summary>
+  public enum TitleBorderStyle { FixedSingle, Raised, Outlook, Custom }
+}

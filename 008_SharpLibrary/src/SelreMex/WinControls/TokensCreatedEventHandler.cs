@@ -1,0 +1,12 @@
+using System.Windows.Forms;
+
+using SelreMex.Collections;
+
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Delivers the tokens parsed from the mask of a MaskedTextBoxEx.
+  /// </summary>
+  public delegate void TokensCreatedEventHandler(MaskedTextBoxEx maskedTextBox, MaskTokenCollection tokens);
+
+}

@@ -1,0 +1,4 @@
+namespace SelreMex.WinControls
+{
+  public enum VerticalAlignment { Top, Center, Bottom }
+}

@@ -1,0 +1,12 @@
+namespace SelreMex.WinControls
+{
+  /// <summary>
+  /// Shared style choice used across the controls.
+  /// </summary>
+  public enum VisualStyle
+  {
+    Standard,
+    XPTheme,
+    Office2003
+  }
+}
