@@ -46,13 +46,13 @@ Module Publics
         If _LogLevel <= GetLogLevel() Then
             If LogFile Is Nothing Then
                 ' The folder is created on the first write that passes the level filter.
-                If Not My.Computer.FileSystem.DirectoryExists("C:\AMPS\LOG\") Then
-                    My.Computer.FileSystem.CreateDirectory("C:\AMPS\LOG")
+                If Not My.Computer.FileSystem.DirectoryExists(MapPath("C:\AMPS\LOG\")) Then
+                    My.Computer.FileSystem.CreateDirectory(MapPath("C:\AMPS\LOG"))
                 End If
-                Dim dirLog As New DirectoryInfo("c:\AMPS\LOG\")
+                Dim dirLog As New DirectoryInfo(MapPath("c:\AMPS\LOG\"))
                 ' The file name is fixed on first use as Player-yyyyMMdd.log. Later days keep
                 ' writing to that same file until the process restarts.
-                LogFile = New FileInfo("c:\AMPS\LOG\Player-" & DateTime.Now.ToString("yyyyMMdd") & ".log")
+                LogFile = New FileInfo(MapPath("c:\AMPS\LOG\Player-") & DateTime.Now.ToString("yyyyMMdd") & ".log")
             End If
             If LogWriter Is Nothing Then
                 ' FileShare.Read lets the log be viewed while it is open.
@@ -76,8 +76,8 @@ Module Publics
             ' Try to read a file
             Try
                 ' Check LogLevel.txt exists
-                If (System.IO.File.Exists("C:\AMPS\Log\LogLevel.txt")) Then
-                    Dim oMRsP As New System.IO.FileInfo("C:\AMPS\Log\LogLevel.txt")
+                If (System.IO.File.Exists(MapPath("C:\AMPS\Log\LogLevel.txt"))) Then
+                    Dim oMRsP As New System.IO.FileInfo(MapPath("C:\AMPS\Log\LogLevel.txt"))
                     ' Only the first line is read, and it must be an integer such as 4 for Debug.
                     LogLevel = CType(Integer.Parse(oMRsP.OpenText.ReadLine), LogLevels)
                     bLogLevelRead = True

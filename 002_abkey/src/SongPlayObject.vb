@@ -442,7 +442,7 @@ Public Class SongPlayObject
 	''' the file.
 	''' </summary>
 	Public Shared Function Valid() As String
-        Dim regfile As String = My.Computer.FileSystem.CombinePath("C:\AMPS_47", "Registration.txt")
+        Dim regfile As String = My.Computer.FileSystem.CombinePath(MapPath("C:\AMPS_47"), "Registration.txt")
         Dim mItem As System.IO.FileInfo
 
 		Try

@@ -10,12 +10,12 @@ Public Class frmMain
     Private Sub PrepareSYMEDOR()
         Dim s As String = ""
         Dim needsUpgrading As Boolean = False
-        s = System.IO.Path.Combine("C:\AMPS_47", "SYMEDOR.xml")
+        s = System.IO.Path.Combine(MapPath("C:\AMPS_47"), "SYMEDOR.xml")
         ''Attempt to load the registration data file.
         ''First, should the new file exist.
         If File.Exists(s) = False Then
             ''If the new management file does NOT exist, then does the legacy file exist.
-            If File.Exists(System.IO.Path.Combine("C:\AMPS_47", "Migrate.xml")) Then needsUpgrading = True
+            If File.Exists(System.IO.Path.Combine(MapPath("C:\AMPS_47"), "Migrate.xml")) Then needsUpgrading = True
         End If
         modCommon.iniSYMEDOR = New XMLINI(s)
         ''Now, if the older file exists, convert over to the new one.
@@ -30,7 +30,7 @@ Public Class frmMain
 	''' </summary>
 	Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ShowInTaskbar = False
-		appDataFolder = "C:\AMPS_47\"
+		appDataFolder = MapPath("C:\AMPS_47\")
 
 		''Fall back when the data folder does not exist.
 		Try
@@ -93,7 +93,7 @@ Public Class frmMain
 
     Private Sub DoMigrateXmlData()
         Dim s As String = ""
-        s = System.IO.Path.Combine("C:\AMPS_47", "Migrate.xml")
+        s = System.IO.Path.Combine(MapPath("C:\AMPS_47"), "Migrate.xml")
         iniABCSlegacy = New XMLINI(s)
         ''If the legacy registration data exist, then migrate them.
         Dim sLic As String = iniABCSlegacy.GetSetting("Register", "License", "")
