@@ -185,6 +185,7 @@ Partial Class frmRegisterWizard
         Me.lblResult.Name = "lblResult"
         Me.lblResult.Size = New System.Drawing.Size(428, 210)
         Me.lblResult.TabIndex = 16
+        Me.lblResult.UseMnemonic = False
         '
         'btnBack
         '
