@@ -10,7 +10,9 @@ namespace Infragistics.Win.Misc
 	{
 		private Appearance appearance, pressedAppearance;
 		private ImageList imageList;
+		private UIElementButtonStyle buttonStyle;
 		private bool pressed;
+		private bool showFocusRect = true;
 
 		public UltraButton()
 		{
@@ -19,9 +21,25 @@ namespace Infragistics.Win.Misc
 		}
 
 		public bool AcceptsFocus { get; set; }
-		public bool ShowFocusRect { get; set; }
-		public UIElementButtonStyle ButtonStyle { get; set; }
 		public Size ImageSize { get; set; }
+		public bool ShowOutline { get; set; }
+		public DefaultableBoolean UseFlatMode { get; set; }
+		public DefaultableBoolean UseHotTracking { get; set; }
+		public DefaultableBoolean UseOsThemes { get; set; }
+
+		public bool ShowFocusRect
+		{
+			get { return showFocusRect; }
+			set { showFocusRect = value; Invalidate(); }
+		}
+
+		protected override bool ShowFocusCues { get { return showFocusRect && base.ShowFocusCues; } }
+
+		public UIElementButtonStyle ButtonStyle
+		{
+			get { return buttonStyle; }
+			set { buttonStyle = value; ShowImage(); }
+		}
 
 		public Appearance Appearance
 		{
@@ -45,11 +63,17 @@ namespace Infragistics.Win.Misc
 
 		private void AppearanceChanged(object sender, EventArgs e) { ShowImage(); }
 
+		/// <summary>Shows the image, colours, alignment and button style of the current appearance.</summary>
 		private void ShowImage()
 		{
 			Image shown = pressed ? ImageOf(pressedAppearance) ?? ImageOf(appearance) : ImageOf(appearance);
 			if (!ReferenceEquals(base.Image, shown)) base.Image = shown;
-			if (appearance != null && !appearance.BackColor.IsEmpty) BackColor = appearance.BackColor;
+			if (appearance == null) return;
+			if (!appearance.BackColor.IsEmpty) BackColor = appearance.BackColor;
+			if (!appearance.ForeColor.IsEmpty) ForeColor = appearance.ForeColor;
+			ImageAlign = appearance.ImageAlign(ImageAlign);
+			TextAlign = appearance.TextAlign(TextAlign);
+			Appearance.ApplyButtonStyle(this, buttonStyle, appearance.BorderColor);
 		}
 
 		/// <summary>The appearance's image: an Image, or a key of ImageList matched without regard to case.</summary>
