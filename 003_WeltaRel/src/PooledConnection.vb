@@ -1,5 +1,8 @@
 Imports System
 Imports System.Data
+Imports WeltaRel
+
+Namespace Global.SharpLibrary.Data
 ''' <summary>
 ''' Hands out command wrappers that all share one static database connection. Instances are recycled
 ''' through a shared pool rather than disposed.
@@ -22,7 +25,7 @@ Public Class PooledConnection
     ''' </summary>
     Private Shared nextID As Integer = 1
     Private Shared DBConn1 As IDbConnection = Nothing
-    Public Shared DatabaseType As DatabaseTypeEnum = DatabaseTypeEnum.MSAccess
+    Public Shared Property DatabaseType As DatabaseTypeEnum = DatabaseTypeEnum.MSAccess
     ''' <summary>
     ''' Taken only in MakeNew, around the Pool and Outstanding changes made there.
     ''' </summary>
@@ -46,7 +49,7 @@ Public Class PooledConnection
                 ' default argument does. E.g. C:\AMPS\MediaManager\data2010\<sMyDatabase>.mdb.
                 Dim DB1 As String = DBPath & "MediaManager\data2010\" & myAccessDBFilename & ".mdb"
 
-                DBConn1 = New Data.OleDb.OleDbConnection
+                DBConn1 = New OleDb.OleDbConnection
                 ' The Jet 4.0 OLE DB provider is only available to 32-bit processes.
                 DBConn1.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DB1 & ";persist security info=False"
                 DBConn1.Open()
@@ -300,3 +303,5 @@ Public Class PooledConnection
     End Sub
 
 End Class
+
+End Namespace
