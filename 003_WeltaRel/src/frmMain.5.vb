@@ -33,7 +33,7 @@ Partial Public Class frmMain
             End Select
 
             If bPrompt Then
-                Dim fConfirm As New frmConfirm1
+                Dim fConfirm As New frmConfirm2
                 Select Case PurgeFile
                     Case True
                         If iGridLibrary.SelectedRows.Count > 1 Then
@@ -555,6 +555,7 @@ Partial Public Class frmMain
         ' This call is required by the designer.
         InitializeComponent()
 
+        bgwData = New System.ComponentModel.BackgroundWorker
         backgroundDictionary = New System.ComponentModel.BackgroundWorker
         backgroundDictionary.WorkerReportsProgress = False
         backgroundDictionary.WorkerSupportsCancellation = True
