@@ -449,7 +449,7 @@ Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Window
 
     Private Sub LaunchSoftReg()
         Dim sCmd As String = ""
-        sCmd = My.Application.Info.DirectoryPath & "\abkey.exe"
+        sCmd = Path.Combine(My.Application.Info.DirectoryPath, "abkey.exe")
         If File.Exists(sCmd) = True Then
             ' Launch errors are ignored.
             Try
@@ -463,17 +463,19 @@ Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Window
 
     Private Sub LoadRegistration()
         Dim sFXRoot As String = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\AMPS4\General", "FXRootPath", "C:\AMPS\")
-        Dim sRegPath As String = Path.Combine("C:\AMPS_47", "registration.txt")
+        Dim sRegPath As String = Path.Combine(MapPath("C:\AMPS_47"), "Registration.txt")
         ' Without the file, the registration tool is started and the process ends at once.
         If System.IO.File.Exists(sRegPath) = False Then
             LaunchSoftReg()
             End
         End If
         Dim sMsg As String = Valid()
-        ' Valid returns Nothing when there is nothing to report.
+        ' Valid returns Nothing when there is nothing to report. End follows the exit, as in
+        ' DoShutDown, so the rest of Load does not run.
         If sMsg Is Nothing = False Then
             MsgBox(sMsg)
             Application.Exit()
+            End
         End If
     End Sub
 

@@ -13,8 +13,8 @@ Partial Public Class frmMain
     ''' Shows the trial dialog and expiry warnings, but only for trial licences.
     ''' </summary>
     Private Sub PrepareProductType()
-        Dim sTypeX As String = Me.Item("LicenseType")
-        Dim sExpiresX As String = Me.Item("Expires")
+        Dim sTypeX As String = Me("LicenseType")
+        Dim sExpiresX As String = Me("Expires")
         Try
             sExpiresX = sExpiresX.Replace("\:", ":")
             sExpiresX = Format(sExpiresX, "Long Date")
@@ -25,12 +25,12 @@ Partial Public Class frmMain
         Try
             ' If parsing fails, the expiry stays at Now. The nag screen then shows today's date
             ' and intDays comes out 0.
-            dRealExpirationX = Date.Parse(Me.Item("Expires").ToString.Replace("\:", ":"))
+            dRealExpirationX = Date.Parse(Me("Expires").ToString.Replace("\:", ":"))
         Catch ex As Exception
 
         End Try
         'Check to see if we are using a TRIAL Key
-        If Me.Item("LicenseType").Contains("Trial") Then
+        If Me("LicenseType").Contains("Trial") Then
             'Show the nag screen for trial users
             Dim fT As New frmTrial
             fT.lblExpires.Text = "Your trial key expires on " & Format(dRealExpirationX, "Long Date")
@@ -62,7 +62,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub frmMain_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Fixed settings file path.
-        iniLibrary = New XMLINI("C:\AMPS\xml\WeltaRel.xml")
+        iniLibrary = New XMLINI(MapPath("C:\AMPS\xml\WeltaRel.xml"))
         fError.Visible = False
 
         lblCollection.Visible = False
@@ -339,7 +339,11 @@ Partial Public Class frmMain
     Private Sub SetUltraColors()
         Try
             Dim cSysColor As Integer = 0
-            cSysColor = GetSysColor(27)
+            If IO.Path.DirectorySeparatorChar = "\"c Then
+                cSysColor = GetSysColor(27)
+            Else
+                cSysColor = ColorTranslator.ToWin32(SystemColors.GradientActiveCaption)
+            End If
             Dim cThis As Color
             ' GetSysColor returns the colour as 0x00BBGGRR, red in the low byte. For example,
             ' &H00FF8000 gives R=&H00, G=&H80, B=&HFF.

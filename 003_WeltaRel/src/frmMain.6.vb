@@ -45,7 +45,7 @@ Partial Public Class frmMain
     Public Function Valid() As String
         Try
             'Make sure file exists
-            If Not New FileInfo("c:\AMPS_47\Registration.txt").Exists Then
+            If Not New FileInfo(MapPath("c:\AMPS_47\Registration.txt")).Exists Then
                 Return "Could not find the Registration file."
             End If
 

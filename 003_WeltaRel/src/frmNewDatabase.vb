@@ -12,7 +12,7 @@ Public Class frmNewDatabase
     Private Sub frmNewDatabase_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         PrepareGrid()
-        PopulateGrid("c:\AMPS\MediaManager\data2010")   'We need all the system libraries available on this workstation
+        PopulateGrid(MapPath("c:\AMPS\MediaManager\data2010"))   'We need all the system libraries available on this workstation
         iGrid.PerformAction(TenTec.Windows.iGridLib.iGActions.SelectAll)
 
         txtNewName.Text = "NewLibrary"

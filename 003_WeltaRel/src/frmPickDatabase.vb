@@ -12,7 +12,7 @@ Public Class frmPickDatabase
         ' Columns must exist before PopulateGrid writes cells by key.
         PrepareGrid()
 
-        PopulateGrid("c:\AMPS\MediaManager\data2010")
+        PopulateGrid(MapPath("c:\AMPS\MediaManager\data2010"))
 
         iGrid.PerformAction(iGActions.SortColAscending)
     End Sub

@@ -152,6 +152,9 @@ Module modCommon
 		Dim bufferLength As Integer
 		Dim safePath As String
 
+		' Other systems have no short names: the path is safe as it is.
+		If Path.DirectorySeparatorChar <> "\"c Then Return sourcePath
+
 		' The API fills this preallocated buffer in place, so it must be sized before the call.
 		' Its length is passed as the third argument.
 		pathBuffer = Space(100)
@@ -164,6 +167,16 @@ Module modCommon
 
 		Return safePath
 
+	End Function
+
+	''' <summary>
+	''' Maps a fixed Windows path such as C:\AMPS\xml\WeltaRel.xml to the same folder tree under the
+	''' user's home folder when not on Windows. On Windows the path stays as it is.
+	''' </summary>
+	Public Function MapPath(ByVal sPath As String) As String
+		If Path.DirectorySeparatorChar = "\"c Then Return sPath
+		If sPath Like "[A-Za-z]:\*" Then sPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), sPath.Substring(3))
+		Return sPath.Replace("\"c, "/"c)
 	End Function
 
 	Public Function IsMedia(ByVal file As String) As Boolean
