@@ -74,7 +74,7 @@ namespace Infragistics.Win
 			return Align(imageHAlign == HAlign.Default ? bit % 4 : (int)imageHAlign - 1, imageVAlign == VAlign.Default ? bit / 4 : (int)imageVAlign - 1);
 		}
 
-		private static int Log2(int value)
+		internal static int Log2(int value)
 		{
 			int bit = 0;
 			while (value > 1) { value >>= 1; bit++; }
@@ -94,18 +94,28 @@ namespace Infragistics.Win
 			return (ContentAlignment)(1 << (row * 4 + column));
 		}
 
-		/// <summary>Fills the rectangle with BackColor, shaded to BackColor2 when both are set.</summary>
+		/// <summary>Fills the rectangle with BackColor, shaded to BackColor2 in a vertical or horizontal BackGradientStyle.</summary>
 		internal void FillBack(Graphics g, Rectangle r, Color fallback)
 		{
 			if (r.Width <= 0 || r.Height <= 0) return;
 			Color from = backColor.IsEmpty ? fallback : backColor;
-			if (backColor2.IsEmpty || backGradientStyle == GradientStyle.None)
+			if (backColor2.IsEmpty || (backGradientStyle != GradientStyle.Vertical && backGradientStyle != GradientStyle.Horizontal))
 			{
 				using (Brush b = new SolidBrush(from)) g.FillRectangle(b, r);
 				return;
 			}
 			LinearGradientMode mode = backGradientStyle == GradientStyle.Horizontal ? LinearGradientMode.Horizontal : LinearGradientMode.Vertical;
 			using (Brush b = new LinearGradientBrush(r, from, backColor2, mode)) g.FillRectangle(b, r);
+		}
+
+		/// <summary>Text drawing flags for an alignment, wrapping words.</summary>
+		internal static TextFormatFlags TextFlags(ContentAlignment align)
+		{
+			TextFormatFlags flags = TextFormatFlags.WordBreak | TextFormatFlags.EndEllipsis;
+			int a = (int)align;
+			if ((a & 0x111) == 0) flags |= (a & 0x222) != 0 ? TextFormatFlags.HorizontalCenter : TextFormatFlags.Right;
+			if ((a & 0x7) == 0) flags |= (a & 0x70) != 0 ? TextFormatFlags.VerticalCenter : TextFormatFlags.Bottom;
+			return flags;
 		}
 
 		internal static bool IsTrue(DefaultableBoolean value) { return value == DefaultableBoolean.True; }

@@ -95,13 +95,36 @@ namespace Infragistics.Win.UltraWinEditors
 
 		protected override void OnPaint(PaintEventArgs pevent)
 		{
-			if (style != EditCheckStyle.RadioButton)
+			if (style == EditCheckStyle.RadioButton) PaintRadioButton(pevent);
+			else if (base.Appearance == System.Windows.Forms.Appearance.Button) PaintButton(pevent);
+			else base.OnPaint(pevent);
+		}
+
+		/// <summary>A toggle button: the appearance's colours, its border or a 3D edge, then image and aligned text.</summary>
+		private void PaintButton(PaintEventArgs e)
+		{
+			Graphics g = e.Graphics;
+			Rectangle r = ClientRectangle;
+			bool on = Checked;
+			(on && !checkedAppearance.BackColor.IsEmpty ? checkedAppearance : appearance).FillBack(g, r, BackColor);
+			if (FlatStyle != FlatStyle.Flat)
+				ControlPaint.DrawBorder3D(g, r, on ? Border3DStyle.Sunken : Border3DStyle.Raised);
+			else if (FlatAppearance.BorderSize > 0)
+				using (Pen pen = new Pen(FlatAppearance.BorderColor.IsEmpty ? SystemColors.ControlDark : FlatAppearance.BorderColor))
+					g.DrawRectangle(pen, 0, 0, Width - 1, Height - 1);
+			if (Image != null)
 			{
-				base.OnPaint(pevent);
-				return;
+				int bit = Infragistics.Win.Appearance.Log2((int)ImageAlign);
+				g.DrawImage(Image, r.Left + (bit % 4) * (r.Width - Image.Width) / 2, r.Top + (bit / 4) * (r.Height - Image.Height) / 2, Image.Width, Image.Height);
 			}
-			Graphics g = pevent.Graphics;
-			OnPaintBackground(pevent);
+			TextRenderer.DrawText(g, Text, Font, Rectangle.Inflate(r, -3, -3), Enabled ? ForeColor : SystemColors.GrayText,
+				Infragistics.Win.Appearance.TextFlags(TextAlign));
+		}
+
+		private void PaintRadioButton(PaintEventArgs e)
+		{
+			Graphics g = e.Graphics;
+			OnPaintBackground(e);
 			int size = 13, y = (Height - size) / 2;
 			ControlPaint.DrawRadioButton(g, 1, y, size, size,
 				(Checked ? ButtonState.Checked : ButtonState.Normal) | (FlatStyle == FlatStyle.Flat ? ButtonState.Flat : ButtonState.Normal));
