@@ -127,7 +127,7 @@ namespace Infragistics.Win
 				|| style == UIElementButtonStyle.BorderlessButton;
 			button.FlatStyle = borderless || style == UIElementButtonStyle.Office2007Button ? FlatStyle.Flat : FlatStyle.Standard;
 			button.FlatAppearance.BorderSize = borderless && border.IsEmpty ? 0 : 1;
-			if (!border.IsEmpty && border.A == 255) button.FlatAppearance.BorderColor = border;
+			button.FlatAppearance.BorderColor = border.A == 255 ? border : Color.Empty;
 		}
 	}
 }
