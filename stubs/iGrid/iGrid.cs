@@ -294,8 +294,10 @@ namespace TenTec.Windows.iGridLib
 					Sort();
 					break;
 				case iGActions.UserSelectRowOrToggleExpandCollapse:
+					// Acts on the row at the top of the view: a normal row is selected, a group row expanded or collapsed.
+					EnsureLayout();
 					List<iGRow> shown = Shown();
-					iGRow r = curRow ?? (top < shown.Count ? shown[top] : null);
+					iGRow r = top < shown.Count ? shown[top] : null;
 					if (r == null) break;
 					if (r.Type == iGRowType.AutoGroupRow) Toggle(r);
 					else MoveTo(r, null, false, false);

@@ -14,9 +14,10 @@ namespace TenTec.Windows.iGridLib
 	{
 		internal readonly iGrid grid;
 		internal int index;
+		/// <summary>Set directly only while the grid lays itself out.</summary>
+		internal int width = 100;
 		private string text = "";
 		private bool visible = true;
-		private int width = 100;
 
 		internal iGCol(iGrid grid, int index, string key, string text)
 		{

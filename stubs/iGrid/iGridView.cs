@@ -184,8 +184,8 @@ namespace TenTec.Windows.iGridLib
 				iGCol c = sizable[i];
 				int w = i == sizable.Count - 1 ? free : sum > 0 ? (int)((long)c.Width * free / sum) : free / sizable.Count;
 				sum -= c.Width;
-				c.Width = c.Clamp(w);
-				free -= c.Width;
+				c.width = c.Clamp(w);
+				free -= c.width;
 			}
 		}
 
