@@ -39,8 +39,6 @@ namespace TenTec.Windows.iGridLib
 		public bool IncludeInSelect { get; set; } = true;
 		public iGSortType SortType { get; set; }
 		public iGCellStyle CellStyle { get; set; } = new iGCellStyle();
-		public int Index { get { return index; } }
-
 		/// <summary>Fits the width to the header text and the text of every cell.</summary>
 		public void AutoWidth() { grid.AutoWidth(this); }
 
@@ -81,7 +79,6 @@ namespace TenTec.Windows.iGridLib
 
 		public string ColKey { get { return col == null ? null : col.Key; } }
 		public int RowIndex { get { return row.index; } }
-		public int ColIndex { get { return col == null ? -1 : col.index; } }
 		public Font EffectiveFont { get { return row.grid.Font; } }
 		/// <summary>Where the text is drawn, in the grid's client coordinates; empty while the cell is not shown.</summary>
 		public Rectangle TextBounds { get { return row.grid.TextBounds(this); } }

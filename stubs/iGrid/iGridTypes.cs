@@ -25,7 +25,7 @@ namespace TenTec.Windows.iGridLib
 	/// <summary>How the cells of a column (or the row text) are shown and edited.</summary>
 	public class iGCellStyle
 	{
-		public iGCellStyle() { }
+		internal iGCellStyle() { }
 		public iGCellStyle(bool empty) { }
 
 		/// <summary>Composite format for the cell text, e.g. "{0}", applied with FormatProvider.</summary>
@@ -40,7 +40,7 @@ namespace TenTec.Windows.iGridLib
 
 	public class iGColHdrStyle
 	{
-		public iGColHdrStyle() { }
+		internal iGColHdrStyle() { }
 		public iGColHdrStyle(bool empty) { }
 	}
 
