@@ -666,7 +666,8 @@ namespace TenTec.Windows.iGridLib
 					break;
 				case Keys.Space: if (group) Toggle(curRow); break;
 				case Keys.A:
-					if (e.Control && SelectionMode == iGSelectionMode.MultiExtended) PerformAction(iGActions.SelectAll);
+					if (!e.Control || SelectionMode != iGSelectionMode.MultiExtended) return;
+					PerformAction(iGActions.SelectAll);
 					break;
 				case Keys.F2:
 				case Keys.Enter:
