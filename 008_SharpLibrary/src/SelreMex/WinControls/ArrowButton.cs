@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls {
+namespace SharpLibrary.WinControls {
 	using System;
 	using System.Drawing;
 	using System.Text;
@@ -6,8 +6,8 @@ namespace SelreMex.WinControls {
 	using System.ComponentModel;
 	using System.Drawing.Drawing2D;
 
-	using SelreMex.Win32;
-	using SelreMex.General;
+	using SharpLibrary.Win32;
+	using SharpLibrary.General;
 
 	/// <summary>
 	/// Implements a extended Button control.

@@ -4,7 +4,7 @@ using System.Windows.Forms;
 using System.ComponentModel;
 using System.ComponentModel.Design;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
 	/// <summary>
 	/// Represents an AdvancedComboBox containing an Calculator as the 

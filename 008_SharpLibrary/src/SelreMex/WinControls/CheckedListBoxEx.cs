@@ -6,10 +6,10 @@ using System.Reflection;
 using System.Resources;
 using System.Collections;
 using System.Data;
-using SelreMex.General;
-using SelreMex.Win32;
+using SharpLibrary.General;
+using SharpLibrary.Win32;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
 	/// <summary>
 	/// The System.Windows.Forms.CheckedListBox has a serious bug:  no double-buffering
@@ -336,7 +336,7 @@ namespace SelreMex.WinControls
 				// get the assembly
 				Assembly assembly = Assembly.GetExecutingAssembly();
 				// create a  resource manager for the appropriate assembly
-				ResourceManager rm = new ResourceManager("SelreMex.Resources.SortedListView", assembly);
+				ResourceManager rm = new ResourceManager("SharpLibrary.Resources.SortedListView", assembly);
 				// get the an object which encapsulates the bitmap with checkbox images
 				System.Drawing.Bitmap bmp = (System.Drawing.Bitmap)rm.GetObject("CheckBox");
 				// set the transparency color

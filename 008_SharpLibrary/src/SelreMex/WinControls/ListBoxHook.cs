@@ -1,10 +1,10 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
-using SelreMex.General;
-using SelreMex.Win32;
+using SharpLibrary.General;
+using SharpLibrary.Win32;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
 	/// <summary>
 	/// A class that allows us to monitor the message that go through an DropdownListBox instance

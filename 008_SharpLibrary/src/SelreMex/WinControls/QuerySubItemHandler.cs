@@ -1,6 +1,6 @@
 using System.Windows.Forms;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Fills subItem through an out parameter, so every handler must assign it before returning.

@@ -1,6 +1,6 @@
 using System.ComponentModel;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Each member names one RadioButtonEx property whose change raises a PropertyChange event.

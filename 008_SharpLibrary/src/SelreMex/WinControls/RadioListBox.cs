@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Names the RadioListBox properties reported through RadioListBoxPropertyChangeEventHandler.

@@ -1,6 +1,6 @@
 using System.Drawing;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Names the ScrollablePicture properties that raise a change notification.

@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Shape used to draw the marked dates.

@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Receives the newly selected drive as a DriveInfo.

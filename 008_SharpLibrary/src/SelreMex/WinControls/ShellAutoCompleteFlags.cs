@@ -2,9 +2,9 @@ using System;
 using System.ComponentModel;
 using System.Drawing.Design;
 
-using SelreMex.Designers;
+using SharpLibrary.Designers;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// None is 0x1, not zero, so it can be combined with other flags like any other bit.

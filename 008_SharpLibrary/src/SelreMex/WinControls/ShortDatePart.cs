@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Internal; identifies which field of a short date is active, None when none is.

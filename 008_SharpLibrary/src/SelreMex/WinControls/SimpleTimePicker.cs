@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   public enum SimpleTimePickerProperty
   {

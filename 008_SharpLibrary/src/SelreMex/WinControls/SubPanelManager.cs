@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// FitToParent keeps sub-panels filling the parent; FreeFlow lets them keep their own size.

@@ -1,7 +1,7 @@
 using System.Windows.Forms;
-using SelreMex.Menus;
+using SharpLibrary.Menus;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Lets a handler adjust the popup menu shown for a tab before it opens.

@@ -7,14 +7,14 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 
-using SelreMex.Collections;
+using SharpLibrary.Collections;
 
-using SelreMex.General;
-using SelreMex.Win32;
+using SharpLibrary.General;
+using SharpLibrary.Win32;
 
 #endregion
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
 	public partial class TabControlEx : ControlEx, ISupportInitialize
 	{
@@ -84,7 +84,7 @@ namespace SelreMex.WinControls
 			Rectangle backgroundRectangle2 = backgroundRectangle;
 			// With the XP theme active, the background is grown or shifted by one or two pixels on
 			// the side that meets the page, so it covers the themed border edge.
-			if (tabsStyle == TabsStyle.XPTheme && SelreMex.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
+			if (tabsStyle == TabsStyle.XPTheme && SharpLibrary.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
 			{
 				if (tabsLocation == TabsLocation.Top)
 				{
@@ -106,7 +106,7 @@ namespace SelreMex.WinControls
 			DrawTabsBackground(g, backgroundRectangle2, false);
 			
 			// The border line is drawn only when a theme border colour has been set.
-			if (tabsStyle == TabsStyle.XPTheme && SelreMex.Win32.WindowsAPI.IsWindowsXPThemeEnabled() && xpThemeBorderColor != Color.Empty)
+			if (tabsStyle == TabsStyle.XPTheme && SharpLibrary.Win32.WindowsAPI.IsWindowsXPThemeEnabled() && xpThemeBorderColor != Color.Empty)
 			{
 				using (Pen borderPen = new Pen(xpThemeBorderColor))
 				{
@@ -619,7 +619,7 @@ namespace SelreMex.WinControls
 			// Set the correct initial top
 			int backgroundMargin = firstTabMargin;
 			// The XP theme draws its own background, so tabs start without the first-tab margin.
-			if (tabsStyle == TabsStyle.XPTheme && SelreMex.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
+			if (tabsStyle == TabsStyle.XPTheme && SharpLibrary.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
 			{
 				backgroundMargin = 0;
 			}

@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Shares its first seven members with RichTextBoxExProperty, but the two enums are separate

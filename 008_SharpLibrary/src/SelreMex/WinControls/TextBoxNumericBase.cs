@@ -1,6 +1,6 @@
 using System;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Double, Integer and Long name the typed value accessors, each raising its own notification.

@@ -1,6 +1,6 @@
 using System;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Clock and Calculator each report their new value directly in the handler arguments.

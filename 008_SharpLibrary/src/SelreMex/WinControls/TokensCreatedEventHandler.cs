@@ -1,8 +1,8 @@
 using System.Windows.Forms;
 
-using SelreMex.Collections;
+using SharpLibrary.Collections;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Delivers the tokens parsed from the mask of a MaskedTextBoxEx.

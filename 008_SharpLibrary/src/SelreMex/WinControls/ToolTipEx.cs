@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Explicit values 0 to 3 keep the numbering fixed if members are reordered.

@@ -3,9 +3,9 @@ using System.ComponentModel;
 using System.Drawing.Design;
 using System.Windows.Forms;
 
-using SelreMex.Designers;
+using SharpLibrary.Designers;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   public enum TreeViewComboBoxProperty
   {

@@ -185,6 +185,15 @@ namespace SharpLibrary.General
 		/// <returns>Size of text.</returns>
 		private static Size DoGetTextSize(Graphics g, string text, Font font, ref Rectangle rc, DrawTextFormatFlags flags, bool drawAmperSand, IntPtr hFont)
 		{
+			// GDI is Windows-only; elsewhere the managed text renderer measures the same box (its
+			// flags have the DT_ values).
+			if (!OSVersion.IsWindows() && font != null)
+			{
+				if (drawAmperSand)
+					flags |= DrawTextFormatFlags.DT_NOPREFIX;
+				return TextRenderer.MeasureText(text, font, rc.Size, (TextFormatFlags)(flags & ~DrawTextFormatFlags.DT_CALCRECT));
+			}
+
 			// Get text size
 			IntPtr hdc = IntPtr.Zero;
 			// Without a Graphics the screen DC is used, so sizes follow screen metrics. Each DC

@@ -652,6 +652,22 @@ namespace SharpLibrary.WinControls
 
 		#endregion 
 
+		#region Value
+
+		/// <summary>
+		/// The selected item; eList.Data returns the data kept under this name.
+		/// </summary>
+		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+		public object Value
+		{
+			get
+			{
+				return SelectedItem;
+			}
+		}
+
+		#endregion
+
 		#region ToolBarUse
 
 		/// <summary>

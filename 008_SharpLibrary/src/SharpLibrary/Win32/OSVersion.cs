@@ -1,0 +1,31 @@
+using System;
+
+namespace SharpLibrary.Win32
+{
+	/// <summary>
+	/// Tells which system the library runs on.
+	/// </summary>
+	public class OSVersion
+	{
+		private OSVersion()
+		{
+		}
+
+		/// <summary>
+		/// True on Windows. Elsewhere (Mono) there is no user32, gdi32, comctl32 or uxtheme, and
+		/// the Win32 members give their results from managed code.
+		/// </summary>
+		internal static bool IsWindows()
+		{
+			return Environment.OSVersion.Platform == PlatformID.Win32NT;
+		}
+
+		/// <summary>
+		/// Windows XP (NT 5.1) or later.
+		/// </summary>
+		public static bool IsWindowsXPBased()
+		{
+			return IsWindows() && Environment.OSVersion.Version >= new Version(5, 1);
+		}
+	}
+}
