@@ -1,0 +1,179 @@
+using System;
+using System.Drawing;
+using System.Reflection;
+using System.Windows.Forms;
+using SharpLibrary.WinControls;
+using Xunit;
+
+namespace SharpLibrary.Tests
+{
+	/// <summary>
+	/// The four controls the programs place on their forms, on a shown form, used the way the
+	/// programs and a user use them.
+	/// </summary>
+	public class ControlsTests : IDisposable
+	{
+		private readonly Form form = new Form { ClientSize = new Size(400, 200), StartPosition = FormStartPosition.Manual, Location = Point.Empty };
+
+		public ControlsTests()
+		{
+			form.Show();
+		}
+
+		public void Dispose()
+		{
+			form.Dispose();
+		}
+
+		private static void Call(Control control, string method, params object[] args)
+		{
+			control.GetType().GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(control, args);
+		}
+
+		/// <summary>
+		/// Four tracker images, one colour per DrawState, as the programs' image lists hold them.
+		/// </summary>
+		private static ImageListEx TrackerImages(params Color[] colors)
+		{
+			ImageListEx images = new ImageListEx();
+			foreach (Color color in colors)
+			{
+				Bitmap image = new Bitmap(24, 12);
+				using (Graphics g = Graphics.FromImage(image))
+					g.Clear(color);
+				images.Images.Add(image);
+			}
+			images.ImageSize = new Size(24, 12);
+			return images;
+		}
+
+		private VSkinnedSlider Slider(int maximum, int value)
+		{
+			VSkinnedSlider slider = new VSkinnedSlider { Location = new Point(7, 12), Maximum = maximum, Size = new Size(26, 100), Value = value };
+			form.Controls.Add(slider);
+			slider.TrackerImageList = TrackerImages(Color.Blue, Color.Green, Color.Red, Color.Gray);
+			return slider;
+		}
+
+		[Fact]
+		public void TextComboBoxListGivesTheDataOfTheSelectedName()
+		{
+			TextComboBox carriers = new TextComboBox { Location = new Point(11, 97), Size = new Size(190, 22), DropDownStyle = ComboBoxStyle.DropDownList };
+			form.Controls.Add(carriers);
+
+			carriers.List.Add("Alltel", "message.alltel.com");
+			carriers.List.Add("Sprint PCS, the carrier with the longest name", "messaging.sprintpcs.com");
+			carriers.List.Add("Alltel", "again");
+			carriers.SelectedIndex = 1;
+
+			Assert.Equal("messaging.sprintpcs.com", carriers.List.Data);
+			Assert.Equal(2, carriers.List.Count);
+			Assert.True(carriers.DropDownWidth >= TextRenderer.MeasureText("Sprint PCS, the carrier with the longest name", carriers.Font).Width);
+			carriers.List.Clear();
+			Assert.Empty(carriers.Items);
+			Assert.Equal(0, carriers.List.Data);
+		}
+
+		[Fact]
+		public void VSkinnedSliderRaisesValueChangeAndKeepsItsValueInRange()
+		{
+			VSkinnedSlider volume = Slider(200, 100);
+			int changes = 0;
+			volume.ValueChange += (sender, e) => { Assert.Same(volume, sender); changes++; };
+
+			volume.Value += 2;
+			volume.Value = 102;
+			Assert.Equal(1, changes);
+
+			volume.Value = 500;
+			Assert.Equal(200, volume.Value);
+			volume.Value = -5;
+			Assert.Equal(0, volume.Value);
+			Assert.Equal(3, changes);
+		}
+
+		[Fact]
+		public void VSkinnedSliderMovesByMouseAndKeys()
+		{
+			VSkinnedSlider speed = Slider(20, 10);
+
+			Call(speed, "OnMouseDown", new MouseEventArgs(MouseButtons.Left, 1, 13, 0, 0));
+			Call(speed, "OnMouseUp", new MouseEventArgs(MouseButtons.Left, 1, 13, 0, 0));
+			Assert.Equal(20, speed.Value);
+
+			Call(speed, "OnMouseDown", new MouseEventArgs(MouseButtons.Left, 1, 13, 99, 0));
+			Call(speed, "OnMouseUp", new MouseEventArgs(MouseButtons.Left, 1, 13, 99, 0));
+			Assert.Equal(0, speed.Value);
+
+			Call(speed, "OnKeyDown", new KeyEventArgs(Keys.Up));
+			Call(speed, "OnKeyDown", new KeyEventArgs(Keys.PageUp));
+			Assert.Equal(3, speed.Value);
+		}
+
+		[Fact]
+		public void VSkinnedSliderDrawsTheTrackerOverItsBackgroundAtTheValue()
+		{
+			VSkinnedSlider pitch = Slider(150, 150);
+			pitch.SliderBackground = new Bitmap(26, 100);
+			using (Graphics g = Graphics.FromImage(pitch.SliderBackground))
+				g.Clear(Color.Black);
+
+			using (Bitmap top = new Bitmap(26, 100))
+			{
+				pitch.DrawToBitmap(top, new Rectangle(0, 0, 26, 100));
+				Assert.Equal(Color.Blue.ToArgb(), top.GetPixel(13, 5).ToArgb());
+				Assert.Equal(Color.Black.ToArgb(), top.GetPixel(13, 50).ToArgb());
+			}
+
+			pitch.Value = 75;
+			using (Bitmap middle = new Bitmap(26, 100))
+			{
+				pitch.DrawToBitmap(middle, new Rectangle(0, 0, 26, 100));
+				Assert.Equal(Color.Blue.ToArgb(), middle.GetPixel(13, 50).ToArgb());
+				Assert.Equal(Color.Black.ToArgb(), middle.GetPixel(13, 5).ToArgb());
+			}
+		}
+
+		/// <summary>
+		/// The colour of the box's outer ring as it stands on the screen.
+		/// </summary>
+		private static Color BorderOnScreen(TextBoxEx box)
+		{
+			box.Refresh();
+			using (Bitmap shot = new Bitmap(box.Width, box.Height))
+			{
+				using (Graphics g = Graphics.FromImage(shot))
+					g.CopyFromScreen(box.PointToScreen(Point.Empty), Point.Empty, shot.Size);
+				return shot.GetPixel(0, box.Height / 2);
+			}
+		}
+
+		[Fact]
+		public void TextBoxExDrawsItsBorderInBorderColorAndHighlightsTheFocusedBox()
+		{
+			Button other = new Button();
+			TextBoxEx bordered = new TextBoxEx { Location = new Point(111, 64), Size = new Size(250, 21), BorderColor = Color.Red, DrawBorder = true };
+			TextBoxEx plain = new TextBoxEx { Location = new Point(111, 114), Size = new Size(88, 21) };
+			form.Controls.AddRange(new Control[] { other, bordered, plain });
+			other.Focus();
+
+			Assert.Equal(Color.Red.ToArgb(), BorderOnScreen(bordered).ToArgb());
+			Assert.Equal(plain.BackColor.ToArgb(), BorderOnScreen(plain).ToArgb());
+
+			plain.Focus();
+			Assert.Equal(SystemColors.Highlight.ToArgb(), BorderOnScreen(plain).ToArgb());
+		}
+
+		[Fact]
+		public void TextBoxExKeepsItsMaxLengthWhenTyped()
+		{
+			TextBoxEx part = new TextBoxEx { MaxLength = 3, BorderColor = SystemColors.Highlight, DrawBorder = true };
+			form.Controls.Add(part);
+
+			foreach (char key in "12345")
+				Call(part, "WndProc", Message.Create(part.Handle, 0x0102, (IntPtr)key, IntPtr.Zero));
+
+			Assert.Equal("123", part.Text);
+		}
+	}
+}
