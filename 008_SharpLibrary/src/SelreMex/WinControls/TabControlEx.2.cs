@@ -25,25 +25,6 @@ namespace SharpLibrary.WinControls
   }
 
   /// <summary>
-  /// None hides tab drawing; the OneNote variants differ only in colour source.
-  /// </summary>
-  public enum TabsStyle
-  {
-    None,
-    Standard,
-    Document,
-    Flat,
-    HighContrast,
-    Office2003,
-    XPTheme,
-    CustomImages,
-    OneNote,
-    OneNoteLuna,
-    OneNoteSystem,
-    OneNoteCustom,
-  }
-
-  /// <summary>
   /// Members are positional; add new ones at the end so existing numeric values stay stable.
   /// </summary>
   public enum TabControlExProperty

@@ -503,7 +503,7 @@ namespace SharpLibrary.WinControls
 				tabWidth = GetGreatestTabWidth();
 				numberOfMutilineRows = 1;
 			}
-			else if (tabsFitting == TabsFitting.Shrink)
+			else if (tabsFitting == TabsFitting.ShrinkTabs)
 			{
 				FirstVisiblePageIndex = 0;
 				// Shrink keeps the computed width only when there are pages and they do not fit.

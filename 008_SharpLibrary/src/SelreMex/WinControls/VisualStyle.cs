@@ -7,6 +7,7 @@ namespace SharpLibrary.WinControls
   {
     Standard,
     XPTheme,
-    Office2003
+    Office2003,
+    IDE
   }
 }

@@ -27,5 +27,21 @@ namespace SharpLibrary.Win32
 		{
 			return IsWindows() && Environment.OSVersion.Version >= new Version(5, 1);
 		}
+
+		/// <summary>
+		/// Windows 2000 (NT 5.0).
+		/// </summary>
+		public static bool IsWindows2000()
+		{
+			return IsWindows() && Environment.OSVersion.Version.Major == 5 && Environment.OSVersion.Version.Minor == 0;
+		}
+
+		/// <summary>
+		/// The program runs on version 1.0 of the .NET Framework.
+		/// </summary>
+		public static bool IsNetFrameworVersion10()
+		{
+			return Environment.Version.Major == 1 && Environment.Version.Minor == 0;
+		}
 	}
 }

@@ -624,7 +624,7 @@ namespace SharpLibrary.WinControls
 
             if (rHelper != null)
             {
-                if (rHelper.Format == SortedListViewFormatType.None)
+                if (rHelper.Format == SortedListViewFormatType.String)
                 {
                     // Compare the two items as strings.
                     result = listView.DoCompareStrings(stringX, stringY, listView.SortOrder);
