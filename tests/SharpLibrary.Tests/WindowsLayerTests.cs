@@ -1,6 +1,8 @@
 using System;
 using System.Drawing;
 using System.Windows.Forms;
+using SharpLibrary.General;
+using SharpLibrary.Win32;
 using SharpLibrary.WinControls;
 using Xunit;
 
@@ -124,6 +126,57 @@ namespace SharpLibrary.Tests
 
 			Assert.Equal(4, slider.TrackerImageList.Count);
 			Assert.Equal(new Size(13, 15), slider.TrackerImageList.ImageSize);
+		}
+
+		/// <summary>
+		/// The columns of the bitmap that hold a pixel of the colour.
+		/// </summary>
+		private static int[] InkColumns(Bitmap bitmap, Color ink)
+		{
+			System.Collections.Generic.List<int> columns = new System.Collections.Generic.List<int>();
+			for (int x = 0; x < bitmap.Width; x++)
+				for (int y = 0; y < bitmap.Height; y++)
+					if (bitmap.GetPixel(x, y).ToArgb() == ink.ToArgb())
+					{
+						columns.Add(x);
+						break;
+					}
+			return columns.ToArray();
+		}
+
+		[Fact]
+		public void TextUtilDrawsAlignedTextWhereItIsAlignedAndGreyWhenDisabled()
+		{
+			Font font = new Font(FontFamily.GenericSansSerif, 10);
+			int height;
+			ABC abc = new ABC();
+			TextUtil.GetTextABCExtent(font, "Volume", out height, ref abc);
+			Assert.InRange(abc.abcA + abc.abcB + abc.abcC, TextRenderer.MeasureText("Volume", font).Width - 12, TextRenderer.MeasureText("Volume", font).Width);
+
+			using (Bitmap bitmap = new Bitmap(300, 30))
+			{
+				using (Graphics g = Graphics.FromImage(bitmap))
+				{
+					g.Clear(Color.White);
+					TextUtil.DrawAlignedText(g, new Rectangle(0, 0, 300, 30), "Volume", font, Color.Red, Color.Gray, true, ContentAlignment.MiddleRight, RightToLeft.No);
+				}
+				int[] red = InkColumns(bitmap, Color.Red);
+				Assert.NotEmpty(red);
+				Assert.True(red[0] > 300 - abc.abcB - 12 && red[red.Length - 1] < 300, red[0] + ".." + red[red.Length - 1]);
+			}
+
+			using (Bitmap bitmap = new Bitmap(300, 30))
+			{
+				using (Graphics g = Graphics.FromImage(bitmap))
+				{
+					g.Clear(Color.White);
+					TextUtil.DrawAlignedText(g, new Rectangle(0, 0, 300, 30), "Volume", font, Color.Red, Color.Gray, false, ContentAlignment.MiddleLeft, RightToLeft.No);
+				}
+				Assert.Empty(InkColumns(bitmap, Color.Red));
+				int[] grey = InkColumns(bitmap, Color.Gray);
+				Assert.NotEmpty(grey);
+				Assert.True(grey[grey.Length - 1] < abc.abcB + 12, grey[grey.Length - 1].ToString());
+			}
 		}
 	}
 }

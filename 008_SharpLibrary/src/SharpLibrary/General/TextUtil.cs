@@ -377,6 +377,19 @@ namespace SharpLibrary.General
 		/// <param name="hFont">Font handle.</param>
 		private static void DoDrawText(Graphics g, string text, Font font, Rectangle rect, Color textColor, DrawTextFormatFlags flags, Rectangle clipRect, IntPtr hFont)
 		{
+			// Elsewhere than Windows the managed text renderer draws with the same flags, inside
+			// the clip rectangle.
+			if (!OSVersion.IsWindows() && font != null)
+			{
+				System.Drawing.Drawing2D.GraphicsState state = g.Save();
+				if (clipRect != Rectangle.Empty)
+					g.SetClip(clipRect, System.Drawing.Drawing2D.CombineMode.Intersect);
+				TextRenderer.DrawText(g, text, font, rect, textColor.IsEmpty ? SystemColors.ControlText : textColor,
+					(TextFormatFlags)(flags & ~DrawTextFormatFlags.DT_MODIFYSTRING) | TextFormatFlags.PreserveGraphicsClipping);
+				g.Restore(state);
+				return;
+			}
+
 			// The HDC locks g until ReleaseHdc, so g must not be drawn on between these calls.
 			IntPtr hdc = g.GetHdc();
 
@@ -934,6 +947,20 @@ namespace SharpLibrary.General
 			if ((text == null) || (text == string.Empty))
 			{
 				height = 0;
+				return;
+			}
+
+			// Elsewhere than Windows the managed text renderer gives the extent; it reports no
+			// overhang, so A and C are 0 and B is the whole width.
+			if (!OSVersion.IsWindows())
+			{
+				if (useMnemonic && text.IndexOf("&") != -1)
+					text = text.Remove(text.IndexOf("&"), 1);
+				Size extent = TextRenderer.MeasureText(text, font, Size.Empty, TextFormatFlags.NoPrefix | TextFormatFlags.NoPadding | TextFormatFlags.SingleLine);
+				height = extent.Height;
+				abc.abcA = 0;
+				abc.abcB = extent.Width;
+				abc.abcC = 0;
 				return;
 			}
 
