@@ -223,7 +223,7 @@ namespace SharpLibrary.WinControls
 						if (tabsStyle == TabsStyle.Office2003)
 						{
 							Rectangle cr = new Rectangle(closeRect.Left, closeRect.Top, closeRect.Width, closeRect.Height);
-							base.DrawOffice2003GlyphBackground(g, tabsArea, cr, -1);
+							this.DrawOffice2003GlyphBackground(g, tabsArea, cr, -1);
 						} 
 						else
 						{
@@ -319,7 +319,7 @@ namespace SharpLibrary.WinControls
 					if (tabsStyle == TabsStyle.Office2003)
 					{
 						Rectangle rr = new Rectangle(rightArrowRect.Left, rightArrowRect.Top, rightArrowRect.Width, rightArrowRect.Height);
-						base.DrawOffice2003GlyphBackground(g, tabsArea, rr, -1);
+						this.DrawOffice2003GlyphBackground(g, tabsArea, rr, -1);
 					} 
 					else
 					{
@@ -412,7 +412,7 @@ namespace SharpLibrary.WinControls
 					if (tabsStyle == TabsStyle.Office2003)
 					{
 						Rectangle lr = new Rectangle(leftArrowRect.Left, leftArrowRect.Top, leftArrowRect.Width, leftArrowRect.Height);
-						base.DrawOffice2003GlyphBackground(g, tabsArea, lr, -1);
+						this.DrawOffice2003GlyphBackground(g, tabsArea, lr, -1);
 					} 
 					else
 					{

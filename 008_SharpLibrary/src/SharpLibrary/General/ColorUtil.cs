@@ -146,6 +146,23 @@ namespace SharpLibrary.General
 			return palette[((index % palette.Length) + palette.Length) % palette.Length];
 		}
 
+		#region OneNote colours of a tab (TabControlEx)
+		/// <summary>
+		/// All the colours of the OneNote-style tab at the index: its fill with a lighter and a
+		/// lightest shade, and the dark line with a darker shade.
+		/// </summary>
+		public static OneNoteColors GetOneNoteColors(TabsStyle tabsStyle, int index)
+		{
+			OneNoteColors colors = new OneNoteColors();
+			colors.FillColor = GetOneNoteFillColor(tabsStyle, index);
+			colors.LightColor = System.Windows.Forms.ControlPaint.Light(colors.FillColor);
+			colors.LightLightColor = System.Windows.Forms.ControlPaint.LightLight(colors.FillColor);
+			colors.DarkColor = GetOneNoteDarkColor(tabsStyle);
+			colors.DarkDarkColor = System.Windows.Forms.ControlPaint.Dark(colors.DarkColor);
+			return colors;
+		}
+		#endregion
+
 		private static readonly Color[] OneNoteColors = new Color[] {
 			Color.FromArgb(187, 206, 230), Color.FromArgb(255, 240, 170), Color.FromArgb(200, 226, 177),
 			Color.FromArgb(248, 202, 200), Color.FromArgb(212, 196, 230), Color.FromArgb(252, 218, 174),

@@ -263,7 +263,8 @@ namespace SharpLibrary.WinControls {
 					}
 				}
 			}
-			else if (m.Msg == WM_WINDOWPOSCHANGED) {
+			// Mono sends the message without its WINDOWPOS
+			else if (m.Msg == WM_WINDOWPOSCHANGED && m.LParam != IntPtr.Zero) {
 				
 				WINDOWPOS wpos = (WINDOWPOS)Marshal.PtrToStructure(m.LParam, typeof(WINDOWPOS));
 				// Pages created at run time may be shown through a position change rather than
