@@ -9,10 +9,10 @@ using SharpLibrary.WinControls;
 namespace SharpLibrary.Designers
 {
 	/// <summary>
-	/// Edits the drop-down a tool bar item holds: ComboBoxChoice drops down with a button for each
-	/// kind, and picking another kind gives a new drop-down of that kind (none for None).
+	/// The drop-down editors of a tool bar item: the choice control drops down under the property
+	/// and closes itself once a kind is picked.
 	/// </summary>
-	internal class ToolBarItemComboBoxEditor : UITypeEditor
+	internal abstract class ToolBarItemEditor : UITypeEditor
 	{
 		private IWindowsFormsEditorService editorService;
 
@@ -26,24 +26,25 @@ namespace SharpLibrary.Designers
 			editorService = provider == null ? null : (IWindowsFormsEditorService)provider.GetService(typeof(IWindowsFormsEditorService));
 			if (editorService == null)
 				return value;
-
-			ComboBoxBase current = value as ComboBoxBase;
-			ComboBoxChoice choice = new ComboBoxChoice(this);
-			choice.SetChoice(current);
-			editorService.DropDownControl(choice);
-			if (choice.Choice == choice.GetChoice(current))
+			Type type;
+			if (!Choose(value, out type))
 				return value;
+			if (type == null)
+				return null;
+			// the new control is made by the designer host, so that it is sited on the form
+			IDesignerHost host = (IDesignerHost)provider.GetService(typeof(IDesignerHost));
+			return host != null ? host.CreateComponent(type) : Activator.CreateInstance(type);
+		}
 
-			switch (choice.Choice)
-			{
-				case Choice.Check: return ToolBarItemControlEditor.Create(provider, typeof(CheckComboBox));
-				case Choice.Color: return ToolBarItemControlEditor.Create(provider, typeof(ColorComboBox));
-				case Choice.Drive: return ToolBarItemControlEditor.Create(provider, typeof(DriveComboBox));
-				case Choice.Font: return ToolBarItemControlEditor.Create(provider, typeof(FontComboBox));
-				case Choice.Image: return ToolBarItemControlEditor.Create(provider, typeof(ImageComboBox));
-				case Choice.Text: return ToolBarItemControlEditor.Create(provider, typeof(TextComboBox));
-				default: return null;
-			}
+		/// <summary>
+		/// Drops the choice control down; false when the kind did not change, else the type of
+		/// the kind picked (null for None).
+		/// </summary>
+		protected abstract bool Choose(object value, out Type type);
+
+		protected void DropDown(Control choice)
+		{
+			editorService.DropDownControl(choice);
 		}
 
 		internal void CloseEditor()
@@ -54,58 +55,55 @@ namespace SharpLibrary.Designers
 	}
 
 	/// <summary>
+	/// Edits the drop-down a tool bar item holds: ComboBoxChoice drops down with a button for each
+	/// kind, and picking another kind gives a new drop-down of that kind (none for None).
+	/// </summary>
+	internal class ToolBarItemComboBoxEditor : ToolBarItemEditor
+	{
+		protected override bool Choose(object value, out Type type)
+		{
+			ComboBoxBase current = value as ComboBoxBase;
+			ComboBoxChoice choice = new ComboBoxChoice(this);
+			choice.SetChoice(current);
+			DropDown(choice);
+			switch (choice.Choice)
+			{
+				case Choice.Check: type = typeof(CheckComboBox); break;
+				case Choice.Color: type = typeof(ColorComboBox); break;
+				case Choice.Drive: type = typeof(DriveComboBox); break;
+				case Choice.Font: type = typeof(FontComboBox); break;
+				case Choice.Image: type = typeof(ImageComboBox); break;
+				case Choice.Text: type = typeof(TextComboBox); break;
+				default: type = null; break;
+			}
+			return choice.Choice != choice.GetChoice(current);
+		}
+	}
+
+	/// <summary>
 	/// Edits the control a tool bar item hosts: ControlsChoice drops down with a button for each
 	/// kind, and picking another kind gives a new control of that kind (none for None).
 	/// </summary>
-	internal class ToolBarItemControlEditor : UITypeEditor
+	internal class ToolBarItemControlEditor : ToolBarItemEditor
 	{
-		private IWindowsFormsEditorService editorService;
-
-		public override UITypeEditorEditStyle GetEditStyle(ITypeDescriptorContext context)
+		protected override bool Choose(object value, out Type type)
 		{
-			return UITypeEditorEditStyle.DropDown;
-		}
-
-		public override object EditValue(ITypeDescriptorContext context, IServiceProvider provider, object value)
-		{
-			editorService = provider == null ? null : (IWindowsFormsEditorService)provider.GetService(typeof(IWindowsFormsEditorService));
-			if (editorService == null)
-				return value;
-
-			Control current = value as Control;
 			ControlsChoice choice = new ControlsChoice(this);
-			choice.SetChoice(current);
+			choice.SetChoice(value as Control);
 			ControlChoice before = choice.Choice;
-			editorService.DropDownControl(choice);
-			if (choice.Choice == before)
-				return value;
-
+			DropDown(choice);
 			switch (choice.Choice)
 			{
-				case ControlChoice.TextBoxEx: return Create(provider, typeof(TextBoxEx));
-				case ControlChoice.CheckBoxEx: return Create(provider, typeof(CheckBoxEx));
-				case ControlChoice.RadioButtonEx: return Create(provider, typeof(RadioButtonEx));
-				case ControlChoice.NumericUpDownEx: return Create(provider, typeof(NumericUpDownEx));
-				case ControlChoice.DomainUpDownEx: return Create(provider, typeof(DomainUpDownEx));
-				case ControlChoice.HSkinnedSlider: return Create(provider, typeof(HSkinnedSlider));
-				case ControlChoice.ProgressBarEx: return Create(provider, typeof(ProgressBarEx));
-				default: return null;
+				case ControlChoice.TextBoxEx: type = typeof(TextBoxEx); break;
+				case ControlChoice.CheckBoxEx: type = typeof(CheckBoxEx); break;
+				case ControlChoice.RadioButtonEx: type = typeof(RadioButtonEx); break;
+				case ControlChoice.NumericUpDownEx: type = typeof(NumericUpDownEx); break;
+				case ControlChoice.DomainUpDownEx: type = typeof(DomainUpDownEx); break;
+				case ControlChoice.HSkinnedSlider: type = typeof(HSkinnedSlider); break;
+				case ControlChoice.ProgressBarEx: type = typeof(ProgressBarEx); break;
+				default: type = null; break;
 			}
-		}
-
-		internal void CloseEditor()
-		{
-			if (editorService != null)
-				editorService.CloseDropDown();
-		}
-
-		/// <summary>
-		/// A new control of the type, made by the designer host so that it is sited on the form.
-		/// </summary>
-		internal static object Create(IServiceProvider provider, Type type)
-		{
-			IDesignerHost host = (IDesignerHost)provider.GetService(typeof(IDesignerHost));
-			return host != null ? host.CreateComponent(type) : Activator.CreateInstance(type);
+			return choice.Choice != before;
 		}
 	}
 }

@@ -93,12 +93,13 @@ namespace SharpLibrary.WinControls
 		}
 
 		/// <summary>
-		/// Takes the given size, keeping the normal size for Contrast.
+		/// Fills the given size from the top left of its parent, keeping the normal size for
+		/// Contrast.
 		/// </summary>
 		public void Expand(int width, int height)
 		{
 			expanded = true;
-			Size = new Size(width, height);
+			Bounds = new Rectangle(0, 0, width, height);
 		}
 
 		/// <summary>
