@@ -40,14 +40,21 @@ Public Class ExcelImporter
 
             ' HDR=Yes makes the first row the column names; with No, the provider names the
             ' columns itself and the first row is imported as data.
-            Dim MyConnection As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Num1.Text + ";Extended Properties='Excel 8.0;HDR=" + HDR + ";'")
-            MyConnection.Open()
-            ' The "TABLE" restriction limits the schema rows to worksheets and named ranges.
-            Dim tblcount As DataTable = MyConnection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
-            For Each row As DataRow In tblcount.Rows
-                AxAeEntrybox4.List.Add(row.Item("TABLE_NAME"))
-            Next
-            MyConnection.Close()
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+                Dim MyConnection As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Num1.Text + ";Extended Properties='Excel 8.0;HDR=" + HDR + ";'")
+                MyConnection.Open()
+                ' The "TABLE" restriction limits the schema rows to worksheets and named ranges.
+                Dim tblcount As DataTable = MyConnection.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                For Each row As DataRow In tblcount.Rows
+                    AxAeEntrybox4.List.Add(row.Item("TABLE_NAME"))
+                Next
+                MyConnection.Close()
+            Else
+                ' Jet reads workbooks only on Windows; elsewhere ExcelDataReader reads the same sheets.
+                For Each sheet As DataTable In ReadWorkbook(HDR = "Yes").Tables
+                    AxAeEntrybox4.List.Add(sheet.TableName)
+                Next
+            End If
 
             If AxAeEntrybox4.List.Count > 0 Then
                 AxAeEntrybox4.Enabled = True
@@ -110,7 +117,7 @@ Public Class ExcelImporter
             If AxAeEntrybox4.Text <> "" Then
                 ButtonX1.Enabled = True
                 TextComboBox1.Enabled = True
-                TextComboBox1.Items.Clear()
+                TextComboBox1.List.Clear()
 
                 For lenFile As Int16 = Len(OpenFileDialog1.FileName) To 1 Step -1
                     Dim KeepChar As String = Mid(OpenFileDialog1.FileName, lenFile, 1)
@@ -125,7 +132,7 @@ Public Class ExcelImporter
                 Dim InTable As String = AxAeEntrybox4.Text
 
 
-                If InTable <> "" Then
+                If InTable <> "" And Environment.OSVersion.Platform = PlatformID.Win32NT Then
                     Dim HDR As String
 
                     If CheckBoxX1.Checked = False Then
@@ -142,8 +149,13 @@ Public Class ExcelImporter
                 End If
 
                 View1 = New System.Data.DataTable
-                MyAdapter.Fill(View1)
-                MyConnection.Close()
+                If MyAdapter IsNot Nothing Then
+                    MyAdapter.Fill(View1)
+                    MyConnection.Close()
+                Else
+                    ' Jet reads workbooks only on Windows; elsewhere ExcelDataReader reads the sheet.
+                    View1 = ReadWorkbook(CheckBoxX1.Checked).Tables(InTable)
+                End If
 
                 GridEX1.DataSource = View1
                 GridEX1.RetrieveStructure()
@@ -167,6 +179,37 @@ Public Class ExcelImporter
             MsgBox(Err.Description)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Reads every sheet of the workbook named in Num1 into a table of the sheet's name. As with
+    ''' Jet's HDR setting, the first row names the columns, or the columns are named F1, F2, ...
+    ''' and the first row is data.
+    ''' </summary>
+    Private Function ReadWorkbook(ByVal bHeaders As Boolean) As DataSet
+        Dim dsBook As New DataSet
+        Using stream As IO.Stream = IO.File.OpenRead(Num1.Text), reader As ExcelDataReader.IExcelDataReader = ExcelDataReader.ExcelReaderFactory.CreateReader(stream)
+            Do
+                Dim sheet As DataTable = dsBook.Tables.Add(reader.Name)
+                For iCol As Integer = 1 To reader.FieldCount
+                    sheet.Columns.Add("F" & iCol, GetType(Object))
+                Next
+                Dim bNamed As Boolean = Not bHeaders
+                While reader.Read()
+                    Dim values(reader.FieldCount - 1) As Object
+                    reader.GetValues(values)
+                    If Not bNamed Then
+                        For iCol As Integer = 0 To values.Length - 1
+                            If values(iCol) IsNot Nothing Then sheet.Columns(iCol).ColumnName = CStr(values(iCol))
+                        Next
+                        bNamed = True
+                    Else
+                        sheet.Rows.Add(values)
+                    End If
+                End While
+            Loop While reader.NextResult()
+        End Using
+        Return dsBook
+    End Function
 
     ''' <summary>
     ''' kType is the prefix put in front of every imported value.

@@ -51,7 +51,7 @@ Partial Class IPTools
         Me.CheckBoxX5.Name = "CheckBoxX5"
         Me.CheckBoxX5.Size = New System.Drawing.Size(106, 23)
         Me.CheckBoxX5.TabIndex = 21
-        Me.CheckBoxX5.Tag = "Lookup: http://www.dnsstuff.com/tools/lookup.ch?name="
+        Me.CheckBoxX5.Tag = "http://www.dnsstuff.com/tools/lookup.ch?name="
         Me.CheckBoxX5.Text = "DNS Lookup"
         '
         'CheckBoxX6

@@ -36,7 +36,7 @@ Public Class SMS
         End If
 
         ' Create a request using a URL that can receive a post.
-        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create("http://www.google.com/sendtophone")
+        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(My.Settings.SMSGatewayURL)
         ' Set the Method property of the request to POST.
         request.Method = "POST"
         ' Create POST data and convert it to a byte array.

@@ -107,7 +107,7 @@ Public Class brwse
             ProgressBarX1.Value += 1
             ProgressBarX1.Text = ProgressBarX1.Value & " of " & ProgressBarX1.Maximum
             Me.WebBrowser1.Navigate(PassList.Items(ProgressBarX1.Value - 1).Text)
-            ButtonX1.Enabled = True
+            ButtonX2.Enabled = True
 
         Else
             Me.ButtonX1.Enabled = False
@@ -123,7 +123,7 @@ Public Class brwse
             ButtonX1.Enabled = True
 
         Else
-            Me.ButtonX1.Enabled = False
+            Me.ButtonX2.Enabled = False
         End If
     End Sub
 
