@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// How tabs behave when they do not fit the strip width.
@@ -22,25 +22,6 @@ namespace SelreMex.WinControls
     Bottom,
     Left,
     Right
-  }
-
-  /// <summary>
-  /// None hides tab drawing; the OneNote variants differ only in colour source.
-  /// </summary>
-  public enum TabsStyle
-  {
-    None,
-    Standard,
-    Document,
-    Flat,
-    HighContrast,
-    Office2003,
-    XPTheme,
-    CustomImages,
-    OneNote,
-    OneNoteLuna,
-    OneNoteSystem,
-    OneNoteCustom,
   }
 
   /// <summary>
