@@ -20,16 +20,13 @@ Namespace My
         ''' <summary>
         ''' The web SMS gateway that the SMS form posts each message to.
         ''' </summary>
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("http://www.google.com/sendtophone")> _
-        Public Property SMSGatewayURL() As String
+        Public ReadOnly Property SMSGatewayURL() As String
             Get
                 Return CType(Me("SMSGatewayURL"), String)
             End Get
-            Set(ByVal value As String)
-                Me("SMSGatewayURL") = value
-            End Set
         End Property
     End Class
 End Namespace
