@@ -70,7 +70,7 @@ Public Class EmanageTests
     <Fact>
     Public Sub AnSmsArrivesAtTheGatewayWithNumberCarrierAndText()
         Using gateway As New SmsGateway.Gateway(0, Nothing)
-            e_manage_Communicator_2.My.MySettings.Default.SMSGatewayURL = gateway.Url
+            e_manage_Communicator_2.My.MySettings.Default("SMSGatewayURL") = gateway.Url
             StartAndClick("Send SMS")
             Dim frmSMS As SMS = Opened(Of SMS)()
             frmSMS.Num1.Text = "555"
@@ -85,6 +85,26 @@ Public Class EmanageTests
             Assert.Equal("VERIZON", msg.Carrier)
             Assert.Equal("Meet at 5 & bring the maps", msg.Text)
             Assert.Equal("", frmSMS.Num1.Text & frmSMS.Num2.Text & frmSMS.Num3.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnSmsWithAShortNumberPartOrNoTextIsNotSent()
+        Using gateway As New SmsGateway.Gateway(0, Nothing)
+            e_manage_Communicator_2.My.MySettings.Default("SMSGatewayURL") = gateway.Url
+            Dim frmSMS As New SMS
+            frmSMS.Show()
+            frmSMS.Num1.Text = "555"
+            frmSMS.Num2.Text = "12"
+            frmSMS.Num3.Text = "4567"
+            frmSMS.AxAeEntryBox3.Text = "Hi"
+            frmSMS.btnSend.PerformClick()
+            frmSMS.Num2.Text = "123"
+            frmSMS.AxAeEntryBox3.Text = ""
+            frmSMS.btnSend.PerformClick()
+
+            Assert.Empty(gateway.Messages)
+            Assert.Equal("555", frmSMS.Num1.Text)
         End Using
     End Sub
 
