@@ -1,5 +1,5 @@
 // Stand-in for DevComponents.DotNetBar.RibbonBar: a bar that lays out its items' buttons from left
-// to right; an item hidden by Visible = False takes no room.
+// to right, all as tall as the tallest; an item hidden by Visible = False takes no room.
 using System.Collections.ObjectModel;
 using System.Windows.Forms;
 
@@ -34,6 +34,7 @@ namespace DevComponents.DotNetBar
 			protected override void InsertItem(int index, BaseItem item)
 			{
 				base.InsertItem(index, item);
+				item.button.Anchor = AnchorStyles.Top | AnchorStyles.Bottom;
 				owner.Controls.Add(item.button);
 				owner.Controls.SetChildIndex(item.button, index);
 			}
