@@ -54,7 +54,7 @@ namespace SharpLibrary.WinControls
 		public CalculatorComboBox()
 		{
 			this.calculator = new Calculator();
-			this.dropDownWindow.Child = this.calculator;
+			this.dropDownWindow.ChildControl = this.calculator;
 			// The calculator sets the dropdown size, so the user may not resize the child.
 			this.allowChildResize = false;
 			this.ShowResizeGrip = false;

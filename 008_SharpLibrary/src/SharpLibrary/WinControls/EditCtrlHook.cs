@@ -16,6 +16,12 @@ namespace SharpLibrary.WinControls
 			this.comboBox = comboBox;
 		}
 
+		/// <summary>
+		/// The width the buttons a ButtonComboBox hosts take at the left of the edit window,
+		/// which its text keeps clear of.
+		/// </summary>
+		internal int ButtonsGap;
+
 		protected override void WndProc(ref Message m)
 		{
 			base.WndProc(ref m);

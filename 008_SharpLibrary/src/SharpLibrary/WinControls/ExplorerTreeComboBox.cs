@@ -32,7 +32,7 @@ namespace SharpLibrary.WinControls
             explorerTree.ForceCreateHandle();
 
             // Add it to the drop down window
-            dropDownWindow.Child = explorerTree;
+            dropDownWindow.ChildControl = explorerTree;
 
             // We don't want a border on the explorer tree control since we are putting it in the drop down window
             explorerTree.BorderStyle = BorderStyle.None;

@@ -32,6 +32,26 @@ namespace SharpLibrary.WinControls
     /// <remarks> prop used to store a value which determines the corresponding property of the class 
     /// that raised the event </remarks>
     public delegate void IPAddressCtrlPropertyChangeEventHandler(IPAddressCtrl ipAddressCtrl, IPAddressCtrlProperty prop);
+
+    /// <summary>
+    /// The four fields of an IP address, as AddressChangeEventArgs names the one that changed.
+    /// </summary>
+    public enum AddressField
+    {
+        First,
+        Second,
+        Third,
+        Fourth
+    }
     #endregion //Supporting Declarations
+
+    /// <summary>
+    /// A control for entering an IP address. Its property enum and delegate name it; no file
+    /// uses more of it.
+    /// </summary>
+    [System.ComponentModel.ToolboxItem(true)]
+    public class IPAddressCtrl : ControlEx
+    {
+    }
 }
 #endregion AdvancedIPAddressControl namespace

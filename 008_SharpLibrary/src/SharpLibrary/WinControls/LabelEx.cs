@@ -1,4 +1,5 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
 using System.Drawing.Design;
@@ -134,5 +135,12 @@ namespace SharpLibrary.WinControls
 
     #endregion //LabelEx Supporting Stuff
 #region LabelEx Class
+    /// <summary>
+    /// The library's label. Its property enum and delegate name it; no file uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class LabelEx : Label
+    {
+    }
     #endregion //LabelEx Class
 }

@@ -1,4 +1,5 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.ComponentModel.Design;
 
@@ -100,5 +101,13 @@ namespace SharpLibrary.WinControls
     #endregion //LineControl Supporting Stuff
 
     #region LineControl Class
+    /// <summary>
+    /// A control that shows a dividing line. Its property enum and delegate name it; no file
+    /// uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class LineControl : Control
+    {
+    }
     #endregion //LineControl Class
 }

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.ComponentModel.Design;
 
@@ -50,6 +51,13 @@ namespace SharpLibrary.WinControls
     #endregion //ListViewComboBox Supporting Declarations  
 
     #region ListViewComboBox Class
-
+    /// <summary>
+    /// An AdvancedComboBox meant to drop down a list view. Its property enum and delegate name
+    /// it; no file uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class ListViewComboBox : AdvancedComboBox
+    {
+    }
     #endregion //ListViewComboBox Class    
 }

@@ -394,6 +394,12 @@ namespace SharpLibrary.WinControls
     #endregion //MonthCalendarEx Supporting Declarations
 
     #region MonthCalendarEx Class        
-
+    /// <summary>
+    /// The library's month calendar. Its enums and delegates name it; no file uses more of it.
+    /// </summary>
+    [System.ComponentModel.ToolboxItem(true)]
+    public class MonthCalendarEx : ControlEx
+    {
+    }
     #endregion // MonthCalendarEx Class
 }

@@ -1,10 +1,12 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
 using System.Drawing.Design;
 using System.ComponentModel.Design;
 using SharpLibrary.Drawing;
 using SharpLibrary.Drawing.Text;
+using SharpLibrary.Collections;
 
 namespace SharpLibrary.WinControls
 {
@@ -174,5 +176,92 @@ namespace SharpLibrary.WinControls
     #endregion //MultilineListBoxSubItem Supportingn Declarations  
 
     #region MultilineListBox Class
+    /// <summary>
+    /// A list whose items take several lines: the item's text, then its sub-items' texts below
+    /// it. Items are kept in the order of Sorting.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class MultilineListBox : ControlEx
+    {
+        private MultilineListBoxItemCollection items;
+        private SortOrder sorting = SortOrder.None;
+
+        [Category("MultilineListBox Events"), Description("Raised when a MultilineListBoxProperty changes")]
+        public event MultilineListBoxPropertyChangeEventHandler PropertyChange;
+
+        public MultilineListBox()
+        {
+            SetStyle(ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint |
+                ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw, true);
+            BackColor = SystemColors.Window;
+            items = new MultilineListBoxItemCollection(this);
+            items.Changed += new EventHandler(OnItemsChanged);
+        }
+
+        [Category("MultilineListBox Properties"), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+        public MultilineListBoxItemCollection Items
+        {
+            get { return items; }
+        }
+
+        /// <summary>
+        /// The order of the items by text; setting it sorts the items there are.
+        /// </summary>
+        [Category("MultilineListBox Properties"), DefaultValue(SortOrder.None), Localizable(true)]
+        public SortOrder Sorting
+        {
+            get { return sorting; }
+            set
+            {
+                if (sorting != value)
+                {
+                    sorting = value;
+                    if (sorting != SortOrder.None)
+                        items.SortItems();
+                    OnPropertyChanged(MultilineListBoxProperty.Sorting);
+                }
+            }
+        }
+
+        protected virtual void OnPropertyChanged(MultilineListBoxProperty property)
+        {
+            if (PropertyChange != null)
+                PropertyChange(this, property);
+            Invalidate();
+        }
+
+        /// <summary>
+        /// Each item's text, then its sub-items' texts one line each, with a line between items.
+        /// </summary>
+        protected override void OnPaint(PaintEventArgs pe)
+        {
+            Graphics g = pe.Graphics;
+            g.Clear(BackColor);
+            int lineHeight = Font.Height + 2;
+            int top = 0;
+            using (Font itemFont = new Font(Font, FontStyle.Bold))
+            using (Pen dividerPen = new Pen(SystemColors.ControlLight))
+            {
+                for (int i = 0; i < items.Count && top < Height; i++)
+                {
+                    MultilineListBoxItem item = items[i];
+                    TextRenderer.DrawText(g, item.Text, itemFont, new Rectangle(2, top + 1, Width - 4, lineHeight), ForeColor, TextFormatFlags.EndEllipsis | TextFormatFlags.NoPrefix);
+                    top += lineHeight;
+                    for (int j = 0; j < item.SubItems.Count; j++)
+                    {
+                        TextRenderer.DrawText(g, item.SubItems[j].Text, Font, new Rectangle(10, top + 1, Width - 12, lineHeight), ForeColor, TextFormatFlags.EndEllipsis | TextFormatFlags.NoPrefix);
+                        top += lineHeight;
+                    }
+                    g.DrawLine(dividerPen, 0, top, Width, top);
+                    top++;
+                }
+            }
+        }
+
+        private void OnItemsChanged(object sender, EventArgs e)
+        {
+            Invalidate();
+        }
+    }
     #endregion //MultilineListBox Class 
 }

@@ -1,4 +1,5 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.ComponentModel.Design;
 
@@ -48,6 +49,13 @@ namespace SharpLibrary.WinControls
     #endregion //MultilineListComboBox Supporting Declarations
 
     #region MultilineListComboBox Class
-
+    /// <summary>
+    /// An AdvancedComboBox meant to drop down a MultilineListBox. Its property enum and delegate
+    /// name it; no file uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class MultilineListComboBox : AdvancedComboBox
+    {
+    }
     #endregion //MultilineListComboBox Class
 }

@@ -69,6 +69,13 @@ namespace SharpLibrary.WinControls
 
     #endregion //NumericTextBox Supporting Declarations
     #region NumericTextBox Class
-
+    /// <summary>
+    /// A TextBoxNumericBase with the base's own rules and no range of its own. Its property enum
+    /// and delegate name it; no file uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class NumericTextBox : TextBoxNumericBase
+    {
+    }
     #endregion //NumericTextBox Class
 }

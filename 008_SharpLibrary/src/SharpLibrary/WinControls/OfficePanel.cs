@@ -1,4 +1,5 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.Drawing;
 using System.ComponentModel.Design;
@@ -129,6 +130,13 @@ namespace SharpLibrary.WinControls
     #endregion //OfficePanel Supporting Declarations
 
     #region OfficePanel Class
-
+    /// <summary>
+    /// A panel with Office style header bars. Its property enums and delegates name it; no file
+    /// uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class OfficePanel : Panel
+    {
+    }
     #endregion //OfficePanel Class
 }

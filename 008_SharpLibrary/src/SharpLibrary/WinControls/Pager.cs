@@ -1,5 +1,6 @@
 #region using directives
 
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.ComponentModel.Design;
 using System.Drawing.Drawing2D;
@@ -91,5 +92,13 @@ namespace SharpLibrary.WinControls
     #endregion //Public Declarations
 
     #region Pager Class
+    /// <summary>
+    /// A bar of first, previous, next and last page buttons. Its property enum and delegate
+    /// name it; no file uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class Pager : ControlEx
+    {
+    }
     #endregion //Pager Class
 }

@@ -2,6 +2,7 @@
 
 using System;
 using System.Drawing;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.Media;
 using System.Drawing.Drawing2D;
@@ -296,5 +297,12 @@ namespace SharpLibrary.WinControls
     #endregion //Supporting Declarations
 
     #region PopupInfo Class
+    /// <summary>
+    /// A small window that pops up to show a message. Its property enum and delegate name it;
+    /// no file uses more of it.
+    /// </summary>
+    public class PopupInfo : Form
+    {
+    }
     #endregion //PopupInfo Class
 }

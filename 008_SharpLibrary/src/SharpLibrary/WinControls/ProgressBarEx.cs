@@ -1,4 +1,5 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.ComponentModel.Design;
 using System.Drawing;
@@ -131,6 +132,13 @@ namespace SharpLibrary.WinControls
 	#endregion //Public Declarations
 
 	#region ProgressBarEx Class
-
+	/// <summary>
+	/// The library's progress bar. Its property enum and delegates name it, and the tool bar
+	/// item editor tests a control against it; no file uses more of it.
+	/// </summary>
+	[ToolboxItem(true)]
+	public class ProgressBarEx : ProgressBar
+	{
+	}
 	#endregion //ProgressBarEx Class
 }

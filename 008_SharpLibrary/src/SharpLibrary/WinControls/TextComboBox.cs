@@ -28,6 +28,20 @@ namespace SharpLibrary.WinControls
 			get { return list; }
 		}
 
+		/// <summary>
+		/// Completes the typed text from the file system while set.
+		/// </summary>
+		[Category("ComboBox Properties"), Localizable(true), DefaultValue(false), Description("Enable auto complete support for the TextBoxEx control")]
+		public virtual bool ShellAutoComplete
+		{
+			get { return AutoCompleteSource == AutoCompleteSource.FileSystem; }
+			set
+			{
+				AutoCompleteSource = value ? AutoCompleteSource.FileSystem : AutoCompleteSource.None;
+				AutoCompleteMode = value ? AutoCompleteMode.SuggestAppend : AutoCompleteMode.None;
+			}
+		}
+
 		protected override void DrawComboBoxItem(Graphics g, Rectangle bounds, int index, bool selected, bool editSel)
 		{
 			base.DrawComboBoxItem(g, bounds, index, selected, editSel);

@@ -36,7 +36,7 @@ namespace SharpLibrary.WinControls
 			// The tree fills the drop-down window. Selection and check events both update the
 			// text, and the current DisplayMode decides which of the two handlers acts.
 			treeView = new TreeViewEx();
-			dropDownWindow.Child = treeView;
+			dropDownWindow.ChildControl = treeView;
 			treeView.BorderStyle = BorderStyle.None;
 			treeView.AfterSelect += new TreeViewEventHandler (OnNodeSelected);	
 			treeView.AfterCheck +=new TreeViewEventHandler(OnAfterCheck);
