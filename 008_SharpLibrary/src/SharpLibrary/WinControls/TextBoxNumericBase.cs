@@ -216,9 +216,9 @@ namespace SharpLibrary.WinControls
 		{
 			get
 			{
-				string mask = Group(new string('#', maxWholeDigits));
-				if (maxDecimalPlaces > 0)
-					mask += decimalPoint + new string('#', maxDecimalPlaces);
+				string mask = Group(new string('#', MaxWholeDigits));
+				if (MaxDecimalPlaces > 0)
+					mask += DecimalPoint + new string('#', MaxDecimalPlaces);
 				return mask;
 			}
 			set
@@ -377,7 +377,7 @@ namespace SharpLibrary.WinControls
 		#region Numeric text
 		/// <summary>
 		/// The number text holds: its digits, its first decimal point and a leading negative
-		/// sign, without prefix, suffix or group separators. With realNumeric the decimal point is
+		/// sign, without Prefix, Suffix or group separators. With realNumeric the decimal point is
 		/// the culture's and the text is one Convert parses ("" when there is no digit).
 		/// </summary>
 		protected string GetNumericText(string text, bool realNumeric)
@@ -390,10 +390,10 @@ namespace SharpLibrary.WinControls
 			{
 				if (c >= '0' && c <= '9')
 					digits.Append(c);
-				else if (c == decimalPoint && !point && maxDecimalPlaces > 0)
+				else if (c == DecimalPoint && !point && MaxDecimalPlaces > 0)
 				{
 					point = true;
-					digits.Append(decimalPoint);
+					digits.Append(DecimalPoint);
 				}
 				else if (c == NEGATIVE_SIGN && allowNegative && digits.Length == 0)
 					negative = true;
@@ -402,18 +402,18 @@ namespace SharpLibrary.WinControls
 			string number = digits.ToString();
 			if (realNumeric)
 			{
-				number = number.TrimEnd(decimalPoint);
+				number = number.TrimEnd(DecimalPoint);
 				if (number.Length == 0)
 					return string.Empty;
-				if (number[0] == decimalPoint)
+				if (number[0] == DecimalPoint)
 					number = "0" + number;
-				number = number.Replace(decimalPoint.ToString(), NumberFormatInfo.CurrentInfo.NumberDecimalSeparator);
+				number = number.Replace(DecimalPoint.ToString(), NumberFormatInfo.CurrentInfo.NumberDecimalSeparator);
 			}
 			return negative ? NEGATIVE_SIGN + number : number;
 		}
 
 		/// <summary>
-		/// Shows the text formatted: prefix, grouped whole digits, decimals, suffix. Returns
+		/// Shows the text formatted: Prefix, grouped whole digits, decimals, Suffix. Returns
 		/// whether the text changed; the caret keeps its place among the digits.
 		/// </summary>
 		protected bool UpdateText()
@@ -436,7 +436,7 @@ namespace SharpLibrary.WinControls
 			{
 				updatingText = false;
 			}
-			SelectionStart = CaretPosition(formatted, caret);
+			SelectionStart = AutomaticDecimalPoint ? formatted.Length - Suffix.Length : CaretPosition(formatted, caret);
 			return true;
 		}
 
@@ -460,25 +460,25 @@ namespace SharpLibrary.WinControls
 
 			string whole = number;
 			string decimals = null;
-			if (automaticDecimalPoint && maxDecimalPlaces > 0)
+			if (AutomaticDecimalPoint && MaxDecimalPlaces > 0)
 			{
-				string digitsOnly = number.Replace(decimalPoint.ToString(), "").TrimStart('0');
+				string digitsOnly = number.Replace(DecimalPoint.ToString(), "").TrimStart('0');
 				if (digitsOnly.Length > 0)
 				{
-					digitsOnly = digitsOnly.PadLeft(maxDecimalPlaces + 1, '0');
-					whole = digitsOnly.Substring(0, digitsOnly.Length - maxDecimalPlaces);
+					digitsOnly = digitsOnly.PadLeft(MaxDecimalPlaces + 1, '0');
+					whole = digitsOnly.Substring(0, digitsOnly.Length - MaxDecimalPlaces);
 					decimals = digitsOnly.Substring(whole.Length);
 				}
 			}
 			else
 			{
-				int point = number.IndexOf(decimalPoint);
+				int point = number.IndexOf(DecimalPoint);
 				if (point >= 0)
 				{
 					whole = number.Substring(0, point);
 					decimals = number.Substring(point + 1);
-					if (decimals.Length > maxDecimalPlaces)
-						decimals = decimals.Substring(0, maxDecimalPlaces);
+					if (decimals.Length > MaxDecimalPlaces)
+						decimals = decimals.Substring(0, MaxDecimalPlaces);
 				}
 			}
 			return Compose(negative, whole, decimals);
@@ -486,21 +486,21 @@ namespace SharpLibrary.WinControls
 
 		private string Compose(bool negative, string whole, string decimals)
 		{
-			string result = prefix + (negative ? NEGATIVE_SIGN.ToString() : string.Empty) + Group(whole);
+			string result = Prefix + (negative ? NEGATIVE_SIGN.ToString() : string.Empty) + Group(whole);
 			if (decimals != null)
-				result += decimalPoint + decimals;
-			return result + suffix;
+				result += DecimalPoint + decimals;
+			return result + Suffix;
 		}
 
 		private string Group(string whole)
 		{
-			if (digitsInGroup <= 0 || whole.Length <= digitsInGroup)
+			if (DigitsInGroup <= 0 || whole.Length <= DigitsInGroup)
 				return whole;
 			StringBuilder grouped = new StringBuilder();
 			for (int i = 0; i < whole.Length; i++)
 			{
-				if (i > 0 && (whole.Length - i) % digitsInGroup == 0)
-					grouped.Append(groupSeparator);
+				if (i > 0 && (whole.Length - i) % DigitsInGroup == 0)
+					grouped.Append(GroupSeparator);
 				grouped.Append(whole[i]);
 			}
 			return grouped.ToString();
@@ -512,7 +512,7 @@ namespace SharpLibrary.WinControls
 		/// </summary>
 		private bool IsAllowedText(string text)
 		{
-			string body = StripDecoration(text).Replace(groupSeparator.ToString(), "");
+			string body = StripDecoration(text).Replace(GroupSeparator.ToString(), "");
 			int whole = 0;
 			int decimals = -1;
 			for (int i = 0; i < body.Length; i++)
@@ -525,22 +525,24 @@ namespace SharpLibrary.WinControls
 					else
 						whole++;
 				}
-				else if (c == decimalPoint && decimals < 0 && maxDecimalPlaces > 0 && !automaticDecimalPoint)
+				else if (c == DecimalPoint && AutomaticDecimalPoint)
+					continue;
+				else if (c == DecimalPoint && decimals < 0 && MaxDecimalPlaces > 0)
 					decimals = 0;
 				else if (!(c == NEGATIVE_SIGN && allowNegative && i == 0))
 					return false;
 			}
-			if (automaticDecimalPoint)
-				return whole <= maxWholeDigits + maxDecimalPlaces;
-			return whole <= maxWholeDigits && decimals <= maxDecimalPlaces;
+			if (AutomaticDecimalPoint)
+				return whole <= MaxWholeDigits + MaxDecimalPlaces;
+			return whole <= MaxWholeDigits && decimals <= MaxDecimalPlaces;
 		}
 
 		private string StripDecoration(string text)
 		{
-			if (prefix.Length > 0 && text.StartsWith(prefix))
-				text = text.Substring(prefix.Length);
-			if (suffix.Length > 0 && text.EndsWith(suffix))
-				text = text.Substring(0, text.Length - suffix.Length);
+			if (Prefix.Length > 0 && text.StartsWith(Prefix))
+				text = text.Substring(Prefix.Length);
+			if (Suffix.Length > 0 && text.EndsWith(Suffix))
+				text = text.Substring(0, text.Length - Suffix.Length);
 			return text;
 		}
 
@@ -549,7 +551,7 @@ namespace SharpLibrary.WinControls
 			int count = 0;
 			foreach (char c in StripDecoration(text))
 			{
-				if ((c >= '0' && c <= '9') || c == decimalPoint || c == NEGATIVE_SIGN)
+				if ((c >= '0' && c <= '9') || c == DecimalPoint || c == NEGATIVE_SIGN)
 					count++;
 			}
 			return count;
@@ -560,11 +562,11 @@ namespace SharpLibrary.WinControls
 		/// </summary>
 		private int CaretPosition(string formatted, int count)
 		{
-			int position = Math.Min(prefix.Length, formatted.Length);
-			while (count > 0 && position < formatted.Length - suffix.Length)
+			int position = Math.Min(Prefix.Length, formatted.Length);
+			while (count > 0 && position < formatted.Length - Suffix.Length)
 			{
 				char c = formatted[position++];
-				if ((c >= '0' && c <= '9') || c == decimalPoint || c == NEGATIVE_SIGN)
+				if ((c >= '0' && c <= '9') || c == DecimalPoint || c == NEGATIVE_SIGN)
 					count--;
 			}
 			return position;
@@ -589,31 +591,31 @@ namespace SharpLibrary.WinControls
 		private void ApplyLostFocusActions()
 		{
 			string number = GetNumericText(Text, false);
-			if (number.Length == 0 && ((lostFocusActions & LostFocusActions.NoZerosPaddingIfEmpty) != 0 || lostFocusActions == LostFocusActions.None))
+			if (number.Length == 0 && ((LostFocusActions & LostFocusActions.NoZerosPaddingIfEmpty) != 0 || LostFocusActions == LostFocusActions.None))
 				return;
 
 			number = ApplyRange(Text);
 			string cultureSeparator = NumberFormatInfo.CurrentInfo.NumberDecimalSeparator;
-			if (cultureSeparator != decimalPoint.ToString())
-				number = number.Replace(cultureSeparator, decimalPoint.ToString());
+			if (cultureSeparator != DecimalPoint.ToString())
+				number = number.Replace(cultureSeparator, DecimalPoint.ToString());
 
 			bool negative = number.Length > 0 && number[0] == NEGATIVE_SIGN;
 			if (negative)
 				number = number.Substring(1);
-			int point = number.IndexOf(decimalPoint);
+			int point = number.IndexOf(DecimalPoint);
 			string whole = point < 0 ? number : number.Substring(0, point);
 			string decimals = point < 0 ? null : number.Substring(point + 1);
 
-			if ((lostFocusActions & LostFocusActions.RemoveExtraLeadingZeros) != 0 && whole.Length > 1)
+			if ((LostFocusActions & LostFocusActions.RemoveExtraLeadingZeros) != 0 && whole.Length > 1)
 			{
 				whole = whole.TrimStart('0');
 				if (whole.Length == 0)
 					whole = "0";
 			}
-			if ((lostFocusActions & LostFocusActions.ZerosPaddingBeforeDecimal) != 0)
-				whole = whole.PadLeft(maxWholeDigits, '0');
-			if ((lostFocusActions & LostFocusActions.ZerosPaddingAfterDecimal) != 0 && maxDecimalPlaces > 0)
-				decimals = (decimals == null ? string.Empty : decimals).PadRight(maxDecimalPlaces, '0');
+			if ((LostFocusActions & LostFocusActions.ZerosPaddingBeforeDecimal) != 0)
+				whole = whole.PadLeft(MaxWholeDigits, '0');
+			if ((LostFocusActions & LostFocusActions.ZerosPaddingAfterDecimal) != 0 && MaxDecimalPlaces > 0)
+				decimals = (decimals == null ? string.Empty : decimals).PadRight(MaxDecimalPlaces, '0');
 			if (whole.Length == 0)
 				whole = "0";
 
