@@ -8,8 +8,8 @@ using Xunit;
 namespace SharpLibrary.Tests
 {
 	/// <summary>
-	/// The four controls the programs place on their forms, on a shown form, used the way the
-	/// programs and a user use them.
+	/// The four controls the programs place on their forms, and the entry controls built on the
+	/// library's base classes, on a shown form, used the way the programs and a user use them.
 	/// </summary>
 	public class ControlsTests : IDisposable
 	{
@@ -174,6 +174,37 @@ namespace SharpLibrary.Tests
 				Call(part, "WndProc", Message.Create(part.Handle, 0x0102, (IntPtr)key, IntPtr.Zero));
 
 			Assert.Equal("123", part.Text);
+		}
+
+		[Fact]
+		public void NullableDateTimePickerShowsItsNullDateAndTheDeleteKeyClearsTheDate()
+		{
+			NullableDateTimePicker picker = new NullableDateTimePicker { NullDateString = "(no date)", Format = DateTimePickerFormat.Custom, CustomFormat = "yyyy-MM-dd" };
+			form.Controls.Add(picker);
+			int changes = 0;
+			picker.ValueChange += (sender, e) => changes++;
+
+			picker.Value = null;
+			Assert.Null(picker.Value);
+			Assert.Equal("(no date)", picker.Text);
+
+			picker.Value = new DateTime(2024, 5, 17);
+			Assert.Equal(new DateTime(2024, 5, 17), picker.Value);
+			Assert.Equal("2024-05-17", picker.Text);
+
+			Call(picker, "OnKeyDown", new KeyEventArgs(Keys.Delete));
+			Assert.Null(picker.Value);
+			Assert.Equal("(no date)", picker.Text);
+			Assert.Equal(2, changes);
+
+			picker.Value = DBNull.Value;
+			picker.NullDateString = "none";
+			Assert.Equal("none", picker.Text);
+
+			picker.Value = new DateTime(2024, 5, 18);
+			picker.AllowDeleteKeyToSetNullDate = false;
+			Call(picker, "OnKeyDown", new KeyEventArgs(Keys.Delete));
+			Assert.Equal(new DateTime(2024, 5, 18), picker.Value);
 		}
 	}
 }
