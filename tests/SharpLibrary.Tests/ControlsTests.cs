@@ -1,6 +1,8 @@
 using System;
 using System.Drawing;
+using System.Globalization;
 using System.Reflection;
+using System.Threading;
 using System.Windows.Forms;
 using SharpLibrary.WinControls;
 using Xunit;
@@ -205,6 +207,73 @@ namespace SharpLibrary.Tests
 			picker.AllowDeleteKeyToSetNullDate = false;
 			Call(picker, "OnKeyDown", new KeyEventArgs(Keys.Delete));
 			Assert.Equal(new DateTime(2024, 5, 18), picker.Value);
+		}
+
+		/// <summary>
+		/// Types the keys into the box as the system hands them to it.
+		/// </summary>
+		private static void Type(Control box, string keys)
+		{
+			foreach (char key in keys)
+				Call(box, "WndProc", Message.Create(box.Handle, 0x0102, (IntPtr)key, IntPtr.Zero));
+		}
+
+		/// <summary>
+		/// The numeric boxes take their symbols and separators from the culture they are made in.
+		/// </summary>
+		private static void InUnitedStates(Action test)
+		{
+			CultureInfo culture = Thread.CurrentThread.CurrentCulture;
+			Thread.CurrentThread.CurrentCulture = new CultureInfo("en-US");
+			try
+			{
+				test();
+			}
+			finally
+			{
+				Thread.CurrentThread.CurrentCulture = culture;
+			}
+		}
+
+		[Fact]
+		public void CurrencyTextBoxFormatsWhatIsTypedAndPadsTheCentsWhenLeft()
+		{
+			InUnitedStates(() =>
+			{
+				CurrencyTextBox price = new CurrencyTextBox();
+				form.Controls.Add(price);
+
+				Type(price, "12a34.567");
+				Assert.Equal("$1,234.56", price.Text);
+				Assert.Equal("1234.56", price.NumericText);
+				Assert.Equal(1234.56, price.Double);
+
+				price.Text = "0012.3";
+				Call(price, "OnLostFocus", EventArgs.Empty);
+				Assert.Equal("$12.30", price.Text);
+
+				price.Minimum = 20;
+				Call(price, "OnLostFocus", EventArgs.Empty);
+				Assert.Equal("$20.00", price.Text);
+			});
+		}
+
+		[Fact]
+		public void PercentTextBoxShowsItsSymbolAndKeepsThePercentWithinAHundred()
+		{
+			InUnitedStates(() =>
+			{
+				PercentTextBox share = new PercentTextBox();
+				form.Controls.Add(share);
+
+				Type(share, "1234");
+				Assert.Equal("123 %", share.Text);
+				Assert.Equal(1.23, share.PercentValue, 2);
+
+				Call(share, "OnLostFocus", EventArgs.Empty);
+				Assert.Equal("100 %", share.Text);
+				Assert.Equal(1.0, share.PercentValue, 2);
+			});
 		}
 	}
 }

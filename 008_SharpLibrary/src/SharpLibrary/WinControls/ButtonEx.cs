@@ -62,6 +62,8 @@ namespace SharpLibrary.WinControls
 		private VisualStyle visualStyle = VisualStyle.Standard;
 		private ImageListEx stateImageList;
 		private StockImage stockImage = StockImage.None;
+		private GradientColor normalGradientColor = new GradientColor();
+		private GradientColor pressedGradientColor = new GradientColor();
 
 		/// <summary>
 		/// Draws the normal image faded, as buttons hosted inside a text box show it.
@@ -78,6 +80,8 @@ namespace SharpLibrary.WinControls
 		{
 			SetStyle(ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint |
 				ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw, true);
+			normalGradientColor.PropertyChange += new GradientColorPropertyChangedEventHandler(OnGradientColorChanged);
+			pressedGradientColor.PropertyChange += new GradientColorPropertyChangedEventHandler(OnGradientColorChanged);
 		}
 
 		#region Properties
@@ -209,6 +213,24 @@ namespace SharpLibrary.WinControls
 		}
 
 		/// <summary>
+		/// The face of the button in the normal state, top to bottom, when both colours are set.
+		/// </summary>
+		[Category("ButtonEx Properties"), Localizable(true), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+		public GradientColor NormalGradientColor
+		{
+			get { return normalGradientColor; }
+		}
+
+		/// <summary>
+		/// The face of the button while pressed, top to bottom, when both colours are set.
+		/// </summary>
+		[Category("ButtonEx Properties"), Localizable(true), DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
+		public GradientColor PressedGradientColor
+		{
+			get { return pressedGradientColor; }
+		}
+
+		/// <summary>
 		/// While false the button keeps its bounds, so that only its host moves or sizes it.
 		/// </summary>
 		[Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
@@ -308,6 +330,11 @@ namespace SharpLibrary.WinControls
 		#endregion
 
 		#region Private methods
+		private void OnGradientColorChanged(GradientColor gradientColor, GradientColorProperty property)
+		{
+			Invalidate();
+		}
+
 		private void SetDrawState(DrawState state)
 		{
 			if (drawState != state)
@@ -337,6 +364,13 @@ namespace SharpLibrary.WinControls
 			else if (state == DrawState.Pressed)
 				faceColor = ColorUtil.VSNetPressedColor;
 
+			GradientColor gradient = state == DrawState.Normal ? normalGradientColor : state == DrawState.Pressed ? pressedGradientColor : null;
+			if (gradient != null && gradient.Start != Color.Empty && gradient.End != Color.Empty && rect.Height > 0)
+			{
+				using (Brush brush = new LinearGradientBrush(rect, gradient.Start, gradient.End, LinearGradientMode.Vertical))
+					g.FillRectangle(brush, rect);
+				return gradient.End;
+			}
 			using (Brush brush = new SolidBrush(faceColor))
 				g.FillRectangle(brush, rect);
 
