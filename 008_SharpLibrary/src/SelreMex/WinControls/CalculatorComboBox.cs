@@ -4,7 +4,7 @@ using System.Windows.Forms;
 using System.ComponentModel;
 using System.ComponentModel.Design;
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
 	/// <summary>
 	/// Represents an AdvancedComboBox containing an Calculator as the 
@@ -54,7 +54,7 @@ namespace SelreMex.WinControls
 		public CalculatorComboBox()
 		{
 			this.calculator = new Calculator();
-			this.dropDownWindow.Child = this.calculator;
+			this.dropDownWindow.ChildControl = this.calculator;
 			// The calculator sets the dropdown size, so the user may not resize the child.
 			this.allowChildResize = false;
 			this.ShowResizeGrip = false;
