@@ -16,7 +16,7 @@ Public Class frmHelp
 
     Private Sub frmHelp_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Dim sfile As String
-        sfile = My.Application.Info.DirectoryPath & "\weltarel_help.rtf"
+        sfile = IO.Path.Combine(My.Application.Info.DirectoryPath, "weltarel_help.rtf")
         ' A missing file leaves the text box empty with no message.
         If File.Exists(sfile) Then
             Try

@@ -159,11 +159,9 @@ Partial Public Class frmMain
             If row.Visible Then '- can't select a row other than visible so redundant
                 ' Only normal rows are added. Group header rows have no file behind them.
                 If row.Type = iGRowType.Normal Then
-                    Dim sFile As String = row.Cells("FilePath").Value
                     ' The path and name are joined with exactly one backslash. For example,
                     ' "C:\Music" and "C:\Music\" both give "C:\Music\a.mp3" for "a.mp3".
-                    If Not sFile.EndsWith("\") Then sFile = sFile & "\"
-                    sFile &= row.Cells("FileName").Value
+                    Dim sFile As String = BuildFullPath(row.Cells("FilePath").Value, row.Cells("FileName").Value)
                     myStringCollection.Add(sFile)
                     bNoneVisible = False
                 End If
@@ -432,9 +430,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub DoFixGenieTrick()
         '- fix genie issue
-        Dim sGenieFile As String = My.Application.Info.DirectoryPath
-        If Not sGenieFile.EndsWith("\") Then sGenieFile &= "\"
-        sGenieFile &= "genie.mp3"
+        Dim sGenieFile As String = BuildFullPath(My.Application.Info.DirectoryPath, "genie.mp3")
         If My.Computer.FileSystem.GetFileInfo(sGenieFile).Exists Then
             Dim t As New ID3Tag(sGenieFile)
         End If

@@ -410,7 +410,7 @@ Partial Public Class frmMain
     Private Sub txtTagComment_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtTagComment.Validated
         If bGridLocked Then Exit Sub
         If sOriginalValue = "" OrElse txtTagComment.Text <> sOriginalValue Then
-            ConfirmUpdate("id3v2Comment", txtTagComment.Text)
+            ConfirmUpdate("id3v2Comments", txtTagComment.Text)
             FocusGrid()
             DoRowRefresh()
         End If

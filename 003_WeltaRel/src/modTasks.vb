@@ -246,8 +246,7 @@ Module modTasks
     Public Function BuildFullPath(ByVal sPath As String, ByVal sFile As String) As String
 
         ' Adds a separator only when it is missing: "C:\Music" and "a.mp3" give "C:\Music\a.mp3".
-        If Not sPath.EndsWith("\") Then sPath = sPath & "\"
-        Return sPath & sFile
+        Return IO.Path.Combine(sPath, sFile)
 
     End Function
 
