@@ -30,8 +30,9 @@ Public Class ID3Tag
         End Try
         m_v1 = m_file.GetTag(TagTypes.Id3v1, False)
         m_v2 = m_file.GetTag(TagTypes.Id3v2, False)
-        m_id3v1 = m_v1 IsNot Nothing
-        m_id3v2 = m_v2 IsNot Nothing
+        ' TagLib gives an MP3 empty tags of both kinds when it has none: only the file's own count.
+        m_id3v1 = (m_file.TagTypesOnDisk And TagTypes.Id3v1) <> 0
+        m_id3v2 = (m_file.TagTypesOnDisk And TagTypes.Id3v2) <> 0
         If m_id3v1 Then m_id3v1ver = If(m_v1.Track > 0, "1.1", "1")
         If m_id3v2 Then m_id3v2ver = "2." & m_v2.Version
     End Sub
@@ -125,10 +126,12 @@ Public Class ID3Tag
     End Function
 
     ''' <summary>
-    ''' Writes the tags, with the values set through Item, to the file.
+    ''' Writes the ID3v2 tag, with the values set through Item, to the file; no other kind of tag is
+    ''' added to it.
     ''' </summary>
     Public Sub DoSaveID3v2()
         If m_file Is Nothing Then Return
+        m_file.RemoveTags(m_file.TagTypes And Not (m_file.TagTypesOnDisk Or TagTypes.Id3v2))
         m_file.Save()
     End Sub
 End Class

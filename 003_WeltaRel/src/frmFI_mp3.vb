@@ -52,7 +52,8 @@ Public Class frmFI_mp3
         End If
         Try
             Dim f As TagLib.File = TagLib.File.Create(myPath)
-            f.RemoveTags(tagType)
+            ' Also the empty tags TagLib gives a file that has none of their kind.
+            f.RemoveTags(tagType Or (f.TagTypes And Not f.TagTypesOnDisk))
             f.Save()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Could not remove tag")
