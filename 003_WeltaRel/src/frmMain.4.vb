@@ -106,7 +106,7 @@ Partial Public Class frmMain
         'if only a single track then use the plain drag icon
         '------------------------------------------------
         If iDragCount < 2 Then
-            Cursor.Current = New Cursor(My.Resources.music_red.Handle)
+            Cursor.Current = DragCursor(My.Resources.music_red.Handle)
             Exit Sub
         End If
         '-----------------------------------------------------------
@@ -135,11 +135,39 @@ Partial Public Class frmMain
             GGM.DrawRectangle(Pens.DarkGoldenrod, 0, 0, SZone.Width + 1, SZone.Height)
             GGM.DrawString(sCount, fSize, Brushes.Black, 1, 1)
         End Using
-        Dim oCursor As Cursor = New Cursor(B11.GetHicon())
+        Dim oCursor As Cursor = DragCursor(B11.GetHicon())
         Cursor.Current = oCursor
         B11.Dispose()
         fSize.Dispose()
     End Sub
+    ''' <summary>
+    ''' The cursor of an icon handle. Other systems than Windows take no icon handle as a cursor:
+    ''' there the icon's image is written as a 32-bit cursor file, hot spot at its centre as an
+    ''' icon's, and the cursor is read from that.
+    ''' </summary>
+    Private Function DragCursor(ByVal hIcon As IntPtr) As Cursor
+        If Path.DirectorySeparatorChar = "\"c Then Return New Cursor(hIcon)
+        Dim bmp As Bitmap = Bitmap.FromHicon(hIcon)
+        Dim iMask As Integer = ((bmp.Width + 31) \ 32) * 4 * bmp.Height
+        Dim ms As New MemoryStream
+        Dim w As New BinaryWriter(ms)
+        ' File header and its one entry: size, hot spot, data length and offset.
+        w.Write(CShort(0)) : w.Write(CShort(2)) : w.Write(CShort(1))
+        w.Write(CByte(bmp.Width)) : w.Write(CByte(bmp.Height)) : w.Write(CShort(0))
+        w.Write(CShort(bmp.Width \ 2)) : w.Write(CShort(bmp.Height \ 2)) : w.Write(40 + bmp.Width * bmp.Height * 4 + iMask) : w.Write(22)
+        ' The image: its header (twice the height, for the mask), the pixels from the bottom row up,
+        ' and an empty mask, as the pixels carry their own alpha.
+        w.Write(40) : w.Write(bmp.Width) : w.Write(bmp.Height * 2) : w.Write(CShort(1)) : w.Write(CShort(32))
+        w.Write(New Byte(23) {})
+        For y As Integer = bmp.Height - 1 To 0 Step -1
+            For x As Integer = 0 To bmp.Width - 1
+                w.Write(bmp.GetPixel(x, y).ToArgb())
+            Next
+        Next
+        w.Write(New Byte(iMask - 1) {})
+        ms.Position = 0
+        Return New Cursor(ms)
+    End Function
     ''' <summary>
     ''' Starts a Windows file drag of the selected tracks, built as full paths, for copying only.
     ''' </summary>
