@@ -14,7 +14,10 @@ Friend Class Library
 
     Public ReadOnly main As frmMain
     Public ReadOnly sFolder As String = Path.Combine(Path.GetTempPath(), "weltarel-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly answers As New List(Of Func(Of Form, Boolean))
+    ''' <summary>
+    ''' The dialogs to answer, in order: which form, and what to do on it.
+    ''' </summary>
+    Private ReadOnly answers As New List(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
     Private WithEvents timer As New Timer With {.Interval = 50}
 
     Public Sub New()
@@ -92,23 +95,18 @@ Friend Class Library
     ''' Answers the next dialog of type T, once it is shown, with the given action.
     ''' </summary>
     Public Sub Answer(Of T As Form)(ByVal action As Action(Of T))
-        answers.Add(Function(f As Form)
-                        If TypeOf f IsNot T Then Return False
-                        action(CType(f, T))
-                        Return True
-                    End Function)
+        answers.Add(Tuple.Create(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) TypeOf f Is T, Sub(f) action(CType(f, T))))
     End Sub
 
     ''' <summary>
     ''' Answers the next message box by its button with the given text.
     ''' </summary>
     Public Sub AnswerMessage(ByVal sButton As String, Optional ByVal texts As List(Of String) = Nothing)
-        answers.Add(Function(f As Form)
-                        If f.GetType().Name <> "MessageBoxForm" Then Return False
-                        If texts IsNot Nothing Then texts.Add(f.Text)
-                        Click(f, sButton)
-                        Return True
-                    End Function)
+        answers.Add(Tuple.Create(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) f.GetType().Name = "MessageBoxForm",
+                                                                       Sub(f)
+                                                                           If texts IsNot Nothing Then texts.Add(f.Text)
+                                                                           Click(f, sButton)
+                                                                       End Sub))
     End Sub
 
     ''' <summary>
@@ -124,7 +122,9 @@ Friend Class Library
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
         If answers.Count = 0 Then Return
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            If f.Visible AndAlso f.Modal AndAlso answers(0)(f) Then
+            If f.Visible AndAlso f.Modal AndAlso answers(0).Item1(f) Then
+                ' The answer runs after this tick, so that it may open the next dialog.
+                f.BeginInvoke(answers(0).Item2, f)
                 answers.RemoveAt(0)
                 Return
             End If
