@@ -22,7 +22,12 @@ Friend Class Library
 
     Public Sub New()
         Directory.CreateDirectory(sFolder)
+        ' A start's own settings, player and error list.
         iniLibrary = New XMLINI
+        fAudio.Dispose()
+        fAudio = New frmAudio
+        fError.Dispose()
+        fError = New frmDataError
         main = WeltaRel.My.MyProject.Forms.frmMain
         RemoveHandler main.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), main, "frmMain_Load"), EventHandler)
         main.Show()
@@ -34,10 +39,8 @@ Friend Class Library
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Dispose()
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            If f IsNot main AndAlso f IsNot fAudio AndAlso f IsNot fError Then f.Dispose()
+            If f IsNot main Then f.Dispose()
         Next
-        fAudio.DoHidePreview()
-        fError.Hide()
         WeltaRel.My.MyProject.Forms.frmMain = Nothing
         Directory.Delete(sFolder, True)
     End Sub
