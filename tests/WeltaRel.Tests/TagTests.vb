@@ -55,4 +55,41 @@ Public Class TagTests
         Assert.Equal("b.wav", fAny.Text)
         Assert.Contains("Format=WAV; Length=0:02", Info(fAny))
     End Sub
+
+    <Fact>
+    Public Sub BulkCopiesTheSelectedTracksToAFolderAfterItsHelp()
+        library.Add(library.Mp3("a.mp3", 10), library.Mp3("b.mp3", 10), library.Mp3("c.mp3", 10))
+        library.main.iGridLibrary.Rows(1).Selected = True
+        Dim sTarget As String = IO.Directory.CreateDirectory(Path.Combine(library.sFolder, "copies")).FullName
+        Dim results As New List(Of String)
+        Dim bMainHidden As Boolean
+        library.Answer(Of frmBulkHelp)(Sub(f)
+                                           f.chkHide.Checked = True
+                                           f.cmdClose.PerformClick()
+                                       End Sub)
+        library.Answer(Of frmBulkFile)(Sub(f)
+                                           bMainHidden = Not library.main.Visible
+                                           f.txtTarget.Text = sTarget
+                                           f.cmdFiles.PerformClick()
+                                           Dim progress As frmBulk3 = Application.OpenForms.OfType(Of frmBulk3).Single()
+                                           For Each r As TenTec.Windows.iGridLib.iGRow In progress.iGridTracks.Rows
+                                               results.Add(r.Cells("Status").Text & " " & Path.GetFileName(r.Cells("Target").Text))
+                                           Next
+                                           progress.cmdClose.PerformClick()
+                                           f.cmdClose.PerformClick()
+                                       End Sub)
+        ' Copy is the operation frmBulk2 offers first.
+        library.Answer(Of frmBulk2)(Sub(f) f.cmdOK.PerformClick())
+
+        library.main.mnuToolsBulk.PerformClick()
+        Dim bHideHelp As Boolean = WeltaRel.My.MySettings.Default.bHideBulkHelp
+        WeltaRel.My.MySettings.Default.bHideBulkHelp = False
+
+        Assert.True(bMainHidden)
+        Assert.True(library.main.Visible)
+        Assert.True(bHideHelp)
+        Assert.False(bBulkHelpBusy)
+        Assert.Equal({"Copied a.mp3", "Copied b.mp3"}, results)
+        Assert.Equal({"a.mp3", "b.mp3"}, IO.Directory.GetFiles(sTarget).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s))
+    End Sub
 End Class
