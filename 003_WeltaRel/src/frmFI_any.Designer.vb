@@ -24,6 +24,11 @@ Partial Class frmFI_any
         Me.colItem = New System.Windows.Forms.ColumnHeader()
         Me.colValue = New System.Windows.Forms.ColumnHeader()
         Me.cmdClose = New System.Windows.Forms.Button()
+        Me.pnlRemove = New System.Windows.Forms.FlowLayoutPanel()
+        Me.cmdRemoveV1 = New System.Windows.Forms.Button()
+        Me.cmdRemoveV2 = New System.Windows.Forms.Button()
+        Me.cmdRemoveApe = New System.Windows.Forms.Button()
+        Me.pnlRemove.SuspendLayout()
         Me.SuspendLayout()
         '
         'lvInfo
@@ -58,6 +63,42 @@ Partial Class frmFI_any
         Me.cmdClose.Text = "Close"
         Me.cmdClose.UseVisualStyleBackColor = True
         '
+        'pnlRemove
+        '
+        Me.pnlRemove.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.pnlRemove.Controls.Add(Me.cmdRemoveV1)
+        Me.pnlRemove.Controls.Add(Me.cmdRemoveV2)
+        Me.pnlRemove.Controls.Add(Me.cmdRemoveApe)
+        Me.pnlRemove.Location = New System.Drawing.Point(9, 349)
+        Me.pnlRemove.Name = "pnlRemove"
+        Me.pnlRemove.Size = New System.Drawing.Size(324, 36)
+        Me.pnlRemove.TabIndex = 2
+        Me.pnlRemove.Visible = False
+        '
+        'cmdRemoveV1
+        '
+        Me.cmdRemoveV1.Name = "cmdRemoveV1"
+        Me.cmdRemoveV1.Size = New System.Drawing.Size(100, 30)
+        Me.cmdRemoveV1.TabIndex = 0
+        Me.cmdRemoveV1.Text = "Remove id3v1"
+        Me.cmdRemoveV1.UseVisualStyleBackColor = True
+        '
+        'cmdRemoveV2
+        '
+        Me.cmdRemoveV2.Name = "cmdRemoveV2"
+        Me.cmdRemoveV2.Size = New System.Drawing.Size(100, 30)
+        Me.cmdRemoveV2.TabIndex = 1
+        Me.cmdRemoveV2.Text = "Remove id3v2"
+        Me.cmdRemoveV2.UseVisualStyleBackColor = True
+        '
+        'cmdRemoveApe
+        '
+        Me.cmdRemoveApe.Name = "cmdRemoveApe"
+        Me.cmdRemoveApe.Size = New System.Drawing.Size(100, 30)
+        Me.cmdRemoveApe.TabIndex = 2
+        Me.cmdRemoveApe.Text = "Remove APE"
+        Me.cmdRemoveApe.UseVisualStyleBackColor = True
+        '
         'frmFI_any
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -66,10 +107,12 @@ Partial Class frmFI_any
         Me.ClientSize = New System.Drawing.Size(464, 394)
         Me.Controls.Add(Me.lvInfo)
         Me.Controls.Add(Me.cmdClose)
+        Me.Controls.Add(Me.pnlRemove)
         Me.MinimizeBox = False
         Me.Name = "frmFI_any"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "File Details"
+        Me.pnlRemove.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
@@ -77,4 +120,8 @@ Partial Class frmFI_any
     Friend WithEvents colItem As System.Windows.Forms.ColumnHeader
     Friend WithEvents colValue As System.Windows.Forms.ColumnHeader
     Friend WithEvents cmdClose As System.Windows.Forms.Button
+    Friend WithEvents pnlRemove As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents cmdRemoveV1 As System.Windows.Forms.Button
+    Friend WithEvents cmdRemoveV2 As System.Windows.Forms.Button
+    Friend WithEvents cmdRemoveApe As System.Windows.Forms.Button
 End Class

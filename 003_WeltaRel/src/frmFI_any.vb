@@ -2,7 +2,8 @@ Imports System.IO
 
 ''' <summary>
 ''' The details of one media file: ReadFile lists the file's name, folder, size, times, format,
-''' length, bit rate and channels for myPath.
+''' length, bit rate and channels for myPath. Its row of tag removal buttons (pnlRemove) is
+''' frmFI_mp3's.
 ''' </summary>
 Public Class frmFI_any
 

@@ -29,6 +29,7 @@ Public Class frmFI_mp3
         End Try
         If bApe Then AddInfo("Tag", "APE")
         If Not (tag.m_id3v1 Or tag.m_id3v2 Or bApe) Then AddInfo("Tag", "None")
+        pnlRemove.Visible = True
         cmdRemoveV1.Enabled = tag.m_id3v1
         cmdRemoveV2.Enabled = tag.m_id3v2
         cmdRemoveApe.Enabled = bApe
