@@ -60,6 +60,21 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
+    Public Sub WithoutTheAudioEngineTheTrackPlaysInThePlayerOfThePreferences()
+        library.Add(library.Mp3("a.mp3", 10))
+        Dim sPlayed As String = Path.Combine(library.sFolder, "played.mp3")
+        ' As the Audio Player page saves an external player, with %file% for the track.
+        fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "Player", "2")
+        fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayerPath", "cp")
+        fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayParams", """%file%"" " & sPlayed)
+
+        library.main.btnPlay.PerformClick()
+
+        Assert.True(Library.WaitFor(Function() File.Exists(sPlayed)))
+        Assert.False(fAudio.Visible)
+    End Sub
+
+    <Fact>
     Public Sub OpenInSoundEditorRunsTheCommandOfThePreferencesOnTheTrack()
         library.Add(library.Mp3("a.mp3", 10))
         Dim sEdited As String = Path.Combine(library.sFolder, "edited.mp3")
