@@ -53,34 +53,44 @@ Public Class ID3Tag
         Return ""
     End Function
 
+    ''' <summary>
+    ''' A value by its item name; "" where the tag holds none.
+    ''' </summary>
     Public ReadOnly Property Items(ByVal sName As String) As String
         Get
-            If m_file Is Nothing Then Return ""
-            Select Case sName
-                Case "id3v2BitRate" : Return CStr(m_file.Properties.AudioBitrate)
-                Case "id3v2Channels" : Return CStr(m_file.Properties.AudioChannels)
-            End Select
-            Dim t As TagLib.Tag = If(sName.StartsWith("id3v1"), CType(m_v1, TagLib.Tag), m_v2)
-            If t Is Nothing Then Return ""
-            Dim sItem As String = sName.Substring(5)
-            Select Case sItem
-                Case "Genre" : Return t.JoinedGenres
-                Case "Comments" : Return t.Comment
-                Case "Year" : Return If(t.Year = 0, "", CStr(t.Year))
-            End Select
-            If t Is m_v1 Then
-                Select Case sItem
-                    Case "Title" : Return t.Title
-                    Case "Artist" : Return t.JoinedPerformers
-                    Case "Album" : Return t.Album
-                    Case "Track" : Return If(t.Track = 0, "", CStr(t.Track))
-                End Select
-            ElseIf FrameOf(sItem) <> "" Then
-                Return m_v2.GetTextAsString(ByteVector.FromString(FrameOf(sItem), StringType.Latin1))
-            End If
-            Throw New ArgumentException("Unknown tag item " & sName)
+            Return If(ItemText(sName), "")
         End Get
     End Property
+
+    ''' <summary>
+    ''' The value of an item as TagLib gives it: Nothing where the tag holds none.
+    ''' </summary>
+    Private Function ItemText(ByVal sName As String) As String
+        If m_file Is Nothing Then Return ""
+        Select Case sName
+            Case "id3v2BitRate" : Return CStr(m_file.Properties.AudioBitrate)
+            Case "id3v2Channels" : Return CStr(m_file.Properties.AudioChannels)
+        End Select
+        Dim t As TagLib.Tag = If(sName.StartsWith("id3v1"), CType(m_v1, TagLib.Tag), m_v2)
+        If t Is Nothing Then Return ""
+        Dim sItem As String = sName.Substring(5)
+        Select Case sItem
+            Case "Genre" : Return t.JoinedGenres
+            Case "Comments" : Return t.Comment
+            Case "Year" : Return If(t.Year = 0, "", CStr(t.Year))
+        End Select
+        If t Is m_v1 Then
+            Select Case sItem
+                Case "Title" : Return t.Title
+                Case "Artist" : Return t.JoinedPerformers
+                Case "Album" : Return t.Album
+                Case "Track" : Return If(t.Track = 0, "", CStr(t.Track))
+            End Select
+        ElseIf FrameOf(sItem) <> "" Then
+            Return m_v2.GetTextAsString(ByteVector.FromString(FrameOf(sItem), StringType.Latin1))
+        End If
+        Throw New ArgumentException("Unknown tag item " & sName)
+    End Function
 
     Public WriteOnly Property Item(ByVal sName As String) As String
         Set(ByVal value As String)
