@@ -151,7 +151,7 @@ Module DBStuff
             ' must follow the order of the placeholders in the command text.
             myCmd.Parameters.Add("@p1", OleDb.OleDbType.VarChar).Value = myFSO.Path
             myCmd.Parameters.Add("@p2", OleDb.OleDbType.VarChar).Value = myFSO.Name
-            myCmd.Parameters.Add("@p3", OleDb.OleDbType.VarChar).Value = myFSO.ext
+            myCmd.Parameters.Add("@p3", OleDb.OleDbType.VarChar).Value = VB.LCase(myFSO.ext)
 
             Return 0 < CInt(myCmd.ExecuteScalar)
         Finally
@@ -215,10 +215,33 @@ Module DBStuff
     End Function
 
 
+    ''' <summary>
+    ''' As AddRowAccess: a known file gets its dates and size refreshed, a new one is inserted with
+    ''' Valid 0 and the lower-cased extension. Dates are stored as ticks. Returns 1 for a new file.
+    ''' </summary>
     Public Function AddRowSQLite(myFSO As clsFile) As Integer
 
-
-
+        Dim bNew As Boolean = Not ExistsSQLite(myFSO)
+        Dim myCon As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew()
+        Try
+            Dim myCmd = myCon.GetCommand
+            If bNew Then
+                myCmd.CommandText = "insert into MyMedia (FilePath, FileName, Created, Modified, FileSize, FileExt, Valid) Values (@p1,@p2,@p3,@p4,@p5,@p6,0)"
+            Else
+                myCmd.CommandText = "update MyMedia set Created=@p3, Modified=@p4, FileSize=@p5 where FilePath=@p1 and FileName=@p2 and FileExt=@p6"
+            End If
+            myCmd.Parameters.Add("@p1", SqlDbType.VarChar).Value = myFSO.Path
+            myCmd.Parameters.Add("@p2", SqlDbType.VarChar).Value = myFSO.Name
+            myCmd.Parameters.Add("@p3", SqlDbType.BigInt).Value = myFSO.dtCreated.Ticks
+            myCmd.Parameters.Add("@p4", SqlDbType.BigInt).Value = myFSO.dtModified.Ticks
+            myCmd.Parameters.Add("@p5", SqlDbType.BigInt).Value = myFSO.Bytes
+            myCmd.Parameters.Add("@p6", SqlDbType.VarChar).Value = VB.LCase(myFSO.ext)
+            myCmd.ExecuteNonQuery()
+            If bNew Then Return 1
+            Return 0
+        Finally
+            myCon.Release()
+        End Try
     End Function
 
     ''' <summary>
@@ -248,7 +271,7 @@ Module DBStuff
             myCmd.CommandText = "select count(*) from MyMedia where FilePath=@p1 and FileName=@p2 and FileExt=@p3"
             myCmd.Parameters.Add("@p1", SqlDbType.VarChar).Value = myFSO.Path
             myCmd.Parameters.Add("@p2", SqlDbType.VarChar).Value = myFSO.Name
-            myCmd.Parameters.Add("@p3", SqlDbType.VarChar).Value = myFSO.ext
+            myCmd.Parameters.Add("@p3", SqlDbType.VarChar).Value = VB.LCase(myFSO.ext)
 
             Return 0 < CInt(myCmd.ExecuteScalar)
         Finally
@@ -380,8 +403,34 @@ Module DBStuff
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As dbSaveFileTagAccess, with the stamp as ticks.
+    ''' </summary>
     Private Sub dbSaveFileTagSQLite(ByVal index As Integer, ByVal myTag As MediaFileTag)
-
+        Dim con As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew
+        Dim sSQL As String = "UPDATE MyMedia SET tag_Type=@p1,tag_Stamp=@p2,tag_Artist=@p3,tag_Title=@p4,tag_Album=@p5,tag_Year=@p6,tag_Genre=@p7,tag_Track=@p8,tag_Comment=@p9,tag_BPM=@p10,bitrate=@p11,channels=@p12,tag_encoder=@p13,fileformat=@p14  WHERE ID=" & index
+        Dim myCmd = con.GetCommand
+        Dim vText As Object = SqlDbType.NVarChar
+        Try
+            myCmd.CommandText = sSQL
+            myCmd.Parameters.Add("@p1", vText).Value = myTag.Tag
+            myCmd.Parameters.Add("@p2", SqlDbType.BigInt).Value = myTag.Stamp.Ticks
+            myCmd.Parameters.Add("@p3", vText).Value = myTag.Artist
+            myCmd.Parameters.Add("@p4", vText).Value = myTag.Title
+            myCmd.Parameters.Add("@p5", vText).Value = myTag.Album
+            myCmd.Parameters.Add("@p6", vText).Value = myTag.Year
+            myCmd.Parameters.Add("@p7", vText).Value = myTag.Genre
+            myCmd.Parameters.Add("@p8", vText).Value = myTag.Track
+            myCmd.Parameters.Add("@p9", vText).Value = myTag.Comment
+            myCmd.Parameters.Add("@p10", SqlDbType.Float).Value = FormatBPMValue(myTag.BPM)
+            myCmd.Parameters.Add("@p11", vText).Value = myTag.BitRate
+            myCmd.Parameters.Add("@p12", vText).Value = myTag.Channels
+            myCmd.Parameters.Add("@p13", vText).Value = myTag.Encoder
+            myCmd.Parameters.Add("@p14", vText).Value = myTag.FileFormat
+            myCmd.ExecuteNonQuery()
+        Finally
+            con.Release()
+        End Try
     End Sub
 
     ''' <summary>
@@ -471,8 +520,27 @@ Module DBStuff
     End Sub
 
 
+    ''' <summary>
+    ''' As dbSaveFileInfoAccess, with dates as ticks and the extension lower-cased as AddRowSQLite
+    ''' stores it, so GetIdSQLite finds the row again.
+    ''' </summary>
     Private Sub dbSaveFileInfoSQLite(ByVal index As Integer, ByVal myFile As clsFile)
-
+        Dim con As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew
+        Dim sSQL As String = "UPDATE MyMedia SET valid=@p1,filepath=@p2,filename=@p3,fileext=@p4,Created=@p5,modified=@p6,FileSize=@p7  WHERE ID=" & index
+        Dim myCmd = con.GetCommand
+        Try
+            myCmd.CommandText = sSQL
+            myCmd.Parameters.Add("@p1", SqlDbType.Int).Value = myFile.Valid
+            myCmd.Parameters.Add("@p2", SqlDbType.NVarChar).Value = myFile.Path
+            myCmd.Parameters.Add("@p3", SqlDbType.NVarChar).Value = myFile.Name
+            myCmd.Parameters.Add("@p4", SqlDbType.NVarChar).Value = VB.LCase(myFile.ext)
+            myCmd.Parameters.Add("@p5", SqlDbType.BigInt).Value = myFile.dtCreated.Ticks
+            myCmd.Parameters.Add("@p6", SqlDbType.BigInt).Value = myFile.dtModified.Ticks
+            myCmd.Parameters.Add("@p7", SqlDbType.BigInt).Value = myFile.Bytes
+            myCmd.ExecuteNonQuery()
+        Finally
+            con.Release()
+        End Try
     End Sub
 
     ''' <summary>

@@ -71,6 +71,10 @@ Public Class PooledConnection
                 End Try
 
             Case DatabaseTypeEnum.SQLite
+                ' The library file that DoCheckSetData stores as SQLitePath.
+                Dim DBPath As String = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\General", "SQLitePath", "")
+                DBConn1 = New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & DBPath)
+                DBConn1.Open()
 
         End Select
     End Sub
@@ -277,12 +281,13 @@ Public Class PooledConnection
     End Sub
 
     ''' <summary>
-    ''' Only drops the reference, so the next OpenDatabase builds a new connection. Run ReleaseAll
-    ''' first so the old one is closed.
+    ''' Drops the reference, so the next OpenDatabase builds a new connection, and the pooled
+    ''' commands, which are bound to the old one. Run ReleaseAll first so the old one is closed.
     ''' </summary>
     Public Shared Sub CloseDatabase()
         ' Close connection with the database
         DBConn1 = Nothing
+        Pool.Clear()
     End Sub
 
     ''' <summary>

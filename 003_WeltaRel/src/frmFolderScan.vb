@@ -154,7 +154,7 @@ Public Class frmFolderScan
                         Case DatabaseTypeEnum.MSAccess
                         Case DatabaseTypeEnum.MSSQL
                         Case DatabaseTypeEnum.SQLite
-
+                            dbSaveFileInfo(tmpUpdate.Index, tmpUpdate)
                     End Select
 
 
@@ -349,9 +349,10 @@ Public Class frmFolderScan
             ' Collect music...
             For Each sPattern In New String() {"*.wav", "*.mp3", "*.m4a", "*.mp4", "*.flac"}
 
-                ' On Windows, a three-letter extension pattern also matches longer extensions that
-                ' begin with it.
-                For Each sFile In System.IO.Directory.GetFiles(folder, sPattern)
+                ' The pattern is matched in any letter case, as Windows matches it, also where the
+                ' file system tells case apart.
+                For Each sFile In System.IO.Directory.GetFiles(folder)
+                    If Not LCase(sFile) Like sPattern Then Continue For
 
                     sPath = folder
                     If sPath.EndsWith("\") Then
@@ -407,10 +408,10 @@ Public Class frmFolderScan
     Private Sub CheckSourcePath()
         Dim sPath As String
 
-        ' Appends a trailing backslash to any path longer than one character, so the stored path
-        ' always ends in "\".
-        If txtSourcePath.Text.Length > 1 AndAlso Not txtSourcePath.Text.EndsWith("\") Then
-            txtSourcePath.Text = txtSourcePath.Text & "\"
+        ' Appends a trailing separator ("\" on Windows) to any path longer than one character, so the
+        ' stored path always ends in one.
+        If txtSourcePath.Text.Length > 1 AndAlso Not txtSourcePath.Text.EndsWith(Path.DirectorySeparatorChar) Then
+            txtSourcePath.Text = txtSourcePath.Text & Path.DirectorySeparatorChar
         End If
 
         ' save the value for next time...

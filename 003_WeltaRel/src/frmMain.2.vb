@@ -405,6 +405,8 @@ Partial Public Class frmMain
         Else
             fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Options", "RTL", "0")
         End If
+        ' The settings file holds RTL and what Preferences changed.
+        iniLibrary.Commit()
         PooledConnection.ReleaseAll()
         fError.Close()
         Me.Cursor = Cursors.Default

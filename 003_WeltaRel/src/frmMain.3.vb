@@ -185,7 +185,8 @@ Partial Public Class frmMain
     ''' Picks the database file, creating it if missing, then reloads and recounts.
     ''' </summary>
     Public Sub DoCheckSetData()
-        sDataEngine = "MSACCESS"
+        ' Jet can be had only on Windows: elsewhere the engine is SQLite unless the setting names one.
+        sDataEngine = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\General", "DataEngine", If(IO.Path.DirectorySeparatorChar = "\"c, "MSACCESS", "SQLITE"))
         sMyDatabase = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\General", "Database", "MyMedia")
         Dim spath As String = ""
         spath = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\AMPS4\General", "RootPath", "C:\AMPS\")
@@ -198,6 +199,20 @@ Partial Public Class frmMain
                 End If
                 sbDatabaseType.Text = sMyDatabase
                 PooledConnection.DatabaseType = DatabaseTypeEnum.MSAccess
+
+            Case "SQLITE"
+                ' The library's file beside the Access ones, e.g. C:\AMPS\MediaManager\data2010\MyMedia.db3.
+                Dim sSQLitePath As String = MapPath(spath & "MediaManager\data2010\" & sMyDatabase & LibraryExtension())
+                If Not IO.File.Exists(sSQLitePath) Then
+                    DoCreateSQLITE(sSQLitePath)
+                End If
+                fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\General", "SQLitePath", sSQLitePath)
+                sbDatabaseType.Text = sMyDatabase
+                PooledConnection.DatabaseType = DatabaseTypeEnum.SQLite
+
+            Case "MSSQL"
+                sbDatabaseType.Text = "Microsoft SQL"
+                PooledConnection.DatabaseType = DatabaseTypeEnum.MSSQL
 
             Case Else
                 MsgBox("Data configuration error", MsgBoxStyle.OkOnly, "Data Error")

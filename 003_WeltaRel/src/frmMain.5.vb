@@ -87,7 +87,7 @@ Partial Public Class frmMain
                         If PurgeFile Then
                             If File.Exists(sFullPath) Then
                                 Try
-                                    My.Computer.FileSystem.DeleteFile(sFullPath, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                                    My.Computer.FileSystem.DeleteFile(sFullPath, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
                                 Catch ex As Exception
                                     MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Could not delete file")
                                 End Try

@@ -70,9 +70,9 @@ Public Class frmNewDatabase
 
         Dim dbPath As String = myPath
 
-        ' Only .mdb files directly in the folder are listed, not subfolders.
+        ' Only library files (.mdb, .db3 for SQLite) directly in the folder are listed, not subfolders.
         For Each foundFile As String In My.Computer.FileSystem.GetFiles( _
-                    dbPath, FileIO.SearchOption.SearchTopLevelOnly, "*.mdb")
+                    dbPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & LibraryExtension())
 
             Dim newRow As iGRow = iGrid.Rows.Add()
             newRow.Cells("Name").Value = modTasks.TrimFSOName(foundFile)

@@ -74,10 +74,10 @@ Public Class frmPickDatabase
     End Sub
 
     Private Sub PopulateGrid(myPath As String)
-        ' Only top-level *.mdb files are listed; a missing folder makes GetFiles throw before the
-        ' empty check.
+        ' Only top-level library files (*.mdb; *.db3 for SQLite) are listed; a missing folder makes
+        ' GetFiles throw before the empty check.
         For Each strName As String In My.Computer.FileSystem.GetFiles( _
-    myPath, FileIO.SearchOption.SearchTopLevelOnly, "*.mdb")
+    myPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & LibraryExtension())
             Dim rowX As iGRow = iGrid.Rows.Add()
 
             rowX.Cells("Name").Value = TrimFSOName(strName)

@@ -166,7 +166,7 @@ Public Class frmRXFilters
         Dim oDlg As New OpenFileDialog
         With oDlg
             .Filter = "XML Files | *.xml"
-            .InitialDirectory = "c:\amps\mediamanager\filters"
+            .InitialDirectory = MapPath("C:\AMPS\MediaManager\filters")
         End With
         If oDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Replaces the current rules entirely rather than merging with them.
@@ -181,7 +181,7 @@ Public Class frmRXFilters
         Dim oWrite As IO.StreamWriter
         With oDlg
             .Filter = "XML Files | *.xml"
-            .InitialDirectory = "c:\amps\mediamanager\filters"
+            .InitialDirectory = MapPath("C:\AMPS\MediaManager\filters")
         End With
         If oDlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Opening a StreamWriter on a path overwrites any existing file.

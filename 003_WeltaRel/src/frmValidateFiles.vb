@@ -91,7 +91,7 @@ Public Class frmValidateFiles
                     frmMain.iGridLibrary.Visible = True
                     Exit Sub
                 End If
-                If TaskValidateRow(gRow) = 1 Then
+                If TaskValidateRow(gRow) Then
                     iBrokeCount += 1
                 End If
 

@@ -8,27 +8,27 @@ Module modCheckSet
               "SOFTWARE\SYMEDOR\AMPS4\General", "RootPath", _
               "C:\AMPS\")
         ' Root first, then each subfolder; folders that already exist are left alone.
-        sTmp = sRoot
+        sTmp = MapPath(sRoot)
         If My.Computer.FileSystem.DirectoryExists(sTmp) = False Then
             MkDir(sTmp)
         End If
 
-        sTmp = sRoot & "MediaManager\"
+        sTmp = MapPath(sRoot & "MediaManager\")
         If My.Computer.FileSystem.DirectoryExists(sTmp) = False Then
             MkDir(sTmp)
         End If
 
-        sTmp = sRoot & "MediaManager\data2010\"
+        sTmp = MapPath(sRoot & "MediaManager\data2010\")
         If My.Computer.FileSystem.DirectoryExists(sTmp) = False Then
             MkDir(sTmp)
         End If
 
-        sTmp = sRoot & "MediaManager\filters\"
+        sTmp = MapPath(sRoot & "MediaManager\filters\")
         If My.Computer.FileSystem.DirectoryExists(sTmp) = False Then
             MkDir(sTmp)
         End If
 
-        sTmp = sRoot & "MediaManager\xml\"
+        sTmp = MapPath(sRoot & "xml\")
         If My.Computer.FileSystem.DirectoryExists(sTmp) = False Then
             MkDir(sTmp)
         End If
@@ -98,7 +98,37 @@ Module modCheckSet
     End Sub
 
 
+    ''' <summary>
+    ''' The SQLite step of DoCreateAccess: makes the library file at sTargetPath with its tables, and
+    ''' stores SQLITE as the data engine and sTargetPath as SQLitePath.
+    ''' </summary>
     Public Sub DoCreateSQLITE(sTargetPath As String)
+        modDataAccess.DoMakeSQLITETables(sTargetPath)
+
+        If System.IO.File.Exists(sTargetPath) = False Then
+            MsgBox("Error opening database.", , "Data Error")
+            End
+        End If
+        MsgBox(sTargetPath & vbCrLf & vbCrLf & _
+               "Blank database prepared.", , "New Media Database")
+
+        sDataEngine = "SQLITE"
+        modReg.fnSaveRegKey(modReg.enRegRoot.HKEY_LOCAL_MACHINE, _
+                            "SOFTWARE\SYMEDOR\WeltaRel\General", _
+                            "DataEngine", _
+                            "SQLITE")
+        modReg.fnSaveRegKey(modReg.enRegRoot.HKEY_LOCAL_MACHINE, _
+                            "SOFTWARE\SYMEDOR\WeltaRel\General", _
+                            "SQLitePath", _
+                            sTargetPath)
     End Sub
+
+    ''' <summary>
+    ''' The file extension of a library of the data engine in use: ".db3" for SQLite, else ".mdb".
+    ''' </summary>
+    Public Function LibraryExtension() As String
+        If sDataEngine = "SQLITE" Then Return ".db3"
+        Return ".mdb"
+    End Function
 
 End Module

@@ -40,8 +40,26 @@ Module modDataAccess
         ad.Close()
     End Sub
 
+    ''' <summary>
+    ''' Builds the MyMedia table and its indexes in the SQLite database at sPath, making the file if
+    ''' it is missing. The columns are those of the Jet table; dates are kept as DateTime ticks. Fails
+    ''' if MyMedia already exists.
+    ''' </summary>
     Public Sub DoMakeSQLITETables(ByVal sPath As String)
-
+        Using ad As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & sPath)
+            ad.Open()
+            Dim cmd2 As IDbCommand = ad.CreateCommand()
+            For Each strSQL As String In New String() { _
+                "CREATE TABLE MyMedia([ID] INTEGER PRIMARY KEY AUTOINCREMENT,[Valid] smallint,[FilePath] text,[FileName] text,[FileExt] text," & _
+                "[Catalog] text,[Created] integer,[Modified] integer,[FileSize] integer,[FileLength] integer,[FileFormat] text," & _
+                "[Bitrate] text,[Channels] text,[tag_Stamp] integer,[tag_Type] text,[tag_Title] text,[tag_Artist] text,[tag_Album] text,[tag_Track] text,[tag_Year] text," & _
+                "[tag_Genre] text,[tag_BPM] double,[tag_Comment] text,[tag_Encoder] text)", _
+                "CREATE INDEX FilePathIndex ON MyMedia(FilePath)", _
+                "CREATE INDEX FileNameIndex ON MyMedia(FileName)"}
+                cmd2.CommandText = strSQL
+                cmd2.ExecuteNonQuery()
+            Next
+        End Using
     End Sub
 
 End Module

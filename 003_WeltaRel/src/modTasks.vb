@@ -246,7 +246,7 @@ Module modTasks
     Public Function BuildFullPath(ByVal sPath As String, ByVal sFile As String) As String
 
         ' Adds a separator only when it is missing: "C:\Music" and "a.mp3" give "C:\Music\a.mp3".
-        If Not sPath.EndsWith("\") Then sPath = sPath & "\"
+        If Not sPath.EndsWith(IO.Path.DirectorySeparatorChar) Then sPath = sPath & IO.Path.DirectorySeparatorChar
         Return sPath & sFile
 
     End Function
@@ -279,7 +279,7 @@ Module modTasks
         ' "C:\Music\song.mp3" gives "song". A path shorter than four characters throws. With no
         ' backslash, LastIndexOf gives -1 and nothing more is removed.
         sAns = sAns.Remove(sAns.Length - 4)
-        sAns = sAns.Remove(0, sAns.LastIndexOf("\") + 1)
+        sAns = sAns.Remove(0, sAns.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Return sAns
     End Function
     Public Function SafeFileName(ByVal nom As String) As String
