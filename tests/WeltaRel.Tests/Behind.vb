@@ -18,7 +18,7 @@ Public Module Behind
     ''' <summary>
     ''' The main window of the program (its default instance, which the dialogs use).
     ''' </summary>
-    Public ReadOnly Property Main As frmMain
+    Public ReadOnly Property Window As frmMain
         Get
             Return WeltaRel.My.MyProject.Forms.frmMain
         End Get
@@ -29,7 +29,7 @@ Public Module Behind
     ''' </summary>
     Public Function Run(ByVal sName As String, ByVal ParamArray args As Object()) As Object
         Try
-            Return GetType(frmMain).GetMethod(sName, Flags).Invoke(Main, args)
+            Return GetType(frmMain).GetMethod(sName, Flags).Invoke(Window, args)
         Catch ex As TargetInvocationException
             Throw ex.InnerException
         End Try
@@ -39,7 +39,7 @@ Public Module Behind
     ''' A field of frmMain by its name.
     ''' </summary>
     Public Function Field(ByVal sName As String) As Object
-        Return GetType(frmMain).GetField(sName, Flags).GetValue(Main)
+        Return GetType(frmMain).GetField(sName, Flags).GetValue(Window)
     End Function
 
     ''' <summary>
@@ -49,6 +49,7 @@ Public Module Behind
     Public Sub FirstStart()
         SharpLibrary.Data.PooledConnection.ReleaseAll()
         SharpLibrary.Data.PooledConnection.CloseDatabase()
+        Microsoft.Data.Sqlite.SqliteConnection.ClearAllPools()
         WeltaRel.My.MyProject.Forms.frmMain = Nothing
         Dim sRoot As String = MapPath("C:\AMPS")
         If Directory.Exists(sRoot) Then Directory.Delete(sRoot, True)
@@ -65,7 +66,7 @@ Public Module Behind
     ''' prepared." message itself.
     ''' </summary>
     Public Function StartBehindGate() As frmMain
-        Dim f As frmMain = Main
+        Dim f As frmMain = Window
         RemoveHandler f.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), f, GetType(frmMain).GetMethod("frmMain_Load", Flags)), EventHandler)
         ' Before the gate.
         iniLibrary = New XMLINI(MapPath("C:\AMPS\xml\WeltaRel.xml"))
@@ -86,20 +87,24 @@ Public Module Behind
         Using New Answer("OK")
             Run("DataStart")
         End Using
+        If CBool(fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\AMPS4\Options", "MaxWindow", "1")) Then f.WindowState = FormWindowState.Maximized
         Run("DoSelectFirst")
+        If CBool(fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "AMPSPreview", "1")) Then f.StartOCX()
         Return f
     End Function
 
     ''' <summary>
-    ''' Lets the window's messages run until the search worker and its pending requests are done.
+    ''' Lets the window's messages run until the search worker and its pending requests, and the
+    ''' autocomplete worker, are done.
     ''' </summary>
     Public Sub WaitForSearch()
         Dim bgw As ComponentModel.BackgroundWorker = CType(Field("bgwData"), ComponentModel.BackgroundWorker)
+        Dim dictionary As ComponentModel.BackgroundWorker = CType(Field("backgroundDictionary"), ComponentModel.BackgroundWorker)
         Dim limit As DateTime = Now.AddSeconds(20)
         Do
             Application.DoEvents()
             Thread.Sleep(10)
-        Loop Until (Not bgw.IsBusy AndAlso Not CBool(Field("bWorkerBusy")) AndAlso Not CBool(Field("bRequestPending"))) OrElse Now > limit
+        Loop Until (Not bgw.IsBusy AndAlso Not dictionary.IsBusy AndAlso Not CBool(Field("bWorkerBusy")) AndAlso Not CBool(Field("bRequestPending"))) OrElse Now > limit
     End Sub
 
     ''' <summary>
@@ -107,7 +112,7 @@ Public Module Behind
     ''' </summary>
     Public Function VisibleTracks() As String
         Dim names As New List(Of String)
-        For Each row As iGRow In Main.iGridLibrary.Rows
+        For Each row As iGRow In Window.iGridLibrary.Rows
             If row.Visible AndAlso row.Type = iGRowType.Normal Then names.Add(row.Cells("FileName").Text)
         Next
         Return String.Join(",", names)
@@ -136,45 +141,67 @@ Public Class Answer
     Implements IDisposable
 
     Private ReadOnly timer As New System.Windows.Forms.Timer With {.Interval = 50}
-    Private ReadOnly replies As New Queue(Of Object)
+    Private ReadOnly replies As New List(Of Object)
+    Private bPosted As Boolean
     Public ReadOnly Seen As New List(Of String)
 
     Public Sub New(ByVal ParamArray answers As Object())
-        For Each a As Object In answers
-            replies.Enqueue(a)
-        Next
+        replies.AddRange(answers)
         AddHandler timer.Tick, AddressOf Tick
         timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' The reply goes to the window on top, posted to it, so that a dialog it opens in turn is
+    ''' answered by later ticks.
+    ''' </summary>
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        If replies.Count = 0 Then Return
+        If replies.Count = 0 OrElse bPosted Then Return
+        Dim top As Form = Nothing
         For Each f As Form In Application.OpenForms
-            If f.Modal AndAlso f.Visible Then
-                Dim reply As Object = replies.Peek()
-                Dim done As Boolean
-                If TypeOf reply Is [Delegate] Then
-                    done = CBool(CType(reply, [Delegate]).DynamicInvoke(f))
-                Else
-                    done = Click(f, CStr(reply))
-                End If
-                If done Then
-                    Seen.Add(f.Text)
-                    replies.Dequeue()
-                End If
-                Return
-            End If
+            If f.Modal AndAlso f.Visible Then top = f
         Next
+        If top Is Nothing Then Return
+        bPosted = True
+        top.BeginInvoke(New MethodInvoker(Sub() Reply(top)))
+    End Sub
+
+    Private Sub Reply(ByVal f As Form)
+        bPosted = False
+        Dim reply As Object = replies(0)
+        replies.RemoveAt(0)
+        Seen.Add(f.Text)
+        Dim done As Boolean
+        If TypeOf reply Is [Delegate] Then
+            done = CBool(CType(reply, [Delegate]).DynamicInvoke(f))
+        Else
+            done = Click(f, CStr(reply))
+        End If
+        If Not done Then
+            replies.Insert(0, reply)
+            Seen.Remove(f.Text)
+        End If
     End Sub
 
     ''' <summary>
-    ''' Clicks the button of the window whose text, without its access key, is sText.
+    ''' Clicks the button (or the label that acts as one) of the window whose text, without its
+    ''' access key, is sText.
     ''' </summary>
     Public Shared Function Click(ByVal f As Control, ByVal sText As String) As Boolean
+        If TypeOf f Is ToolStrip Then
+            For Each item As ToolStripItem In CType(f, ToolStrip).Items
+                If item.Text = sText Then item.PerformClick() : Return True
+            Next
+        End If
         For Each c As Control In f.Controls
-            If TypeOf c Is IButtonControl AndAlso c.Text.Replace("&", "") = sText AndAlso c.Visible AndAlso c.Enabled Then
-                CType(c, IButtonControl).PerformClick()
-                Return True
+            If c.Text.Replace("&", "") = sText AndAlso c.Visible AndAlso c.Enabled Then
+                If TypeOf c Is IButtonControl Then
+                    CType(c, IButtonControl).PerformClick()
+                    Return True
+                ElseIf TypeOf c Is Label Then
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+                    Return True
+                End If
             End If
             If Click(c, sText) Then Return True
         Next
