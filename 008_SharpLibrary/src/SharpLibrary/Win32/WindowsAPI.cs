@@ -164,6 +164,16 @@ namespace SharpLibrary.Win32
 		}
 
 		/// <summary>
+		/// The control that owns the handle, null for none: Mono's Control.FromHandle throws for
+		/// a window that another NativeWindow owns.
+		/// </summary>
+		private static Control FromHandle(IntPtr hWnd)
+		{
+			NativeWindow window = NativeWindow.FromHandle(hWnd);
+			return window != null && window.GetType().DeclaringType == typeof(Control) ? Control.FromHandle(hWnd) : null;
+		}
+
+		/// <summary>
 		/// Turns off redrawing of the window until EndUpdate.
 		/// </summary>
 		public static void BeginUpdate(IntPtr hWnd)
@@ -180,7 +190,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return GetParentNative(hWnd);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			return control != null && control.Parent != null ? control.Parent.Handle : IntPtr.Zero;
 		}
 
@@ -193,9 +203,9 @@ namespace SharpLibrary.Win32
 			if (OSVersion.IsWindows())
 				return SetParentNative(hWndChild, hWndNewParent);
 			IntPtr oldParent = GetParent(hWndChild);
-			Control child = Control.FromHandle(hWndChild);
+			Control child = FromHandle(hWndChild);
 			if (child != null)
-				child.Parent = Control.FromHandle(hWndNewParent);
+				child.Parent = FromHandle(hWndNewParent);
 			return oldParent;
 		}
 
@@ -234,7 +244,7 @@ namespace SharpLibrary.Win32
 			if (OSVersion.IsWindows())
 				return SetFocusNative(hWnd);
 			IntPtr oldFocus = GetFocus();
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Focus();
 			return oldFocus;
@@ -251,7 +261,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return IsWindowVisibleNative(hWnd);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			return control != null && control.Visible ? 1 : 0;
 		}
 
@@ -259,7 +269,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return GetWindowTextNative(hWnd, lpString, nMaxCount);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			string text = control != null ? control.Text : string.Empty;
 			if (text.Length > nMaxCount - 1)
 				text = text.Substring(0, nMaxCount - 1);
@@ -272,7 +282,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return SetWindowTextNative(hWnd, lpString);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Text = lpString;
 			return control != null;
@@ -348,7 +358,7 @@ namespace SharpLibrary.Win32
 				GetWindowRectNative(hWnd, ref rect);
 				return ConversionUtil.RectangleFromRECT(rect);
 			}
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return Rectangle.Empty;
 			return control.Parent != null ? control.Parent.RectangleToScreen(control.Bounds) : control.Bounds;
@@ -365,7 +375,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return GetClientRectNative(hWnd, ref rect);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return false;
 			rect = ConversionUtil.RECTFromRectangle(control.ClientRectangle);
@@ -380,7 +390,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return SetWindowPosNative(hWnd, hWndInsertAfter, x, y, cx, cy, flags);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return false;
 			if ((flags & SetWindowPosFlags.SWP_NOMOVE) == 0)
@@ -421,7 +431,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return ChildWindowFromPointExNative(hWndParent, point, flags);
-			Control parent = Control.FromHandle(hWndParent);
+			Control parent = FromHandle(hWndParent);
 			Point clientPoint = new Point(point.x, point.y);
 			if (parent == null || !parent.ClientRectangle.Contains(clientPoint))
 				return IntPtr.Zero;
@@ -439,7 +449,7 @@ namespace SharpLibrary.Win32
 		{
 			if (!OSVersion.IsWindows())
 			{
-				Control control = Control.FromHandle(hWnd);
+				Control control = FromHandle(hWnd);
 				BorderStyle frame = borderStyle == BorderStyleEx.None ? BorderStyle.None :
 					borderStyle == BorderStyleEx.FixedSingle || borderStyle == BorderStyleEx.StaticEdge ? BorderStyle.FixedSingle : BorderStyle.Fixed3D;
 				PropertyInfo monoBorder = typeof(Control).GetProperty("InternalBorderStyle", BindingFlags.NonPublic | BindingFlags.Instance);
@@ -494,7 +504,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return InvalidateRectNative(hWnd, lpRect, bErase);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Invalidate();
 			return 1;
@@ -504,7 +514,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return InvalidateRectNative(hWnd, ref lpRect, bErase);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Invalidate(ConversionUtil.RectangleFromRECT(lpRect));
 			return 1;
@@ -514,7 +524,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return RedrawWindowNative(hWnd, ref rcUpdate, hrgnUpdate, flags);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return false;
 			control.Invalidate(ConversionUtil.RectangleFromRECT(rcUpdate), (flags & RedrawWindowFlags.AllChildren) != 0);

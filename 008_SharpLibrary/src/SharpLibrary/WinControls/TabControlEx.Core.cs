@@ -1662,14 +1662,13 @@ namespace SharpLibrary.WinControls
 				}
 			}
 
-			// the tooltip of the tab under the mouse shows after a while; ToolTipEx drives the
-			// tooltip window of Windows, which other systems do not have
+			// the tooltip of the tab under the mouse shows after a while
 			int index = TabHitTest(pt);
 			if (index != toolTipTargetTabIndex)
 			{
 				OnHideToolTip(this, EventArgs.Empty);
 				toolTipTargetTabIndex = index;
-				if (index != -1 && tabPages[index].TabTooltip.Length > 0 && OSVersion.IsWindows())
+				if (index != -1 && tabPages[index].TabTooltip.Length > 0)
 				{
 					if (tooltip == null)
 						tooltip = new ToolTipEx();

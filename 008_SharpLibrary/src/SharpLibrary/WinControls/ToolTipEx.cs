@@ -27,6 +27,8 @@ namespace SharpLibrary.WinControls
 
 		private TooTipExPropertyChangeEventHandler propertyChangeEvent;
 		private NativeTooltipWindow tooltipWindow;
+		private ToolTip managedTooltip;
+		private Point trackPosition;
 		private Hashtable tools;
 		private Hashtable createdTools;
 		
@@ -109,7 +111,13 @@ namespace SharpLibrary.WinControls
 		/// </summary>
 		protected override void Dispose(bool disposing)
 		{
-			this.DestroyHandle();
+			// Mono destroys no window from the finalizer's thread.
+			if (disposing || OSVersion.IsWindows())
+			{
+				this.DestroyHandle();
+			}
+			if (managedTooltip != null)
+				managedTooltip.Dispose();
 			base.Dispose(disposing);
 		}
 
@@ -531,6 +539,8 @@ namespace SharpLibrary.WinControls
 					parms.Parent = this.TopLevelControl.Handle;
 				}
 				parms.ClassName = "tooltips_class32";
+				// Mono creates no window without a caption.
+				parms.Caption = string.Empty;
 
 				if(showAlways) parms.Style |= TOOLTIP_STYLE.TTS_ALWAYSTIP;
 
@@ -1315,12 +1325,93 @@ namespace SharpLibrary.WinControls
 				this.WindowFromPoint(ref m);
 				return;
 			}
+			if (!OSVersion.IsWindows() && this.ManagedTooltipMessage(ref m))
+			{
+				return;
+			}
 
 			// Every other message goes to the default handling of the native tooltip window.
 			if (this.tooltipWindow != null)
 			{
 				this.tooltipWindow.DefWndProc(ref m);
 			}
+		}
+
+		/// <summary>
+		/// Other systems have no tooltip window class: the window created for the tooltip only
+		/// receives the TTM_ messages, and a managed ToolTip shows the tips they describe.
+		/// </summary>
+		private bool ManagedTooltipMessage(ref Message m)
+		{
+			if (managedTooltip == null)
+			{
+				managedTooltip = new ToolTip();
+			}
+			int value = m.LParam.ToInt32();
+			switch (m.Msg)
+			{
+				case ToolTipMessages.TTM_ADDTOOLW:
+				case ToolTipMessages.TTM_UPDATETIPTEXTW:
+				case ToolTipMessages.TTM_DELTOOLW:
+					TOOLINFO toolInfo = (TOOLINFO) m.GetLParam(typeof(TOOLINFO));
+					// A tracking tool shows only when it is activated.
+					if ((toolInfo.uFlags & TooltipFlags.TTF_TRACK) == 0)
+					{
+						managedTooltip.SetToolTip(Control.FromHandle(toolInfo.uId), m.Msg == ToolTipMessages.TTM_DELTOOLW ? null : toolInfo.lpszText);
+					}
+					m.Result = new IntPtr(1);
+					return true;
+				case ToolTipMessages.TTM_TRACKPOSITION:
+					trackPosition = new Point((short) value, value >> 16);
+					return true;
+				case ToolTipMessages.TTM_TRACKACTIVATE:
+					toolInfo = (TOOLINFO) m.GetLParam(typeof(TOOLINFO));
+					Control tool = Control.FromHandle(toolInfo.uId);
+					if (m.WParam != IntPtr.Zero)
+					{
+						managedTooltip.Show(toolInfo.lpszText, tool, tool.PointToClient(trackPosition));
+					}
+					else
+					{
+						managedTooltip.Hide(tool);
+					}
+					return true;
+				case ToolTipMessages.TTM_SETTIPTEXTCOLOR:
+					managedTooltip.ForeColor = ColorTranslator.FromWin32(m.WParam.ToInt32());
+					return true;
+				case ToolTipMessages.TTM_SETTIPBKCOLOR:
+					managedTooltip.BackColor = ColorTranslator.FromWin32(m.WParam.ToInt32());
+					return true;
+				case ToolTipMessages.TTM_ACTIVATE:
+					// Sent to every new window, whose styles these are.
+					managedTooltip.Active = m.WParam != IntPtr.Zero;
+					managedTooltip.ShowAlways = showAlways;
+					managedTooltip.IsBalloon = balloon || AlwaysBalloon;
+					return true;
+				case ToolTipMessages.TTM_SETDELAYTIME:
+					switch ((ToolTipDelays) m.WParam.ToInt32())
+					{
+						case ToolTipDelays.TTDT_AUTOMATIC: managedTooltip.AutomaticDelay = value; break;
+						case ToolTipDelays.TTDT_RESHOW: managedTooltip.ReshowDelay = value; break;
+						case ToolTipDelays.TTDT_AUTOPOP: managedTooltip.AutoPopDelay = value; break;
+						default: managedTooltip.InitialDelay = value; break;
+					}
+					return true;
+				case ToolTipMessages.TTM_GETDELAYTIME:
+					switch ((ToolTipDelays) m.WParam.ToInt32())
+					{
+						case ToolTipDelays.TTDT_RESHOW: value = managedTooltip.ReshowDelay; break;
+						case ToolTipDelays.TTDT_AUTOPOP: value = managedTooltip.AutoPopDelay; break;
+						default: value = managedTooltip.InitialDelay; break;
+					}
+					m.Result = new IntPtr(value);
+					return true;
+				case ToolTipMessages.TTM_SETTITLEW:
+					managedTooltip.ToolTipTitle = Marshal.PtrToStringAuto(m.LParam);
+					managedTooltip.ToolTipIcon = (ToolTipIcon) m.WParam.ToInt32();
+					return true;
+			}
+			return false;
 		}
 	#endregion
 	}
