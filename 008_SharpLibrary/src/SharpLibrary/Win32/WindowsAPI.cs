@@ -102,11 +102,17 @@ namespace SharpLibrary.Win32
 		private static extern bool MessageBeepNative(int type);
 
 		/// <summary>
-		/// Off Windows no child window carries a dialog item id, so none is found.
+		/// Off Windows the one dialog item found is the edit window (1001) of a combo box, which
+		/// Mono keeps in a field.
 		/// </summary>
 		public static IntPtr GetDlgItem(IntPtr hDlg, int nIDDlgItem)
 		{
-			return OSVersion.IsWindows() ? GetDlgItemNative(hDlg, nIDDlgItem) : IntPtr.Zero;
+			if (OSVersion.IsWindows())
+				return GetDlgItemNative(hDlg, nIDDlgItem);
+			ComboBox combo = FromHandle(hDlg) as ComboBox;
+			FieldInfo edit = typeof(ComboBox).GetField("textbox_ctrl", BindingFlags.NonPublic | BindingFlags.Instance);
+			Control editControl = nIDDlgItem == 1001 && combo != null && edit != null ? (Control)edit.GetValue(combo) : null;
+			return editControl != null ? editControl.Handle : IntPtr.Zero;
 		}
 
 		/// <summary>
@@ -135,12 +141,34 @@ namespace SharpLibrary.Win32
 
 		private static int SendManagedMessage(IntPtr hWnd, int msg, int wParam, IntPtr lParam)
 		{
+			if (msg == EM_SETMARGINS)
+				return SetManagedMargins(FromHandle(hWnd) as TextBoxBase, wParam, lParam.ToInt32());
 			NativeWindow window = NativeWindow.FromHandle(hWnd);
 			if (window == null)
 				return 0;
 			object[] args = new object[] { Message.Create(hWnd, msg, new IntPtr(wParam), lParam) };
 			typeof(NativeWindow).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(window, args);
 			return ((Message)args[0]).Result.ToInt32();
+		}
+
+		/// <summary>
+		/// Mono's text box keeps its margins in its document, which lays the text out between
+		/// them (scrolled text is not clipped to them).
+		/// </summary>
+		private static int SetManagedMargins(TextBoxBase box, int margins, int widths)
+		{
+			const BindingFlags field = BindingFlags.NonPublic | BindingFlags.Instance;
+			FieldInfo documentField = typeof(TextBoxBase).GetField("document", field);
+			object document = box != null && documentField != null ? documentField.GetValue(box) : null;
+			if (document == null)
+				return 0;
+			if ((margins & EC_LEFTMARGIN) != 0)
+				document.GetType().GetField("left_margin", field).SetValue(document, widths & 0xFFFF);
+			if ((margins & EC_RIGHTMARGIN) != 0)
+				document.GetType().GetField("right_margin", field).SetValue(document, widths >> 16);
+			typeof(TextBoxBase).GetMethod("CalculateDocument", field).Invoke(box, null);
+			box.Invalidate();
+			return 0;
 		}
 
 		/// <summary>

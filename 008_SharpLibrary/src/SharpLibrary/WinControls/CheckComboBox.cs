@@ -135,6 +135,23 @@ namespace SharpLibrary.WinControls
 
 			bool callBase = true;
 
+			// Mono's combo box answers no CB_ message: the count is that of the items, and the
+			// data of an item is its check.
+			if (!OSVersion.IsWindows())
+			{
+				switch (m.Msg)
+				{
+					case MMessages.CB_GETCOUNT:
+						m.Result = new IntPtr(Items.Count);
+						return;
+					case MMessages.CB_GETITEMDATA:
+						m.Result = new IntPtr(IsCheckedIndex(m.WParam.ToInt32()) ? 1 : 0);
+						return;
+					case MMessages.CB_SETITEMDATA:
+						return;
+				}
+			}
+
 			switch (m.Msg)
 			{
 				// The listbox handle comes in LParam. It is hooked once and the same hook is kept
@@ -157,6 +174,20 @@ namespace SharpLibrary.WinControls
 			if (callBase)
 			{
 				base.WndProc(ref m);
+			}
+		}
+
+		/// <summary>
+		/// Mono sends no WM_CTLCOLORLISTBOX: the list it drops, a new one each time, is hooked
+		/// here.
+		/// </summary>
+		protected override void OnDropDown(EventArgs e)
+		{
+			base.OnDropDown(e);
+			FieldInfo list = typeof(ComboBox).GetField("listbox_ctrl", BindingFlags.NonPublic | BindingFlags.Instance);
+			if (!OSVersion.IsWindows() && list != null && list.GetValue(this) != null)
+			{
+				listBoxHook = new ListBoxHook(this, ((Control)list.GetValue(this)).Handle);
 			}
 		}
 
@@ -565,7 +596,9 @@ namespace SharpLibrary.WinControls
 		{
 			get 
 			{ 
-				if (this.allowCustomText)
+				// Mono reads the text for the caption of the window it is creating, which counting
+				// the items would create again.
+				if (this.allowCustomText || (!IsHandleCreated && !OSVersion.IsWindows()))
 				{
 					// Return the custom text
 					return customText;

@@ -32,13 +32,6 @@ namespace SharpLibrary.WinControls
 			DrawColorItem(g, bounds, index);
 		}
 
-		protected override void DrawComboBoxItemEx(Graphics g, Rectangle bounds, int index, bool selected, bool editSel)
-		{
-			base.DrawComboBoxItemEx(g, bounds, index, selected, editSel);
-			bounds.Inflate(-3, -3);
-			DrawColorItem(g, bounds, index);
-		}
-
 		private void DrawColorItem(Graphics g, Rectangle bounds, int index)
 		{
 			if (index < 0 || index >= Items.Count)

@@ -175,7 +175,8 @@ namespace SharpLibrary.WinControls
 			base.OnPaint (pe);
 
 			//only paint the default. If its a DropDown don't do any custom painting.
-			if (DropDownStyle == ComboBoxStyle.DropDown)
+			// Windows never paints a combo box through OnPaint; Mono does, over the items drawn.
+			if (DropDownStyle == ComboBoxStyle.DropDown || !OSVersion.IsWindows())
 				return;
 
 			if(!this.Enabled)

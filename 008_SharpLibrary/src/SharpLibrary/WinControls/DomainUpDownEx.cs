@@ -1,6 +1,7 @@
 using System;
 using System.ComponentModel;
 using System.Windows.Forms;
+using SharpLibrary.Win32;
 
 namespace SharpLibrary.WinControls
 {
@@ -27,7 +28,12 @@ namespace SharpLibrary.WinControls
 			foreach (Control child in Controls)
 			{
 				if (child is TextBox)
+				{
+					// Mono docks the edit over the spin buttons unless it comes first.
+					if (!OSVersion.IsWindows())
+						child.BringToFront();
 					editControl = child;
+				}
 			}
 			if (editControl != null && EditControlHandleAssigned != null)
 				EditControlHandleAssigned(this, EventArgs.Empty);

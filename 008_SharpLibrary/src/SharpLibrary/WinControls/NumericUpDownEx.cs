@@ -237,6 +237,9 @@ namespace SharpLibrary.WinControls
             {
                 if (child is TextBox)
                 {
+                    // Mono docks the edit over the spin buttons unless it comes first.
+                    if (!OSVersion.IsWindows())
+                        child.BringToFront();
                     editControl = new EditHook(this);
                     editControl.AssignHandle(child.Handle);
                 }

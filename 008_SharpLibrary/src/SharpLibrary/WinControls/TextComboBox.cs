@@ -48,15 +48,6 @@ namespace SharpLibrary.WinControls
 			DrawItemText(g, bounds, index);
 		}
 
-		/// <summary>
-		/// The selected item drawn inside the border, clear of the arrow box.
-		/// </summary>
-		protected override void DrawComboBoxItemEx(Graphics g, Rectangle bounds, int index, bool selected, bool editSel)
-		{
-			base.DrawComboBoxItemEx(g, bounds, index, selected, editSel);
-			DrawItemText(g, GetTextBounds(), index);
-		}
-
 		protected override void DrawDisableState()
 		{
 			base.DrawDisableState();

@@ -111,11 +111,7 @@ namespace SharpLibrary.WinControls
 		/// </summary>
 		protected override void Dispose(bool disposing)
 		{
-			// Mono destroys no window from the finalizer's thread.
-			if (disposing || OSVersion.IsWindows())
-			{
-				this.DestroyHandle();
-			}
+			this.DestroyHandle();
 			if (managedTooltip != null)
 				managedTooltip.Dispose();
 			base.Dispose(disposing);
@@ -740,9 +736,14 @@ namespace SharpLibrary.WinControls
 		{
 			if (tooltipWindow != null)
 			{
-				if (this.GetHandleCreated())
+				// Mono destroys only the windows of controls: this one goes with its parent.
+				if (this.GetHandleCreated() && OSVersion.IsWindows())
 				{
 					this.tooltipWindow.DestroyHandle();
+				}
+				else if (this.GetHandleCreated())
+				{
+					this.tooltipWindow.ReleaseHandle();
 				}
 				this.tooltipWindow = null;
 			}
@@ -1367,9 +1368,17 @@ namespace SharpLibrary.WinControls
 				case ToolTipMessages.TTM_TRACKACTIVATE:
 					toolInfo = (TOOLINFO) m.GetLParam(typeof(TOOLINFO));
 					Control tool = Control.FromHandle(toolInfo.uId);
+					// The tip of Windows lets the mouse through to the tool; a managed tip under the
+					// pointer would take it from the tool, so it goes below the pointer.
+					Point position = trackPosition;
+					Rectangle tip = new Rectangle(position, TextRenderer.MeasureText(toolInfo.lpszText, SystemFonts.StatusFont) + new Size(10, 10));
+					if (tip.Contains(Cursor.Position))
+					{
+						position.Y = Cursor.Position.Y + SystemInformation.CursorSize.Height;
+					}
 					if (m.WParam != IntPtr.Zero)
 					{
-						managedTooltip.Show(toolInfo.lpszText, tool, tool.PointToClient(trackPosition));
+						managedTooltip.Show(toolInfo.lpszText, tool, tool.PointToClient(position));
 					}
 					else
 					{
