@@ -1368,6 +1368,11 @@ namespace SharpLibrary.WinControls
 				case ToolTipMessages.TTM_TRACKACTIVATE:
 					toolInfo = (TOOLINFO) m.GetLParam(typeof(TOOLINFO));
 					Control tool = Control.FromHandle(toolInfo.uId);
+					if (m.WParam == IntPtr.Zero)
+					{
+						managedTooltip.Hide(tool);
+						return true;
+					}
 					// The tip of Windows lets the mouse through to the tool; a managed tip under the
 					// pointer would take it from the tool, so it goes below the pointer.
 					Point position = trackPosition;
@@ -1376,14 +1381,7 @@ namespace SharpLibrary.WinControls
 					{
 						position.Y = Cursor.Position.Y + SystemInformation.CursorSize.Height;
 					}
-					if (m.WParam != IntPtr.Zero)
-					{
-						managedTooltip.Show(toolInfo.lpszText, tool, tool.PointToClient(position));
-					}
-					else
-					{
-						managedTooltip.Hide(tool);
-					}
+					managedTooltip.Show(toolInfo.lpszText, tool, tool.PointToClient(position));
 					return true;
 				case ToolTipMessages.TTM_SETTIPTEXTCOLOR:
 					managedTooltip.ForeColor = ColorTranslator.FromWin32(m.WParam.ToInt32());
