@@ -112,7 +112,7 @@ namespace SharpLibrary.WinControls
 		protected override void Dispose(bool disposing)
 		{
 			this.DestroyHandle();
-			if (managedTooltip != null)
+			if (disposing && managedTooltip != null)
 				managedTooltip.Dispose();
 			base.Dispose(disposing);
 		}
