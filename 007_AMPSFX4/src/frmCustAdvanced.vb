@@ -58,7 +58,7 @@ Public Class frmCustAdvanced
         Dim openFileDialog999 As New OpenFileDialog
 
         openFileDialog999.Title = "Open logo file"
-        openFileDialog999.InitialDirectory = sBasePath & "xml\"
+        openFileDialog999.InitialDirectory = MapPath(sBasePath & "xml\")
         openFileDialog999.Filter = "All files (*.*)|*.*|All files (*.*)|*.*"
         ' FilterIndex is 1-based, so 2 selects the second filter entry.
         openFileDialog999.FilterIndex = 2

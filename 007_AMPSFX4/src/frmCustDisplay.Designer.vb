@@ -1,6 +1,25 @@
 Partial Class frmCustDisplay
     Inherits System.Windows.Forms.Form
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -1485,4 +1504,49 @@ Partial Class frmCustDisplay
         Me.ResumeLayout(False)
 
     End Sub
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents UltraTabPageControl1 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl4 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl5 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl6 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl7 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl8 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl9 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl10 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl11 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl12 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl13 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents chkBold1 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBold6 As System.Windows.Forms.CheckBox
+    Friend WithEvents grpSlider As System.Windows.Forms.GroupBox
+    Friend WithEvents grpStyle As System.Windows.Forms.GroupBox
+    Friend WithEvents iGridSample As TenTec.Windows.iGridLib.iGrid
+    Friend WithEvents lblCPRegional As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblCatFont As System.Windows.Forms.Label
+    Friend WithEvents lblClockFont As System.Windows.Forms.Label
+    Friend WithEvents lblDateOnly As System.Windows.Forms.Label
+    Friend WithEvents lblDateTime As System.Windows.Forms.Label
+    Friend WithEvents lblLibraryFont As System.Windows.Forms.Label
+    Friend WithEvents lblPropHeading As System.Windows.Forms.Label
+    Friend WithEvents lblPropertiesFont As System.Windows.Forms.Label
+    Friend WithEvents lblRedAutomatic As System.Windows.Forms.Label
+    Friend WithEvents lblRedManual As System.Windows.Forms.Label
+    Friend WithEvents lblScreenInfo As System.Windows.Forms.Label
+    Friend WithEvents lblTabFont As System.Windows.Forms.Label
+    Friend WithEvents lblTime As System.Windows.Forms.Label
+    Friend WithEvents numFont1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numFont2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numFont6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents pnlClock As System.Windows.Forms.Panel
+    Friend WithEvents rbAutoRed As System.Windows.Forms.RadioButton
+    Friend WithEvents rbDateOnly As System.Windows.Forms.RadioButton
+    Friend WithEvents rbDateTime As System.Windows.Forms.RadioButton
+    Friend WithEvents rbManualRed As System.Windows.Forms.RadioButton
+    Friend WithEvents sliderAlpha As System.Windows.Forms.TrackBar
+    Friend WithEvents uFont6 As Infragistics.Win.UltraWinEditors.UltraFontNameEditor
 End Class

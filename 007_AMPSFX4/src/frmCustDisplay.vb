@@ -69,11 +69,11 @@ Partial Public Class frmCustDisplay
     ''' <summary>
     ''' Runs on every close, whether by either button or by the window frame.
     ''' </summary>
-    Private Sub frmCustDisplay_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmCustDisplay_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         tmrClock.Enabled = False
     End Sub
 
-    Private Sub frmConfigDisplay_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigDisplay_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Alignment is set before values are loaded so the editors are laid out before their fonts
         ' change.
         CheckSetLanguage()
@@ -256,22 +256,22 @@ Partial Public Class frmCustDisplay
         lblTrack0.Font = uFont5.Font
     End Sub
 
-    Private Sub numFont4_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numFont4_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numFont4.ValueChanged
         TabsLock()
         ProcessCommentFont()
     End Sub
 
-    Private Sub uFont4_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub uFont4_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles uFont4.SelectionChangeCommitted
         TabsLock()
         ProcessCommentFont()
     End Sub
 
-    Private Sub uFont4_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub uFont4_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles uFont4.Validated
         TabsLock()
         ProcessCommentFont()
     End Sub
 
-    Private Sub chkBold4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkBold4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBold4.CheckedChanged
         TabsLock()
         ProcessCommentFont()
     End Sub
@@ -280,7 +280,7 @@ Partial Public Class frmCustDisplay
         bDirtyFonts = True
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
         ' Font keys are written only after a font or style change. Logo and style are written on
         ' every Close.
         If (bDirtyFonts) Then CommitChanges()
@@ -291,22 +291,22 @@ Partial Public Class frmCustDisplay
     ''' <summary>
     ''' Nothing is saved on this path.
     ''' </summary>
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
 
-    Private Sub uFont5_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub uFont5_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles uFont5.SelectionChangeCommitted
         TabsLock()
         ProcessTitleFont()
     End Sub
 
-    Private Sub uFont5_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub uFont5_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles uFont5.Validated
         TabsLock()
         ProcessTitleFont()
     End Sub
 
-    Private Sub numFont5_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numFont5_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numFont5.ValueChanged
         TabsLock()
         ProcessTitleFont()
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class frmCustDisplay
         iniAmpsFx.SaveSetting("Fonts", "TitleSize", FontSize.ToString)
     End Sub
 
-    Private Sub Style_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Style_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbStyle1.Click, rbStyle2.Click, rbStyle3.Click, rbStyle4.Click, rbStyle5.Click, rbStyle6.Click, rbStyle7.Click, rbStyle8.Click
         Dim item As RadioButton = CType(sender, RadioButton)
         ' The implicit conversion from Tag requires each style radio's Tag to hold its style
         ' number, 1 to 8.
@@ -363,7 +363,7 @@ Partial Public Class frmCustDisplay
         Next
     End Sub
 
-    Private Sub SampleCheck_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SampleCheck_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBank0.Click, chkBank1.Click, chkBank2.Click, chkBank3.Click, chkSection0.Click, chkSection1.Click, chkSection2.Click, chkSection3.Click
         Dim item As Infragistics.Win.UltraWinEditors.UltraCheckEditor = CType(sender, Infragistics.Win.UltraWinEditors.UltraCheckEditor)
         If item.Checked Then
             item.Checked = False
@@ -379,22 +379,22 @@ Partial Public Class frmCustDisplay
         ProcessTitleFont()
     End Sub
 
-    Private Sub uFont3_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub uFont3_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles uFont3.SelectionChangeCommitted
         TabsLock()
         ProcessButtonFont()
     End Sub
 
-    Private Sub uFont3_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub uFont3_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles uFont3.Validated
         TabsLock()
         ProcessButtonFont()
     End Sub
 
-    Private Sub numFont3_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub numFont3_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numFont3.ValueChanged
         TabsLock()
         ProcessButtonFont()
     End Sub
 
-    Private Sub chkBold3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkBold3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkBold3.CheckedChanged
         TabsLock()
         ProcessButtonFont()
     End Sub
@@ -415,7 +415,7 @@ Partial Public Class frmCustDisplay
         Dim dialog As New OpenFileDialog()
 
         dialog.Title = "Open logo file"
-        dialog.InitialDirectory = "c:\"
+        dialog.InitialDirectory = MapPath("c:\")
         ' FilterIndex is 1-based, so 2 selects the second entry. Any file can be picked, and
         ' non-images are rejected when CheckLoadLogo loads them.
         dialog.Filter = "All files (*.*)|*.*|All files (*.*)|*.*"

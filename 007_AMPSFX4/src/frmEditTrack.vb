@@ -409,7 +409,7 @@ Friend Class frmEditTrack
         path = ThisTrack.GraphicPath
         If path = "" Then
             Me.OpenGraphicDialog.FileName = ""
-            Me.OpenGraphicDialog.InitialDirectory = sBasePath & "graphics\"
+            Me.OpenGraphicDialog.InitialDirectory = MapPath(sBasePath & "graphics\")
         Else
             Me.OpenGraphicDialog.FileName = path
         End If
@@ -440,7 +440,7 @@ Friend Class frmEditTrack
         path = ThisTrack.Path
         If path = "" Then
             Me.OpenFileDialog.FileName = ""
-            Me.OpenFileDialog.InitialDirectory = sBasePath & "sounds\"
+            Me.OpenFileDialog.InitialDirectory = MapPath(sBasePath & "sounds\")
         Else
             Me.OpenFileDialog.FileName = path
         End If

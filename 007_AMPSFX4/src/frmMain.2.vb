@@ -104,7 +104,7 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This must come first, because every later step reads its settings from iniAmpsFx.
-        iniAmpsFx = New XMLINI("C:\AMPS\xml\SettingsAmpsFx.xml")
+        iniAmpsFx = New XMLINI(MapPath("C:\AMPS\xml\SettingsAmpsFx.xml"))
 
         'AMPS Engine OCX object (hide it)
         AxABAX1.Visible = False

@@ -419,7 +419,7 @@ Partial Public Class frmMain
     Private Sub mnuFileLoadLibrary_Click(sender As Object, e As EventArgs) Handles mnuFileLoadLibrary.Click
 
         Dim OpenFileDialog1 As New OpenFileDialog
-        OpenFileDialog1.InitialDirectory = sBasePath & "xml\"
+        OpenFileDialog1.InitialDirectory = MapPath(sBasePath & "xml\")
         OpenFileDialog1.Filter = "XML files (*.xml)|*.xml"
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             DoLoadLibrary(OpenFileDialog1.FileName)

@@ -130,7 +130,7 @@ Partial Public Class frmMain
         Dim mySaveFileDialog As New SaveFileDialog
 
         ' Filter
-        mySaveFileDialog.InitialDirectory = modCommon.sBasePath & "xml\"
+        mySaveFileDialog.InitialDirectory = MapPath(modCommon.sBasePath & "xml\")
         mySaveFileDialog.Filter = "XML files (*.xml)|*.xml"
 
         ' Seed with the show name, if we have one
@@ -156,7 +156,7 @@ Partial Public Class frmMain
 
         ' Filter
         If sMyFileName = "" Then
-            mySaveFileDialog.InitialDirectory = modCommon.sBasePath & "xml\"
+            mySaveFileDialog.InitialDirectory = MapPath(modCommon.sBasePath & "xml\")
             mySaveFileDialog.Filter = "XML files (*.xml)|*.xml"
 
             ' Do the save
@@ -318,7 +318,7 @@ Partial Public Class frmMain
         Dim sEXE As String
 
         sEXE = ""
-        sEXE = My.Application.Info.DirectoryPath + "\abkey.exe"
+        sEXE = MapPath(My.Application.Info.DirectoryPath + "\abkey.exe")
 
         If IO.File.Exists(sEXE) Then
             ' A failure to start the program is ignored silently.
@@ -340,8 +340,8 @@ Partial Public Class frmMain
         Dim sLicenseType As String
 
         ' Check for existing registration file
-        sPath = "C:\AMPS_47\"
-        If Not IO.File.Exists(sPath & "registration.txt") Then
+        sPath = MapPath("C:\AMPS_47\")
+        If Not IO.File.Exists(sPath & "Registration.txt") Then
             ' No registration file found
             Call LaunchSoftReg()
             End
@@ -478,7 +478,7 @@ Partial Public Class frmMain
 
         Try
             ' Specify the input file.
-            myFile = New IO.FileInfo("c:\AMPS_47\Registration.txt")
+            myFile = New IO.FileInfo(MapPath("c:\AMPS_47\Registration.txt"))
             ' Check if the license file exists. 
             If Not myFile.Exists Then
                 ' Didn't Find the file.

@@ -125,5 +125,11 @@ Partial Public Class frmMain
     ''' Explicitly Nothing. Like LiveSounds, it needs a Nothing check before use.
     ''' </summary>
     Private reg As Collection = Nothing
+    ''' <summary>
+    ''' A looping slot's running time: when it began (its LoopStart cell), now, and the time between.
+    ''' </summary>
+    Private LoopStart As Date
+    Private LoopNow As Date
+    Private LoopElapsed As TimeSpan
 
 End Class

@@ -23,12 +23,30 @@ Module modCommon
     Public myAudioMode As AudioMode
 
     Public Const HKEY_LOCAL_MACHINE As Int32 = &H80000002
+
+    ''' <summary>
+    ''' Maps a fixed Windows path such as C:\AMPS\fx\ to the same folder tree under the user's home
+    ''' folder when not on Windows, with / between its folders. On Windows the path stays as it is.
+    ''' </summary>
+    Public Function MapPath(ByVal sPath As String) As String
+        If IO.Path.DirectorySeparatorChar = "\"c Then Return sPath
+        If sPath Like "[A-Za-z]:\*" Then sPath = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "/" & sPath.Substring(3)
+        Return sPath.Replace("\"c, "/"c)
+    End Function
+
     Private Declare Auto Function GetShortPathName Lib "kernel32.dll" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Int32) As Int32
     Public Function GetSafePath(ByVal sourcePath As String) As String
         Dim result As String
         Dim resultLen As Int32
         ' Define a string to store the short path name.
         Dim ShortPath As String
+
+        ' kernel32 is there only on Windows. Elsewhere a path is its own short form, and a path
+        ' that does not exist fails as the call does.
+        If IO.Path.DirectorySeparatorChar <> "\"c Then
+            If IO.File.Exists(sourcePath) Then Return sourcePath
+            Return ""
+        End If
 
         ' Get short path name
         ShortPath = Space(100)
@@ -44,7 +62,7 @@ Module modCommon
         Dim strSys As String
 
         strSys = iniAmpsFx.GetSetting("General/RootPath", "C:\AMPS\")
-        strSys = strSys & "fx\graphics\"
+        strSys = MapPath(strSys & "fx\graphics\")
 
         ' lowercase
         strSys = strSys.ToLower
@@ -94,6 +112,7 @@ Module modCommon
 
     End Sub
     Public Sub CheckMakePath(ByVal sPath As String)
+        sPath = MapPath(sPath)
         If My.Computer.FileSystem.DirectoryExists(sPath) = False Then
             MkDir(sPath)
         End If
