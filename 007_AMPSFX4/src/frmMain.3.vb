@@ -687,8 +687,9 @@ Partial Public Class frmMain
 	Private Sub CatchKey(ByRef e As System.Windows.Forms.KeyEventArgs)
 		Dim iTrack As Integer = -1
 		' 48 to 57 are the top-row digit keys (Keys.D0 to D9), and 96 to 105 are the number pad
-		' (NumPad0 to 9). Both sets map to the same track.
-		Select Case e.KeyValue
+		' (NumPad0 to 9). Both sets map to the same track. KeyCode holds the key alone: under Mono
+		' KeyValue also carries the Ctrl bit, so Ctrl+digit would match nothing.
+		Select Case e.KeyCode
 			Case 48, 96 : iTrack = 0 : e.Handled = True
 			Case 49, 97 : iTrack = 1 : e.Handled = True
 			Case 50, 98 : iTrack = 2 : e.Handled = True
