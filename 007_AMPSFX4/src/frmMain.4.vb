@@ -294,24 +294,12 @@ Partial Public Class frmMain
         For ibank As Integer = 0 To iMAXBANKS
             bankelem = xmlLibrary.CreateElement("Bank")
 
-            Dim Bankhassection As Boolean = False
             bankelem.SetAttribute("Name", iGridFX.Cells(ibank * 100, "Bank").Value)
-            ' A bank whose name is no longer its default digit is written even when it has no
-            ' tracks, so renamed empty banks survive a save and load.
-            If iGridFX.Cells(ibank * 100, "Bank").Value <> ibank.ToString() Then
-                Bankhassection = True
-            End If
 
             For isection As Integer = 0 To iMAXSECTIONS
                 secelem = xmlLibrary.CreateElement("Section")
 
-                Dim SectionHasTrack As Boolean = False
                 secelem.SetAttribute("Name", iGridFX.Cells(ibank * 100 + isection * 10, "Section").Value)
-                ' The same rule applies to sections. A renamed section is kept even when it is
-                ' empty.
-                If iGridFX.Cells(ibank * 100 + isection * 10, "Section").Value <> isection.ToString() Then
-                    SectionHasTrack = True
-                End If
 
                 For itrack As Integer = 0 To iMAXTRACKS
                     Dim trackRow As iGRow = iGridFX.Rows(ibank * 100 + isection * 10 + itrack)
@@ -334,22 +322,18 @@ Partial Public Class frmMain
                         commentelm = xmlLibrary.CreateTextNode(trackRow.Cells("Comment").Value)
                         trackelem.AppendChild(commentelm)
 
-                        SectionHasTrack = True
                         secelem.AppendChild(trackelem)
 
                     End If
                 Next
 
-                If SectionHasTrack = True Then
-                    Bankhassection = True
-                    bankelem.AppendChild(secelem)
-                End If
+                ' Every bank and section is written, empty or not: DoLoadLibrary places them by
+                ' their order in the file, so one left out would move those after it.
+                bankelem.AppendChild(secelem)
 
             Next
 
-            If Bankhassection = True Then
-                parentelem.AppendChild(bankelem)
-            End If
+            parentelem.AppendChild(bankelem)
 
         Next
 
