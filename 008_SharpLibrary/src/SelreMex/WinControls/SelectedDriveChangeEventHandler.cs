@@ -1,4 +1,6 @@
-namespace SelreMex.WinControls
+using System.IO;
+
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Receives the newly selected drive as a DriveInfo.

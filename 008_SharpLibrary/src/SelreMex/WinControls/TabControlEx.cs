@@ -7,14 +7,14 @@ using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 
-using SelreMex.Collections;
+using SharpLibrary.Collections;
 
-using SelreMex.General;
-using SelreMex.Win32;
+using SharpLibrary.General;
+using SharpLibrary.Win32;
 
 #endregion
 
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
 	public partial class TabControlEx : ControlEx, ISupportInitialize
 	{
@@ -84,7 +84,7 @@ namespace SelreMex.WinControls
 			Rectangle backgroundRectangle2 = backgroundRectangle;
 			// With the XP theme active, the background is grown or shifted by one or two pixels on
 			// the side that meets the page, so it covers the themed border edge.
-			if (tabsStyle == TabsStyle.XPTheme && SelreMex.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
+			if (tabsStyle == TabsStyle.XPTheme && SharpLibrary.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
 			{
 				if (tabsLocation == TabsLocation.Top)
 				{
@@ -106,7 +106,7 @@ namespace SelreMex.WinControls
 			DrawTabsBackground(g, backgroundRectangle2, false);
 			
 			// The border line is drawn only when a theme border colour has been set.
-			if (tabsStyle == TabsStyle.XPTheme && SelreMex.Win32.WindowsAPI.IsWindowsXPThemeEnabled() && xpThemeBorderColor != Color.Empty)
+			if (tabsStyle == TabsStyle.XPTheme && SharpLibrary.Win32.WindowsAPI.IsWindowsXPThemeEnabled() && xpThemeBorderColor != Color.Empty)
 			{
 				using (Pen borderPen = new Pen(xpThemeBorderColor))
 				{
@@ -223,7 +223,7 @@ namespace SelreMex.WinControls
 						if (tabsStyle == TabsStyle.Office2003)
 						{
 							Rectangle cr = new Rectangle(closeRect.Left, closeRect.Top, closeRect.Width, closeRect.Height);
-							base.DrawOffice2003GlyphBackground(g, tabsArea, cr, -1);
+							this.DrawOffice2003GlyphBackground(g, tabsArea, cr, -1);
 						} 
 						else
 						{
@@ -319,7 +319,7 @@ namespace SelreMex.WinControls
 					if (tabsStyle == TabsStyle.Office2003)
 					{
 						Rectangle rr = new Rectangle(rightArrowRect.Left, rightArrowRect.Top, rightArrowRect.Width, rightArrowRect.Height);
-						base.DrawOffice2003GlyphBackground(g, tabsArea, rr, -1);
+						this.DrawOffice2003GlyphBackground(g, tabsArea, rr, -1);
 					} 
 					else
 					{
@@ -412,7 +412,7 @@ namespace SelreMex.WinControls
 					if (tabsStyle == TabsStyle.Office2003)
 					{
 						Rectangle lr = new Rectangle(leftArrowRect.Left, leftArrowRect.Top, leftArrowRect.Width, leftArrowRect.Height);
-						base.DrawOffice2003GlyphBackground(g, tabsArea, lr, -1);
+						this.DrawOffice2003GlyphBackground(g, tabsArea, lr, -1);
 					} 
 					else
 					{
@@ -503,7 +503,7 @@ namespace SelreMex.WinControls
 				tabWidth = GetGreatestTabWidth();
 				numberOfMutilineRows = 1;
 			}
-			else if (tabsFitting == TabsFitting.Shrink)
+			else if (tabsFitting == TabsFitting.ShrinkTabs)
 			{
 				FirstVisiblePageIndex = 0;
 				// Shrink keeps the computed width only when there are pages and they do not fit.
@@ -619,7 +619,7 @@ namespace SelreMex.WinControls
 			// Set the correct initial top
 			int backgroundMargin = firstTabMargin;
 			// The XP theme draws its own background, so tabs start without the first-tab margin.
-			if (tabsStyle == TabsStyle.XPTheme && SelreMex.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
+			if (tabsStyle == TabsStyle.XPTheme && SharpLibrary.Win32.WindowsAPI.IsWindowsXPThemeEnabled())
 			{
 				backgroundMargin = 0;
 			}

@@ -1,4 +1,4 @@
-namespace SelreMex.WinControls
+namespace SharpLibrary.WinControls
 {
   /// <summary>
   /// Shared style choice used across the controls.
@@ -7,6 +7,7 @@ namespace SelreMex.WinControls
   {
     Standard,
     XPTheme,
-    Office2003
+    Office2003,
+    IDE
   }
 }

@@ -1,4 +1,5 @@
 using System;
+using System.ComponentModel;
 using System.Windows.Forms;
 using System.ComponentModel.Design;
 
@@ -89,25 +90,6 @@ namespace SharpLibrary.WinControls
         SunkenOuter,
     }
 
-    /// <summary>
-    /// Describes the orientation of a control
-    /// </summary>
-    public enum Orientation
-    {
-        /// <summary>
-        /// Inside SharpLibrary.WinControls this Orientation hides System.Windows.Forms.Orientation.
-        /// Code in this namespace that needs the framework type must qualify it. Vertical is the
-        /// zero value, so an unset field of this type is Vertical.
-        /// </summary>
-        Vertical,
-
-        /// <summary>
-        /// Horizontal is 1. Converting between this enum and another orientation enum by number,
-        /// rather than by name, would give the wrong member.
-        /// </summary>
-        Horizontal,
-    }
-
     #endregion //Public Enumerations
 
     #region LineControl Supporting Stuff
@@ -119,5 +101,13 @@ namespace SharpLibrary.WinControls
     #endregion //LineControl Supporting Stuff
 
     #region LineControl Class
+    /// <summary>
+    /// A control that shows a dividing line. Its property enum and delegate name it; no file
+    /// uses more of it.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class LineControl : Control
+    {
+    }
     #endregion //LineControl Class
 }
