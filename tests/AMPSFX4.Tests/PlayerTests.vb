@@ -214,6 +214,10 @@ Public Class PlayerTests
     Public Sub EditTrackPlaysStopsAndSavesTheSlot()
         main.ProcessFileAdd(0, Wav("Door", 1))
         Dim sThunder As String = Wav("Thunder", 3)
+        Dim sPicture As String = sRoot & "fx/graphics/cloud.png"
+        Using picture As New Bitmap(32, 32)
+            picture.Save(sPicture, Imaging.ImageFormat.Png)
+        End Using
         Dim sPlaying As String = ""
 
         Answer(Sub() Raise(main.lblTrack0, "OnDoubleClick", EventArgs.Empty),
@@ -221,6 +225,8 @@ Public Class PlayerTests
                    Dim edit As frmEditTrack = CType(f, frmEditTrack)
                    sPlaying = edit.txtName.Text & "|"
                    Answer(Sub() edit.cmdBrowseFile.PerformClick(), Sub(d) ChooseFile(d, sThunder))
+                   Answer(Sub() edit.cmdPick.PerformClick(), Sub(d) ChooseFile(d, sPicture))
+                   sPlaying &= edit.txtGraphic.Text & "|"
                    edit.btnPlay.PerformClick()
                    sPlaying &= Cell(0, "SoundNumb") & "|"
                    edit.txtName.Text = "Storm"
@@ -234,10 +240,10 @@ Public Class PlayerTests
                    edit.cmdOK.PerformClick()
                End Sub)
 
-        Assert.Matches("^Door\|[1-9][0-9]*\|0$", sPlaying)
-        Assert.Equal("Storm|Act 2|" & sThunder & "|1|LOOP|3|150|105|1100",
-                     String.Join("|", Cell(0, "Name"), Cell(0, "Comment"), Cell(0, "FullPath"), Cell(0, "Loop"), Cell(0, "VisualLength"), Cell(0, "Length"), Cell(0, "Volume"), Cell(0, "Speed"), Cell(0, "Pitch")))
-        Assert.Equal("Storm|Act 2|LOOP|AMPSfx - Untitled*", String.Join("|", main.lblTrack0.Text, main.lblComments0.Text, main.lblEnds0.Text, main.Text))
+        Assert.Matches("^Door\|cloud.png\|[1-9][0-9]*\|0$", sPlaying)
+        Assert.Equal("Storm|Act 2|" & sThunder & "|" & sPicture & "|1|LOOP|3|150|105|1100",
+                     String.Join("|", Cell(0, "Name"), Cell(0, "Comment"), Cell(0, "FullPath"), Cell(0, "Graphic"), Cell(0, "Loop"), Cell(0, "VisualLength"), Cell(0, "Length"), Cell(0, "Volume"), Cell(0, "Speed"), Cell(0, "Pitch")))
+        Assert.Equal("Storm|Act 2|LOOP|AMPSfx - Untitled*|{Width=32, Height=32}", String.Join("|", main.lblTrack0.Text, main.lblComments0.Text, main.lblEnds0.Text, main.Text, main.pbTrack0.Image.Size))
     End Sub
 
     <Fact>
