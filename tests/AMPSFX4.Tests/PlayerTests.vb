@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports Infragistics.Win.UltraWinEditors
 
 ''' <summary>
 ''' The player's jobs, each through frmMain and its dialogs as the program calls them. A start stops
