@@ -94,6 +94,27 @@ Public Module Behind
     End Function
 
     ''' <summary>
+    ''' Runs the media scanner on a folder as Tools > Media Scanner does (the folder typed
+    ''' in, Scan clicked, Close clicked when it is done) and returns its "new files" line.
+    ''' </summary>
+    Public Function Scan(ByVal sFolder As String) As String
+        Dim sNew As String = Nothing
+        Using New Answer(Function(f As Form)
+                             If TypeOf f IsNot frmFolderScan Then Return False
+                             CType(f, frmFolderScan).txtSourcePath.Text = sFolder
+                             Return Answer.Click(f, "Scan")
+                         End Function,
+                         Function(f As Form)
+                             sNew = CType(f, frmFolderScan).lblNewFiles.Text
+                             Return Answer.Click(f, "Close")
+                         End Function)
+            Run("DoStartMediaScan")
+        End Using
+        WaitForSearch()
+        Return sNew
+    End Function
+
+    ''' <summary>
     ''' Lets the window's messages run until the search worker and its pending requests, and the
     ''' autocomplete worker, are done.
     ''' </summary>

@@ -12,7 +12,7 @@ Imports WeltaRel
 ''' "create NAME" creates the library NAME in File > Database > Select, which restarts the program,
 ''' and "select NAME" selects it there;
 ''' "report" writes the grid's state to ~/report.txt and exits;
-''' "show" shows the window until it is closed.
+''' "scan FOLDER" scans the folder into the library, and "show" shows the window until it is closed.
 ''' </summary>
 Public Module Harness
 
@@ -63,7 +63,8 @@ Public Module Harness
                     "Ext=" & f.iGridLibrary.Cols("FileExt").Visible, "toolbar=" & f.mnuViewTool1.Checked,
                     "sidebar=" & f.mnuViewSideBar.Checked, "groups=" & f.mnuViewColGroups.Checked})
                 File.Move(Path.Combine(sHome, "report.tmp"), Path.Combine(sHome, "report.txt"))
-            Case "show"
+            Case "scan", "show"
+                If sWords(0) = "scan" Then Scan(sRun.Substring(5))
                 Application.Run(f)
         End Select
         End

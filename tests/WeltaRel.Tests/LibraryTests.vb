@@ -26,25 +26,8 @@ Public Class LibraryTests
         Directory.Delete(sMusic, True)
     End Sub
 
-    ''' <summary>
-    ''' Runs the media scanner on the music folder as Tools > Media Scanner does (the folder typed
-    ''' in, Scan clicked, Close clicked when it is done) and returns its "new files" line.
-    ''' </summary>
     Private Function Scan() As String
-        Dim sNew As String = Nothing
-        Using New Answer(Function(f As Form)
-                             If TypeOf f IsNot frmFolderScan Then Return False
-                             CType(f, frmFolderScan).txtSourcePath.Text = sMusic
-                             Return Answer.Click(f, "Scan")
-                         End Function,
-                         Function(f As Form)
-                             sNew = CType(f, frmFolderScan).lblNewFiles.Text
-                             Return Answer.Click(f, "Close")
-                         End Function)
-            Run("DoStartMediaScan")
-        End Using
-        WaitForSearch()
-        Return sNew
+        Return Behind.Scan(sMusic)
     End Function
 
     ''' <summary>
