@@ -102,11 +102,17 @@ namespace SharpLibrary.Win32
 		private static extern bool MessageBeepNative(int type);
 
 		/// <summary>
-		/// Off Windows no child window carries a dialog item id, so none is found.
+		/// Off Windows the one dialog item found is the edit window (1001) of a combo box, which
+		/// Mono keeps in a field.
 		/// </summary>
 		public static IntPtr GetDlgItem(IntPtr hDlg, int nIDDlgItem)
 		{
-			return OSVersion.IsWindows() ? GetDlgItemNative(hDlg, nIDDlgItem) : IntPtr.Zero;
+			if (OSVersion.IsWindows())
+				return GetDlgItemNative(hDlg, nIDDlgItem);
+			ComboBox combo = FromHandle(hDlg) as ComboBox;
+			FieldInfo edit = typeof(ComboBox).GetField("textbox_ctrl", BindingFlags.NonPublic | BindingFlags.Instance);
+			Control editControl = nIDDlgItem == 1001 && combo != null && edit != null ? (Control)edit.GetValue(combo) : null;
+			return editControl != null ? editControl.Handle : IntPtr.Zero;
 		}
 
 		/// <summary>
@@ -135,12 +141,34 @@ namespace SharpLibrary.Win32
 
 		private static int SendManagedMessage(IntPtr hWnd, int msg, int wParam, IntPtr lParam)
 		{
+			if (msg == EM_SETMARGINS)
+				return SetManagedMargins(FromHandle(hWnd) as TextBoxBase, wParam, lParam.ToInt32());
 			NativeWindow window = NativeWindow.FromHandle(hWnd);
 			if (window == null)
 				return 0;
 			object[] args = new object[] { Message.Create(hWnd, msg, new IntPtr(wParam), lParam) };
 			typeof(NativeWindow).GetMethod("WndProc", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(window, args);
 			return ((Message)args[0]).Result.ToInt32();
+		}
+
+		/// <summary>
+		/// Mono's text box keeps its margins in its document, which lays the text out between
+		/// them (scrolled text is not clipped to them).
+		/// </summary>
+		private static int SetManagedMargins(TextBoxBase box, int margins, int widths)
+		{
+			const BindingFlags field = BindingFlags.NonPublic | BindingFlags.Instance;
+			FieldInfo documentField = typeof(TextBoxBase).GetField("document", field);
+			object document = box != null && documentField != null ? documentField.GetValue(box) : null;
+			if (document == null)
+				return 0;
+			if ((margins & EC_LEFTMARGIN) != 0)
+				document.GetType().GetField("left_margin", field).SetValue(document, widths & 0xFFFF);
+			if ((margins & EC_RIGHTMARGIN) != 0)
+				document.GetType().GetField("right_margin", field).SetValue(document, widths >> 16);
+			typeof(TextBoxBase).GetMethod("CalculateDocument", field).Invoke(box, null);
+			box.Invalidate();
+			return 0;
 		}
 
 		/// <summary>
@@ -164,6 +192,16 @@ namespace SharpLibrary.Win32
 		}
 
 		/// <summary>
+		/// The control that owns the handle, null for none: Mono's Control.FromHandle throws for
+		/// a window that another NativeWindow owns.
+		/// </summary>
+		private static Control FromHandle(IntPtr hWnd)
+		{
+			NativeWindow window = NativeWindow.FromHandle(hWnd);
+			return window != null && window.GetType().DeclaringType == typeof(Control) ? Control.FromHandle(hWnd) : null;
+		}
+
+		/// <summary>
 		/// Turns off redrawing of the window until EndUpdate.
 		/// </summary>
 		public static void BeginUpdate(IntPtr hWnd)
@@ -180,7 +218,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return GetParentNative(hWnd);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			return control != null && control.Parent != null ? control.Parent.Handle : IntPtr.Zero;
 		}
 
@@ -193,9 +231,9 @@ namespace SharpLibrary.Win32
 			if (OSVersion.IsWindows())
 				return SetParentNative(hWndChild, hWndNewParent);
 			IntPtr oldParent = GetParent(hWndChild);
-			Control child = Control.FromHandle(hWndChild);
+			Control child = FromHandle(hWndChild);
 			if (child != null)
-				child.Parent = Control.FromHandle(hWndNewParent);
+				child.Parent = FromHandle(hWndNewParent);
 			return oldParent;
 		}
 
@@ -234,7 +272,7 @@ namespace SharpLibrary.Win32
 			if (OSVersion.IsWindows())
 				return SetFocusNative(hWnd);
 			IntPtr oldFocus = GetFocus();
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Focus();
 			return oldFocus;
@@ -251,7 +289,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return IsWindowVisibleNative(hWnd);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			return control != null && control.Visible ? 1 : 0;
 		}
 
@@ -259,7 +297,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return GetWindowTextNative(hWnd, lpString, nMaxCount);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			string text = control != null ? control.Text : string.Empty;
 			if (text.Length > nMaxCount - 1)
 				text = text.Substring(0, nMaxCount - 1);
@@ -272,7 +310,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return SetWindowTextNative(hWnd, lpString);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Text = lpString;
 			return control != null;
@@ -348,7 +386,7 @@ namespace SharpLibrary.Win32
 				GetWindowRectNative(hWnd, ref rect);
 				return ConversionUtil.RectangleFromRECT(rect);
 			}
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return Rectangle.Empty;
 			return control.Parent != null ? control.Parent.RectangleToScreen(control.Bounds) : control.Bounds;
@@ -365,7 +403,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return GetClientRectNative(hWnd, ref rect);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return false;
 			rect = ConversionUtil.RECTFromRectangle(control.ClientRectangle);
@@ -380,7 +418,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return SetWindowPosNative(hWnd, hWndInsertAfter, x, y, cx, cy, flags);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return false;
 			if ((flags & SetWindowPosFlags.SWP_NOMOVE) == 0)
@@ -421,7 +459,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return ChildWindowFromPointExNative(hWndParent, point, flags);
-			Control parent = Control.FromHandle(hWndParent);
+			Control parent = FromHandle(hWndParent);
 			Point clientPoint = new Point(point.x, point.y);
 			if (parent == null || !parent.ClientRectangle.Contains(clientPoint))
 				return IntPtr.Zero;
@@ -439,7 +477,7 @@ namespace SharpLibrary.Win32
 		{
 			if (!OSVersion.IsWindows())
 			{
-				Control control = Control.FromHandle(hWnd);
+				Control control = FromHandle(hWnd);
 				BorderStyle frame = borderStyle == BorderStyleEx.None ? BorderStyle.None :
 					borderStyle == BorderStyleEx.FixedSingle || borderStyle == BorderStyleEx.StaticEdge ? BorderStyle.FixedSingle : BorderStyle.Fixed3D;
 				PropertyInfo monoBorder = typeof(Control).GetProperty("InternalBorderStyle", BindingFlags.NonPublic | BindingFlags.Instance);
@@ -494,7 +532,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return InvalidateRectNative(hWnd, lpRect, bErase);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Invalidate();
 			return 1;
@@ -504,7 +542,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return InvalidateRectNative(hWnd, ref lpRect, bErase);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control != null)
 				control.Invalidate(ConversionUtil.RectangleFromRECT(lpRect));
 			return 1;
@@ -514,7 +552,7 @@ namespace SharpLibrary.Win32
 		{
 			if (OSVersion.IsWindows())
 				return RedrawWindowNative(hWnd, ref rcUpdate, hrgnUpdate, flags);
-			Control control = Control.FromHandle(hWnd);
+			Control control = FromHandle(hWnd);
 			if (control == null)
 				return false;
 			control.Invalidate(ConversionUtil.RectangleFromRECT(rcUpdate), (flags & RedrawWindowFlags.AllChildren) != 0);
