@@ -404,7 +404,7 @@ Module DBStuff
     End Sub
 
     ''' <summary>
-    ''' As dbSaveFileTagAccess, with the stamp as ticks.
+    ''' As dbSaveFileTagAccess, with the stamp as ticks; an error is listed with the statement.
     ''' </summary>
     Private Sub dbSaveFileTagSQLite(ByVal index As Integer, ByVal myTag As MediaFileTag)
         Dim con As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew
@@ -428,6 +428,9 @@ Module DBStuff
             myCmd.Parameters.Add("@p13", vText).Value = myTag.Encoder
             myCmd.Parameters.Add("@p14", vText).Value = myTag.FileFormat
             myCmd.ExecuteNonQuery()
+        Catch e As Exception
+            ' As in dbSaveFileTagAccess, the error goes to the error list and the caller carries on.
+            fError.ShowError("Update Exception Error", e.Message, sSQL)
         Finally
             con.Release()
         End Try
