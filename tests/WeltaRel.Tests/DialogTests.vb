@@ -17,14 +17,14 @@ Public Class DialogTests
     <Fact>
     Public Sub TheColumnsDialogShowsTheTickedColumnsAndHidesTheOthers()
         Dim listed As New List(Of String)
-        library.Answer(Of frmColumns)(Sub(f)
-                                          listed.AddRange(f.clbColumns.Items.Cast(Of String))
-                                          f.clbColumns.SetItemChecked(listed.IndexOf("Path"), False)
-                                          f.clbColumns.SetItemChecked(listed.IndexOf("Collection"), True)
-                                          f.cmdOK.PerformClick()
-                                      End Sub)
-
-        library.main.mnuViewColumns.PerformClick()
+        Using New Answer(Library.Dialog(Of frmColumns)(Sub(f)
+                                                          listed.AddRange(f.clbColumns.Items.Cast(Of String))
+                                                          f.clbColumns.SetItemChecked(listed.IndexOf("Path"), False)
+                                                          f.clbColumns.SetItemChecked(listed.IndexOf("Collection"), True)
+                                                          f.cmdOK.PerformClick()
+                                                      End Sub))
+            library.main.mnuViewColumns.PerformClick()
+        End Using
 
         Assert.Equal({"Collection", "Path", "Filename"}, listed.Take(3))
         Assert.DoesNotContain("ID", listed)
@@ -37,13 +37,13 @@ Public Class DialogTests
     Public Sub ASampleExpressionPickedForAFilterRuleBecomesItsValue()
         Dim fRule As New frmEditRx With {._FilterRule = FilterRuleType.RegEx}
         fRule.Show()
-        library.Answer(Of frmRegExSamples)(Sub(f)
-                                               f.lvSamples.Items(4).Selected = True
-                                               f.cmdOK.PerformClick()
-                                           End Sub)
-
-        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fRule.lblRegExSamples,
-            New Object() {New LinkLabelLinkClickedEventArgs(fRule.lblRegExSamples.Links(0))})
+        Using New Answer(Library.Dialog(Of frmRegExSamples)(Sub(f)
+                                                               f.lvSamples.Items(4).Selected = True
+                                                               f.cmdOK.PerformClick()
+                                                           End Sub))
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fRule.lblRegExSamples,
+                New Object() {New LinkLabelLinkClickedEventArgs(fRule.lblRegExSamples.Links(0))})
+        End Using
 
         Assert.Equal("remix|edit|mix", fRule.txtValue.Text)
         Assert.Equal("remix|edit|mix", fRule._FilterValue)
@@ -59,22 +59,37 @@ Public Class DialogTests
         Assert.False(bHelpBusy)
 
         Dim about As String = Nothing
-        library.Answer(Of frmAbout)(Sub(f)
-                                        about = f.lblName.Text & " " & f.lblVersion.Text & vbLf & f.txtAbout.Text
-                                        f.btnOK.PerformClick()
-                                    End Sub)
-        library.main.mnuHelpAbout.PerformClick()
+        Using New Answer(Library.Dialog(Of frmAbout)(Sub(f)
+                                                        about = f.lblName.Text & " " & f.lblVersion.Text & vbLf & f.txtAbout.Text
+                                                        f.btnOK.PerformClick()
+                                                    End Sub))
+            library.main.mnuHelpAbout.PerformClick()
+        End Using
         Assert.StartsWith("WeltaRel Version 1.0" & vbLf & "WeltaRel" & vbCrLf & "AlteNor Media Player System", about)
 
-        ' A failed update of the database is listed as DBStuff reports it; the list pages back and
-        ' forth, and closing it only hides it.
-        fError.ShowError("Update Exception Error", "no such column: tag_Foo", "UPDATE MyMedia SET tag_Foo=@p1")
-        fError.ShowError("Update Exception Error", "database is locked", "UPDATE MyMedia SET tag_Type=@p1")
+        ' The analyzer's updates of a library that has turned read-only are listed, and it goes on;
+        ' the list pages back and forth, and closing it only hides it.
+        library.Mp3("a.mp3", 10)
+        library.Mp3("b.mp3", 10)
+        library.Scan()
+        Dim con As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew()
+        Dim cmd As Data.IDbCommand = CType(con.GetCommand, Data.IDbCommand)
+        cmd.CommandText = "PRAGMA query_only = ON"
+        cmd.ExecuteNonQuery()
+        con.Release()
+        Using New Answer(Library.Dialog(Of frmTrackAnalyze)(Sub(f)
+                                                               f.chkForceScan.Checked = True
+                                                               f.chkAnalyzeLength.Checked = False
+                                                               f.cmdOK.PerformClick()
+                                                           End Sub))
+            library.main.mnuToolsTagScan.PerformClick()
+        End Using
         Assert.True(fError.Visible)
         Assert.Equal("Error 2 of 2.", fError.lblStatus.Text)
         fError.btLast.PerformClick()
         Assert.Equal("Error 1 of 2.", fError.lblStatus.Text)
-        Assert.Equal("no such column: tag_Foo", fError.txtMessage.Text)
+        Assert.Equal("SQLite Error 8: 'attempt to write a readonly database'.", fError.txtMessage.Text)
+        Assert.StartsWith("UPDATE MyMedia SET tag_Type=@p1", fError.txtInfo.Text)
         fError.cmdClose.PerformClick()
         Assert.False(fError.Visible)
         Assert.False(fError.IsDisposed)

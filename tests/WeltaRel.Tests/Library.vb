@@ -1,56 +1,34 @@
 Imports System.IO
-Imports System.Reflection
-Imports TenTec.Windows.iGridLib
 Imports WeltaRel
 
 ''' <summary>
-''' The library window behind the licence gate: frmMain's default instance (the one the other forms
-''' reach), shown without its Load, whose licence check refuses every start here; the start's grid
-''' and settings steps are run as Load runs them, on fresh settings. It holds a folder for the test's
-''' tracks, and answers the modal dialogs the jobs open.
+''' The library window started behind the licence gate (see Behind) on a new library, and shown,
+''' with the player and the error list of that start; and a folder for the test's tracks.
 ''' </summary>
 Friend Class Library
     Implements IDisposable
 
     Public ReadOnly main As frmMain
     Public ReadOnly sFolder As String = Path.Combine(Path.GetTempPath(), "weltarel-" & Guid.NewGuid().ToString("N"))
-    ''' <summary>
-    ''' The dialogs to answer, in order: which form, and what to do on it.
-    ''' </summary>
-    Private ReadOnly answers As New List(Of Tuple(Of Func(Of Form, Boolean), Action(Of Form)))
-    Private WithEvents timer As New Timer With {.Interval = 50}
 
     Public Sub New()
         Directory.CreateDirectory(sFolder)
-        ' A start's own settings, player and error list.
-        iniLibrary = New XMLINI
+        FirstStart()
         fAudio.Dispose()
         fAudio = New frmAudio
         fError.Dispose()
         fError = New frmDataError
-        main = WeltaRel.My.MyProject.Forms.frmMain
-        RemoveHandler main.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), main, "frmMain_Load"), EventHandler)
+        main = StartBehindGate()
         main.Show()
-        Run("LoadSettings")
-        Run("PrepareLibraryGrid")
-        timer.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        timer.Dispose()
         For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            If f IsNot main Then f.Dispose()
+            f.Dispose()
         Next
-        WeltaRel.My.MyProject.Forms.frmMain = Nothing
+        FirstStart()
         Directory.Delete(sFolder, True)
     End Sub
-
-    ''' <summary>
-    ''' Runs one of frmMain's own steps by name.
-    ''' </summary>
-    Public Function Run(ByVal sStep As String, ByVal ParamArray args As Object()) As Object
-        Return GetType(frmMain).GetMethod(sStep, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(main, args)
-    End Function
 
     ''' <summary>
     ''' Writes a silent MP3 of the given number of frames (MPEG-1 layer III, 32 kHz, 32 kbit/s mono,
@@ -77,62 +55,23 @@ Friend Class Library
     End Function
 
     ''' <summary>
-    ''' Puts the files in the library grid as rows of the database, and selects the first.
+    ''' Scans the test's folder into the library with the media scanner; the first track is then
+    ''' selected.
     ''' </summary>
-    Public Sub Add(ByVal ParamArray files As String())
-        For Each sFile As String In files
-            Dim fi As New FileInfo(sFile)
-            Dim r As iGRow = main.iGridLibrary.Rows.Add()
-            r.Cells("ID").Value = r.Index + 1
-            r.Cells("Valid").Value = 0
-            r.Cells("FilePath").Value = fi.DirectoryName
-            r.Cells("FileName").Value = fi.Name
-            r.Cells("FileExt").Value = fi.Extension.ToLower
-        Next
-        Run("DoCountRows")
-        main.iGridLibrary.CurRow = main.iGridLibrary.Rows(0)
-        main.iGridLibrary.Rows(0).Selected = True
+    Public Sub Scan()
+        Behind.Scan(sFolder)
     End Sub
 
     ''' <summary>
-    ''' Answers the next dialog of type T, once it is shown, with the given action.
+    ''' A reply for Answer that works a dialog of type T.
     ''' </summary>
-    Public Sub Answer(Of T As Form)(ByVal action As Action(Of T))
-        answers.Add(Tuple.Create(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) TypeOf f Is T, Sub(f) action(CType(f, T))))
-    End Sub
-
-    ''' <summary>
-    ''' Answers the next message box by its button with the given text.
-    ''' </summary>
-    Public Sub AnswerMessage(ByVal sButton As String, Optional ByVal texts As List(Of String) = Nothing)
-        answers.Add(Tuple.Create(Of Func(Of Form, Boolean), Action(Of Form))(Function(f) f.GetType().Name = "MessageBoxForm",
-                                                                       Sub(f)
-                                                                           If texts IsNot Nothing Then texts.Add(f.Text)
-                                                                           Click(f, sButton)
-                                                                       End Sub))
-    End Sub
-
-    ''' <summary>
-    ''' Clicks the button of a form with the given text ("&amp;" marks left out).
-    ''' </summary>
-    Public Shared Sub Click(ByVal f As Control, ByVal sButton As String)
-        For Each c As Control In f.Controls
-            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = sButton Then CType(c, Button).PerformClick() : Return
-            If c.HasChildren Then Click(c, sButton)
-        Next
-    End Sub
-
-    Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
-        If answers.Count = 0 Then Return
-        For Each f As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form))
-            If f.Visible AndAlso f.Modal AndAlso answers(0).Item1(f) Then
-                ' The answer runs after this tick, so that it may open the next dialog.
-                f.BeginInvoke(answers(0).Item2, f)
-                answers.RemoveAt(0)
-                Return
-            End If
-        Next
-    End Sub
+    Public Shared Function Dialog(Of T As Form)(ByVal action As Action(Of T)) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If TypeOf f IsNot T Then Return False
+                   action(CType(f, T))
+                   Return True
+               End Function
+    End Function
 
     ''' <summary>
     ''' Lets the forms run until the condition holds, for at most the given seconds.

@@ -18,9 +18,9 @@ Public Class PlayerTests
 
     <Fact>
     Public Sub ThePlayerPlaysPausesSeeksAndStopsTheTrackAsItsTimeLeftFalls()
-        library.Add(library.Mp3("a.mp3", 200))
-        ' The start runs the audio engine when the built-in player is on (AMPSPreview "1").
-        library.main.StartOCX()
+        library.Mp3("a.mp3", 200)
+        library.Scan()
+        ' The start has run the audio engine, as the built-in player is on (AMPSPreview "1").
         library.main.btnPlay.PerformClick()
         Dim bar As PlayProgressBar4.PlayProgressBar4 = fAudio.PlayProgressBar1
 
@@ -60,9 +60,10 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
-    Public Sub WithoutTheAudioEngineTheTrackPlaysInThePlayerOfThePreferences()
-        library.Add(library.Mp3("a.mp3", 10))
-        Dim sPlayed As String = Path.Combine(library.sFolder, "played.mp3")
+    Public Sub ATrackTheAudioEngineCannotPlayPlaysInThePlayerOfThePreferences()
+        File.WriteAllBytes(Path.Combine(library.sFolder, "a.m4a"), New Byte(999) {})
+        library.Scan()
+        Dim sPlayed As String = Path.Combine(library.sFolder, "played.m4a")
         ' As the Audio Player page saves an external player, with %file% for the track.
         fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "Player", "2")
         fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayerPath", "cp")
@@ -72,11 +73,13 @@ Public Class PlayerTests
 
         Assert.True(Library.WaitFor(Function() File.Exists(sPlayed)))
         Assert.False(fAudio.Visible)
+        Assert.True(library.main.bAudioReady)
     End Sub
 
     <Fact>
     Public Sub OpenInSoundEditorRunsTheCommandOfThePreferencesOnTheTrack()
-        library.Add(library.Mp3("a.mp3", 10))
+        library.Mp3("a.mp3", 10)
+        library.Scan()
         Dim sEdited As String = Path.Combine(library.sFolder, "edited.mp3")
         ' As the Audio Editor page saves an editor: on, and its command with %file% for the track.
         fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\AMPS4\Programs", "SoundEditor", "1")
@@ -109,7 +112,10 @@ Public Class PlayerTests
 
     <Fact>
     Public Sub DraggingFromTheDragPanelDropsTheSelectedVisibleTracks()
-        library.Add(library.Mp3("a.mp3", 10), library.Mp3("b.mp3", 10), library.Mp3("c.mp3", 10))
+        For Each sName As String In {"a.mp3", "b.mp3", "c.mp3"}
+            library.Mp3(sName, 10)
+        Next
+        library.Scan()
         library.main.iGridLibrary.Rows(2).Selected = True
         Dim dropped As String() = Nothing
         Dim target As New Form With {.AllowDrop = True, .StartPosition = FormStartPosition.Manual, .Location = New Point(600, 400), .Size = New Size(200, 200)}
@@ -163,18 +169,18 @@ Public Class PlayerTests
     <Fact>
     Public Sub PreferencesSetTheAudioDeviceAndModeAndRestartTheAudioEngine()
         Dim devices As New List(Of String)
-        library.Answer(Of frmPreferences)(Sub(p)
-                                              p.iGridPrefs.CurRow = p.iGridPrefs.Rows.Cast(Of TenTec.Windows.iGridLib.iGRow).First(Function(r) r.RowTextCell.Text = "Audio Player")
-                                              p.cmdAmpsAudio.PerformClick()
-                                              p.btnClose.PerformClick()
-                                          End Sub)
-        library.Answer(Of frmCustAudio)(Sub(f)
-                                            devices.AddRange(f.cmbAudioDevice.Items.Cast(Of String))
-                                            f.rbStereo.Checked = True
-                                            f.cmdOK.PerformClick()
-                                        End Sub)
-
-        library.main.OptionsToolStripMenuItem.PerformClick()
+        Using New Answer(Library.Dialog(Of frmPreferences)(Sub(p)
+                                                              p.iGridPrefs.CurRow = p.iGridPrefs.Rows.Cast(Of TenTec.Windows.iGridLib.iGRow).First(Function(r) r.RowTextCell.Text = "Audio Player")
+                                                              p.cmdAmpsAudio.PerformClick()
+                                                              p.btnClose.PerformClick()
+                                                          End Sub),
+                         Library.Dialog(Of frmCustAudio)(Sub(f)
+                                                            devices.AddRange(f.cmbAudioDevice.Items.Cast(Of String))
+                                                            f.rbStereo.Checked = True
+                                                            f.cmdOK.PerformClick()
+                                                        End Sub))
+            library.main.OptionsToolStripMenuItem.PerformClick()
+        End Using
 
         Assert.Equal({"0 - Silent output (stand-in, no sound)"}, devices)
         Assert.Equal("Stereo", fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Options", "AudioMode", ""))
