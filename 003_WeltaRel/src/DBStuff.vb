@@ -408,7 +408,7 @@ Module DBStuff
     ''' </summary>
     Private Sub dbSaveFileTagSQLite(ByVal index As Integer, ByVal myTag As MediaFileTag)
         Dim con As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew
-        Dim sSQL As String = "UPDATE MyMedia SET tag_Type=@p1,tag_Stamp=@p2,tag_Artist=@p3,tag_Title=@p4,tag_Album=@p5,tag_Year=@p6,tag_Genre=@p7,tag_Track=@p8,tag_Comment=@p9,tag_BPM=@p10,bitrate=@p11,channels=@p12,tag_encoder=@p13,fileformat=@p14  WHERE ID=" & index
+        Dim sSQL As String = "UPDATE MyMedia SET tag_Type=@p1,tag_Stamp=@p2,tag_Artist=@p3,tag_Title=@p4,tag_Album=@p5,tag_Year=@p6,tag_Genre=@p7,tag_Track=@p8,tag_Comment=@p9,tag_BPM=@p10,bitrate=@p11,channels=@p12,tag_encoder=@p13,fileformat=@p14  WHERE ID=@p15"
         Dim myCmd = con.GetCommand
         Dim vText As Object = SqlDbType.NVarChar
         Try
@@ -427,6 +427,7 @@ Module DBStuff
             myCmd.Parameters.Add("@p12", vText).Value = myTag.Channels
             myCmd.Parameters.Add("@p13", vText).Value = myTag.Encoder
             myCmd.Parameters.Add("@p14", vText).Value = myTag.FileFormat
+            myCmd.Parameters.Add("@p15", SqlDbType.Int).Value = index
             myCmd.ExecuteNonQuery()
         Catch e As Exception
             ' As in dbSaveFileTagAccess, the error goes to the error list and the caller carries on.
@@ -529,7 +530,7 @@ Module DBStuff
     ''' </summary>
     Private Sub dbSaveFileInfoSQLite(ByVal index As Integer, ByVal myFile As clsFile)
         Dim con As SharpLibrary.Data.PooledConnection = SharpLibrary.Data.PooledConnection.MakeNew
-        Dim sSQL As String = "UPDATE MyMedia SET valid=@p1,filepath=@p2,filename=@p3,fileext=@p4,Created=@p5,modified=@p6,FileSize=@p7  WHERE ID=" & index
+        Dim sSQL As String = "UPDATE MyMedia SET valid=@p1,filepath=@p2,filename=@p3,fileext=@p4,Created=@p5,modified=@p6,FileSize=@p7  WHERE ID=@p8"
         Dim myCmd = con.GetCommand
         Try
             myCmd.CommandText = sSQL
@@ -540,6 +541,7 @@ Module DBStuff
             myCmd.Parameters.Add("@p5", SqlDbType.BigInt).Value = myFile.dtCreated.Ticks
             myCmd.Parameters.Add("@p6", SqlDbType.BigInt).Value = myFile.dtModified.Ticks
             myCmd.Parameters.Add("@p7", SqlDbType.BigInt).Value = myFile.Bytes
+            myCmd.Parameters.Add("@p8", SqlDbType.Int).Value = index
             myCmd.ExecuteNonQuery()
         Finally
             con.Release()
