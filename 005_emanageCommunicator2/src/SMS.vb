@@ -30,7 +30,7 @@ Public Class SMS
 
         ' Only lengths are checked, not digits; since MaxLength caps each part, passing means
         ' exactly 3, 3 and 4 characters.
-        If Len(Num1.Text) < 3 Or Len(Num2.Text) < 3 Or Len(Num3.Text) < 4 Or AxAeEntrybox4.Text = "" Or Len(AxAeEntryBox3.Text) = 0 Then
+        If Len(Num1.Text) < 3 Or Len(Num2.Text) < 3 Or Len(Num3.Text) < 4 Or AxAeEntrybox4.List.Data = "" Or Len(AxAeEntryBox3.Text) = 0 Then
             MsgBox("All text boxes must be filled out to send the sms message")
             Exit Sub
         End If

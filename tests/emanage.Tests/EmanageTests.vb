@@ -89,7 +89,7 @@ Public Class EmanageTests
     End Sub
 
     <Fact>
-    Public Sub AnSmsWithAShortNumberPartOrNoTextIsNotSent()
+    Public Sub AnSmsWithAShortNumberPartNoTextOrNoCarrierIsNotSent()
         Using gateway As New SmsGateway.Gateway(0, Nothing)
             e_manage_Communicator_2.My.MySettings.Default("SMSGatewayURL") = gateway.Url
             Dim frmSMS As New SMS
@@ -101,6 +101,8 @@ Public Class EmanageTests
             frmSMS.btnSend.PerformClick()
             frmSMS.Num2.Text = "123"
             frmSMS.AxAeEntryBox3.Text = ""
+            frmSMS.btnSend.PerformClick()
+            frmSMS.AxAeEntryBox3.Text = "Hi"
             frmSMS.btnSend.PerformClick()
 
             Assert.Empty(gateway.Messages)
