@@ -102,7 +102,7 @@ Partial Public Class frmCustDisplay
         End If
         ' Val reads leading digits, so "3x" gives 3 and unreadable text gives 0. With 0, Case Else
         ' checks rbStyle1, but iStyleID stays 0, and SaveValues writes that 0 back.
-        iStyleID = CInt(Val(iniAmpsFx.GetSetting("Display/CatStyle", "1")))
+        iStyleID = CInt(Val(iniAmpsFx.GetSetting("Display/CatStyle", "8")))
         Select Case iStyleID
             Case 2
                 rbStyle2.Checked = True
@@ -175,7 +175,7 @@ Partial Public Class frmCustDisplay
                 ProcessButtonFont()
                 FontName = iniAmpsFx.GetSetting("Fonts/CommentName", "Tahoma")
                 FontBold = iniAmpsFx.GetSetting("Fonts/CommentBold", "False")
-                FontSize = iniAmpsFx.GetSetting("Fonts/CommentSize", "8")
+                FontSize = iniAmpsFx.GetSetting("Fonts/CommentSize", "9")
                 uFont4.Text = FontName
                 numFont4.Value = FontSize
                 chkBold4.Checked = FontBold
@@ -230,7 +230,6 @@ Partial Public Class frmCustDisplay
         Try
             newFont = New Font(FontName, FontSize, FontStyle)
         Catch ex As Exception
-            ' This fallback is Tahoma 9, while the stored default for comments is 8.
             newFont = New Font("Tahoma", 9, FontStyle.Regular)
         End Try
         uFont4.Font = newFont

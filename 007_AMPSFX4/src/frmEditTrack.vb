@@ -138,8 +138,8 @@ Friend Class frmEditTrack
             ThisTrack.Pitch = 1000
             slPitchSlider.Value = 100
             LoadDisplay()
-            LoadParams()
             WriteValues()
+            frmMain.iGridFX.Cells(CInt(Val(CStr(ThisTrack.iBank) & CStr(ThisTrack.iSection) & CStr(ThisTrack.iTrack))), "Ready").Value = 0
         End If
     End Sub
 
@@ -399,6 +399,7 @@ Friend Class frmEditTrack
 
     Private Sub cmdGraphicClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGraphicClear.Click
         txtGraphic.Text = ""
+        ThisTrack.GraphicPath = ""
         pbGraphic.BackgroundImage = Nothing
     End Sub
 

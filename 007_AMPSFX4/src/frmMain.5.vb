@@ -351,7 +351,7 @@ Partial Public Class frmMain
         sRegResult = Valid()
         If IsNothing(sRegResult) = False Then
             MsgBox(sRegResult)
-            Application.Exit()
+            DoShutDown()
         End If
 
         ' Load license type
@@ -376,7 +376,7 @@ Partial Public Class frmMain
             ' Tell the user
             MsgBox("Your Fabrikam license key doesn't include this program.", , "AMPSfx : License Key Error")
             ' Exit stage left
-            Application.Exit()
+            DoShutDown()
         End If
 
         ' Say something if they're running a trial version

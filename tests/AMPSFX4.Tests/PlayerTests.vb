@@ -246,18 +246,31 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
-    Public Sub ClearInEditTrackBlanksTheSlot()
+    Public Sub ClearsInEditTrackDropTheGraphicAndBlankTheSlot()
         main.ProcessFileAdd(0, Wav("Door", 1))
+        main.iGridFX.Cells(0, "Graphic").Value = sRoot & "cloud.png"
+        main.iGridFX.Cells(0, "Volume").Value = 150
+        main.iGridFX.Cells(0, "Speed").Value = 105
+        main.iGridFX.Cells(0, "Pitch").Value = 1100
 
         Dim sCaptions As String = ""
+        Dim sGraphic As String = Nothing
         Answer(Sub() Raise(main.lblComments0, "OnDoubleClick", EventArgs.Empty),
                                          Sub(f)
+                                             CType(f, frmEditTrack).cmdGraphicClear.PerformClick()
+                                             CType(f, frmEditTrack).btnSave.PerformClick()
+                                             sGraphic = Cell(0, "Graphic")
                                              sCaptions = Answer(Sub() CType(f, frmEditTrack).btnClear.PerformClick(), Sub(box) Click(box, "Yes"))
                                              f.Close()
                                          End Sub)
+        Dim iEvents As Integer = main.iGridHistory.Rows.Count
+        main.RequestPlay("0")
 
+        Assert.Equal("", sGraphic)
         Assert.Equal("Clear Entry|", sCaptions)
         Assert.Equal("||", Cell(0, "Name") & "|" & Cell(0, "FullPath") & "|" & main.lblTrack0.Text)
+        Assert.Equal("0|100|100|1000", String.Join("|", Cell(0, "Ready"), Cell(0, "Volume"), Cell(0, "Speed"), Cell(0, "Pitch")))
+        Assert.Equal(iEvents, main.iGridHistory.Rows.Count)
     End Sub
 
     <Fact>
@@ -391,6 +404,14 @@ Public Class PlayerTests
         Assert.Equal(StyleButtons(5), main.Bank0.ButtonStyle)
         Assert.Equal(StyleButtons(5), main.Button9.ButtonStyle)
         Assert.Equal("12|True|{Width=40, Height=20}|270", main.Section0.Font.Size & "|" & main.lblComments0.Font.Bold & "|" & main.panelDJLogo.BackgroundImage.Size.ToString() & "|" & main.SplitContainer1.Height)
+    End Sub
+
+    <Fact>
+    Public Sub CustomiseDisplayClosedUnchangedKeepsTheMainWindowsStyleAndCommentFont()
+        Answer(Sub() main.mnuCustDisplay.PerformClick(), Sub(f) CType(f, frmCustDisplay).btnClose.PerformClick())
+
+        Assert.Equal(StyleButtons(8), main.Bank0.ButtonStyle)
+        Assert.Equal(9.0F, main.lblComments0.Font.Size)
     End Sub
 
     <Fact>

@@ -67,12 +67,17 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub ARegistrationFileTheEngineCannotVerifyIsRefused()
+    Public Sub ARegistrationFileTheEngineCannotVerifyIsRefusedAndOKEndsTheStart()
         File.WriteAllText(Path.Combine(sHome, "AMPS_47", "Registration.txt"), "LicenseType=Pro" & vbCrLf & "Expires=2099-01-01")
+        Directory.CreateDirectory(Path.Combine(sHome, "AMPS", "xml"))
 
-        Dim sTrace As String = Start("MsgBox", 0)
+        ' xdotool presses Return on the message box, its OK, once the box shows.
+        Process.Start("timeout", "30 xdotool search --sync --onlyvisible --name ^AMPSFX4$ key --window %@ Return").Dispose()
+        Dim sTrace As String = Start("MsgBox", 15000)
 
         Assert.Contains("The Registration file could not be read.", sTrace)
         Assert.DoesNotContain("abkey.exe", sTrace)
+        Assert.True(bEnded)
+        Assert.True(File.Exists(Path.Combine(sHome, "AMPS", "xml", "SettingsAmpsFx.xml")))
     End Sub
 End Class
