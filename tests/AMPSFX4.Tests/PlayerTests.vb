@@ -257,10 +257,11 @@ Public Class PlayerTests
         Dim sGraphic As String = Nothing
         Answer(Sub() Raise(main.lblComments0, "OnDoubleClick", EventArgs.Empty),
                                          Sub(f)
-                                             CType(f, frmEditTrack).cmdGraphicClear.PerformClick()
-                                             CType(f, frmEditTrack).btnSave.PerformClick()
+                                             Dim edit As frmEditTrack = CType(f, frmEditTrack)
+                                             edit.cmdGraphicClear.PerformClick()
+                                             edit.btnSave.PerformClick()
                                              sGraphic = Cell(0, "Graphic")
-                                             sCaptions = Answer(Sub() CType(f, frmEditTrack).btnClear.PerformClick(), Sub(box) Click(box, "Yes"))
+                                             sCaptions = Answer(Sub() edit.btnClear.PerformClick(), Sub(box) Click(box, "Yes"))
                                              f.Close()
                                          End Sub)
         Dim iEvents As Integer = main.iGridHistory.Rows.Count
