@@ -523,7 +523,7 @@ namespace SharpLibrary.WinControls
 						g.DrawImage(defaultImageList.Images[checkIndex], bounds.Left + CheckedListBoxEx.CHECK_BOX_GAP, checkTop);
 				}
 			}
-			else if(imageList.Count >= checkIndex)
+			else if(imageList.Count > checkIndex)
 			{
 				// Custom images are centered by their own height rather than by the fixed 15-pixel
 				// box.
@@ -595,7 +595,7 @@ namespace SharpLibrary.WinControls
 					// a DataRowView column, and otherwise ToString is used.
 					PropertyInfo p = t.GetProperty(this.DisplayMember);
 					if(p != null)
-						s = (string)p.GetValue(val, null);
+						s = Convert.ToString(p.GetValue(val, null));
 					else
 					{
 						// test to see if we're dealing with a DataRow
