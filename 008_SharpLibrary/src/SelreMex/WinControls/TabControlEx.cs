@@ -525,7 +525,7 @@ namespace SharpLibrary.WinControls
 				// This is the tab width when the tabsLayout is FullWidth
 				if (tabPages.Count > 0)
 				{
-					int unhiddenTabs = GetUnhiddenTabPageCount();
+					int unhiddenTabs = Math.Max(1, GetUnhiddenTabPageCount());
 					if (HasHorizontalTabs())
 					{
 						// The width is split evenly among the visible tabs. For example, a client
