@@ -144,6 +144,9 @@ namespace SharpLibrary.Collections
         /// </summary>
         public void Insert(int index, MultilineListBoxItem item)
         {
+            if (ownerList != null)
+                item.ParentListBox = ownerList;
+
             SetName(item);
 
             if ((ownerList != null) && (ownerList.Sorting != SortOrder.None))
