@@ -29,8 +29,8 @@ namespace SharpLibrary.Designers
 
         public override bool CanBeParentedTo(IDesigner parentDesigner)
         {
-            // Compares the parent designer with the control type CollapsibleBar.
-            return parentDesigner is CollapsibleBar;
+            // Compares the parent designer's component with the control type CollapsibleBar.
+            return parentDesigner != null && parentDesigner.Component is CollapsibleBar;
         }
 
         protected override void WndProc(ref Message m)
