@@ -161,7 +161,7 @@ namespace SharpLibrary.Designers
 			this.Controls.Add(this.radioButtonEx2);
 			this.Controls.Add(this.radioButtonEx1);
 			this.Name = "ControlsChoice";
-			this.Size = new System.Drawing.Size(144, 160);
+			this.Size = new System.Drawing.Size(144, 216);
 			this.ResumeLayout(false);
 
 		}
