@@ -801,7 +801,7 @@ namespace SharpLibrary.General
 			// zero and height 0, which gives a zero-height box.
 			if (adjustBounds)
 			{
-				bounds = new Rectangle(bounds.Left, bounds.Top, bounds.Width + abc.abcA + abc.abcC, height);
+				bounds = new Rectangle(bounds.Left, bounds.Top, abc.abcB + abc.abcA + abc.abcC, height);
 				clipRect = bounds;
 			}
 
