@@ -571,7 +571,7 @@ namespace SharpLibrary.Menus{
 			set {
 				if (stripGradientStartColor != value) {
 					stripGradientStartColor = value;
-					OnPropertyChanged(PopupMenuProperty.DrawImagePopupEffect);
+					OnPropertyChanged(PopupMenuProperty.StripGradientStartColor);
 				}
 			}
 		}

@@ -27,7 +27,8 @@ namespace SharpLibrary.Menus
 		DrawImagePopupEffect,
 		FrameInnerBorderColor,
 		FrameOuterBorderColor,
-		PopupDelay
+		PopupDelay,
+		StripGradientStartColor
 	}
 
 	public delegate void PopupMenuPropertyChangeEventHandler(PopupMenu popupMenu, PopupMenuProperty prop);
