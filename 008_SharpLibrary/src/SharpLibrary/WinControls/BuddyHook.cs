@@ -196,6 +196,7 @@ namespace SharpLibrary.WinControls
 					// Pressed state always gives Hot to the half that was not clicked.
 					if (drawState != SharpLibrary.WinControls.DrawState.Hot || !parentControl.DisableHotTracking ||
 						parentControl.Focused) tempState = SharpLibrary.WinControls.DrawState.Hot;
+					else tempState = SharpLibrary.WinControls.DrawState.Normal;
 				}
 				if (parentControl != null && parentControl.VisualStyle == VisualStyle.XPTheme)
 				{
@@ -224,6 +225,7 @@ namespace SharpLibrary.WinControls
 				{
 					if (drawState != SharpLibrary.WinControls.DrawState.Hot || !parentControl.DisableHotTracking ||
 						parentControl.Focused) tempState = SharpLibrary.WinControls.DrawState.Hot;
+					else tempState = SharpLibrary.WinControls.DrawState.Normal;
 				}
 				if (parentControl != null && parentControl.VisualStyle == VisualStyle.XPTheme)
 				{
