@@ -1,4 +1,5 @@
 using System;
+using System.Collections;
 using System.ComponentModel;
 using System.ComponentModel.Design;
 using System.Windows.Forms;
@@ -267,6 +268,11 @@ namespace SharpLibrary.WinControls
 		/// any button is added.
 		/// </summary>
 		private ButtonExCollection buttons = new ButtonExCollection();
+
+		/// <summary>
+		/// Buttons hosted in the edit control, kept so they can be released after a clear.
+		/// </summary>
+		private ArrayList hostedButtons = new ArrayList();
 		#endregion // Public ButtonDomainUpDown Properties
 
 		/// <summary>
@@ -474,6 +480,7 @@ namespace SharpLibrary.WinControls
 		private void OnButtonInsertComplete(int index,Object value)
 		{
 			((ButtonEx)value).PropertyChange += new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+			hostedButtons.Add(value);
 
 			// Remove from parent's collection
 			if(((ButtonEx)value).Parent != null)
@@ -501,6 +508,7 @@ namespace SharpLibrary.WinControls
 			WindowsAPI.SetParent(ctrl.Handle, IntPtr.Zero);
 
 			((ButtonEx)value).PropertyChange -= new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+			hostedButtons.Remove(value);
 
 			// Layout buttons
 			LayoutButtons();
@@ -511,17 +519,20 @@ namespace SharpLibrary.WinControls
 		/// </summary>
 		private void OnButtonClearComplete()
 		{
-			// Handlers are detached, and windows unparented, only for the items still present in
-			// the collection when this runs.
-			for(int i = 0 ; i < buttons.Count ; i++)
+			// Handlers are detached, and windows hidden and unparented, for every button that was
+			// hosted before the collection was cleared.
+			for(int i = 0 ; i < hostedButtons.Count ; i++)
 			{
-				ButtonEx be = buttons[i];
+				ButtonEx be = (ButtonEx)hostedButtons[i];
 
 				be.PropertyChange -= new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+
+				be.Visible = false;
 
 				// Set the button's parent to null
 				WindowsAPI.SetParent(be.Handle, IntPtr.Zero);
 			}
+			hostedButtons.Clear();
 
 			// Layout buttons
 			LayoutButtons();
