@@ -30,6 +30,7 @@ namespace SharpLibrary.WinControls
         private int buttonsMargin = DEFAULT_BUTTON_MARGIN;
         private bool drawButtonsBorder = true;
         private ButtonExCollection buttons = new ButtonExCollection();
+        private List<ButtonEx> trackedButtons = new List<ButtonEx>();
 
         #endregion
 
@@ -450,6 +451,7 @@ namespace SharpLibrary.WinControls
             ButtonEx button = value as ButtonEx;
             // Buttons are watched so an alignment change moves them to the other side.
             button.PropertyChange += new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+            this.trackedButtons.Add(button);
 
             // Any earlier parent is detached first, so the button is owned only by this control's
             // edit window once laid out.
@@ -474,24 +476,27 @@ namespace SharpLibrary.WinControls
             // Unsubscribing with a new delegate works because delegates with the same target and
             // method compare equal.
             button.PropertyChange -= new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+            this.trackedButtons.Remove(button);
 
             this.LayoutButtons();
         }
 
         /// <summary>
-        /// By the time this event is raised the collection may already be empty. In that case the
-        /// loop does nothing and only the layout runs.
+        /// By the time this event is raised the collection may already be empty, so the buttons
+        /// tracked on insert are released instead, and then the layout runs.
         /// </summary>
         private void OnButtonClearComplete()
         {
             // Stop listening to the button events
-            for (int i = 0; i < this.buttons.Count; i++)
+            for (int i = 0; i < this.trackedButtons.Count; i++)
             {
-                ButtonEx button = this.buttons[i];
+                ButtonEx button = this.trackedButtons[i];
                 button.PropertyChange -= new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+                button.Visible = false;
                 // we need it for hack to clean up background
                 WindowsAPI.SetParent(button.Handle, IntPtr.Zero);
             }
+            this.trackedButtons.Clear();
 
             this.LayoutButtons();
         }
