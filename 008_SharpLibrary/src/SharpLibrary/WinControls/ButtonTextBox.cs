@@ -410,9 +410,12 @@ namespace SharpLibrary.WinControls
 
 		private void OnButtonClearComplete( )
 		{
-			for ( int i = 0; i < this.buttons.Count; i++ )
+			for ( int i = this.Controls.Count - 1; i >= 0; i-- )
 			{
-				ButtonEx buttonEx = (ButtonEx)this.buttons[i];
+				ButtonEx buttonEx = this.Controls[i] as ButtonEx;
+				if ( buttonEx == null )
+					continue;
+				buttonEx.Visible = false;
 				buttonEx.PropertyChange -= new ButtonExPropertyChangedEventHandler(this.OnPropertyChange);
 				this.Controls.Remove( buttonEx );
 			}
