@@ -663,9 +663,9 @@ namespace SharpLibrary.WinControls
             DrawUtil.DrawOffice2003Button(g,checkRect,state,this.BackColor);
 
             // draw check mark
-            if(Checked && !Enabled)
+            if(CheckState == CheckState.Checked && !Enabled)
                 office2003ImageList.DrawImage(g,checkRect,2);
-            else if(Checked)
+            else if(CheckState == CheckState.Checked)
                 office2003ImageList.DrawImage(g,checkRect,0);
             else if(CheckState == CheckState.Indeterminate)
                 office2003ImageList.DrawImage(g,checkRect,1); 
