@@ -206,9 +206,12 @@ namespace SharpLibrary.WinControls
 			if (Visible)
 			{
 				CalculateItemHeight();
-				// Every time the control becomes visible it resets the selection to item 0, which
-				// throws when the list is empty.
-				this.SelectedIndex = 0;
+				// Every time the control becomes visible it resets the selection to item 0, when
+				// the list has items.
+				if (WindowsAPI.SendMessage(this.Handle, MMessages.CB_GETCOUNT, 0, 0) > 0)
+				{
+					this.SelectedIndex = 0;
+				}
 			}
 
 			// Check to see if this is the first time the control is drawn.
