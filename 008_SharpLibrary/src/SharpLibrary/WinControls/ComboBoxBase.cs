@@ -1261,6 +1261,7 @@ namespace SharpLibrary.WinControls
 
 			if (!this.Enabled)
 			{
+				g.Dispose();
 				DrawDisableState();
 				return;
 			}
@@ -1280,6 +1281,7 @@ namespace SharpLibrary.WinControls
 				DrawComboBoxBorder(g, BorderColor);
 				DrawComboBoxArrowSelected(g, false); 
 			}
+			g.Dispose();
 		}
 
 		//If any portion of the Form is moved, or moved outside scope of the combobox, the control
