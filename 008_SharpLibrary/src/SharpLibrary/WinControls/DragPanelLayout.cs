@@ -637,8 +637,11 @@ namespace SharpLibrary.WinControls
                 col.Panels.Clear();
             }
             columns.Clear();
-            foreach (DragPanel dp in this.Controls)
+            foreach (Control ctl in this.Controls)
             {
+                DragPanel dp = ctl as DragPanel;
+                if (dp == null)
+                    continue;
                 if (dp.cindex >= columns.Count)
                 {
                     int cc = columns.Count;
