@@ -75,6 +75,16 @@ namespace SharpLibrary.WinControls
 			hasCachedTextSize		= false;
 			defaultLineColor		= Color.Empty;
 		}
+		protected override void OnTextChanged(EventArgs e)
+		{
+			hasCachedTextSize = false;
+			base.OnTextChanged(e);
+		}
+		protected override void OnFontChanged(EventArgs e)
+		{
+			hasCachedTextSize = false;
+			base.OnFontChanged(e);
+		}
 		#endregion
     #region OnSystemColorsChanged
     /// <summary>Fires when system colors change.</summary>
@@ -222,8 +232,8 @@ namespace SharpLibrary.WinControls
 			int borderArcHeight = 8;
 
 			#region Cache the size of the text and get other stuff needed to draw the group box
-			// The text extents are measured only once until SetBoundsCore clears the flag.
-			// Changing Text or Font alone does not refresh them.
+			// The text extents are measured only once until SetBoundsCore, or a Text or Font
+			// change, clears the flag.
 			if(!hasCachedTextSize)
 			{
 				abc		= new ABC();
