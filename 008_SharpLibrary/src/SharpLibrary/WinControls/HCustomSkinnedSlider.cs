@@ -100,6 +100,7 @@ namespace SharpLibrary.WinControls
 			{
 				this.Value = GetValue(e.X);
 				trackerPos = e.X;
+				offset = 0;
 			}
 			else
 			{
@@ -272,8 +273,8 @@ namespace SharpLibrary.WinControls
 			// the theme is active.
 			if (trackerImageListValue != null && trackerImageListValue.Count > (int) this.drawState || this.XPThemed)
 			{
-				int width = this.trackerImageListValue.ImageSize.Width;
-				int height = this.trackerImageListValue.ImageSize.Height;
+				int width = this.XPThemed ? this.XPThemedTrackerWidth : this.trackerImageListValue.ImageSize.Width;
+				int height = this.XPThemed ? this.XPThemedTrackerHeight : this.trackerImageListValue.ImageSize.Height;
 
 				if (this.XPThemed)
 				{
