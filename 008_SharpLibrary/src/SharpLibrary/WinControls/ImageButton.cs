@@ -42,6 +42,8 @@ namespace SharpLibrary.WinControls
 		private bool m_toggle;
 		private bool m_started;
 		private bool m_hideCursor;
+		private bool m_cursorHidden;
+		private bool m_resetting;
 		private Point m_delta;
 		private Point m_startMouse;
 		private System.Drawing.Image m_selImage;
@@ -54,6 +56,7 @@ namespace SharpLibrary.WinControls
 		{
 			// This call is required by the Windows.Forms Designer.
 			InitializeComponent();
+			this.imageBox.MouseCaptureChanged += new System.EventHandler(this.imageBox_MouseCaptureChanged);
 			m_selState = false;
 			m_curImage = null;
 			m_delta.X = 0;
@@ -313,8 +316,9 @@ namespace SharpLibrary.WinControls
 			if(m_hideCursor)
 			{
 				// Cursor.Hide is counted, so each press must be matched by the Show in MouseUp,
-				// which runs only for the left button.
+				// which runs only for the left button, or by the Show when capture is lost.
 				Cursor.Hide();
+				m_cursorHidden = true;
 			}
 			if(this.LMouseDown != null)
 			{
@@ -334,12 +338,14 @@ namespace SharpLibrary.WinControls
 					// summed. For example, moves of +3 and then +2 give X = 5.
 					m_delta.X += e.X - m_startMouse.X;
 					m_delta.Y += e.Y - m_startMouse.Y;
+					m_resetting = true;
 					imageBox.Capture = false;
 					// Moves the pointer back to where the press began so that each move adds only
 					// its own step to the running delta. Capture is released around the jump and
 					// then taken again.
 					Cursor.Position = imageBox.PointToScreen(m_startMouse);
 					imageBox.Capture = true;
+					m_resetting = false;
 				}
 				else
 				{
@@ -380,13 +386,23 @@ namespace SharpLibrary.WinControls
 				return;
 			}
 			imageBox.Capture = false;
-			if(m_hideCursor)
+			if(m_cursorHidden)
 			{
 				Cursor.Show();
+				m_cursorHidden = false;
 			}
 			if(this.LMouseUp != null)
 			{
 				this.LMouseUp(this, e);
+			}
+		}
+
+		private void imageBox_MouseCaptureChanged(object sender, System.EventArgs e)
+		{
+			if(!m_resetting && !imageBox.Capture && m_cursorHidden)
+			{
+				Cursor.Show();
+				m_cursorHidden = false;
 			}
 		}
 	}
