@@ -208,7 +208,7 @@ namespace SharpLibrary.WinControls
                 bool DoTextDisplay = false;
 
                 // Draw using the bitmapArray, NOT a imagelist
-                if (this.useImageList == false && this.bitmapsArray != null && this.bitmapsArray.Length > 0)
+                if (this.useImageList == false && this.bitmapsArray != null && this.bitmapsArray.Length > 0 && index < this.bitmapsArray.Length)
                 {
                     if (this.Enabled == true)
                     {
@@ -380,6 +380,7 @@ namespace SharpLibrary.WinControls
                 rec.Width - (border + SystemInformation.VerticalScrollBarWidth),
                 rec.Height - (border * 2));
             DrawComboBoxItem(g, rec, this.SelectedIndex, false, true);
+            g.Dispose();
         }
         #endregion
 
