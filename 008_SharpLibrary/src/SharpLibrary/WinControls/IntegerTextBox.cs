@@ -87,9 +87,9 @@ namespace SharpLibrary.WinControls
             if (newText == String.Empty)
                 value = 0;
             else
-                value = Convert.ToInt32(newText);
+                value = Convert.ToDouble(newText);
 
-            // The int is widened to double before the comparison. Both bounds are inclusive, so a
+            // The text is read as a double for the comparison. Both bounds are inclusive, so a
             // value equal to Minimum or Maximum is valid.
             return (value >= minimum && value <= maximum);
         }
