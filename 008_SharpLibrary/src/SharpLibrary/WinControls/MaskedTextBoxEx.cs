@@ -178,7 +178,8 @@ namespace SharpLibrary.WinControls
 				// Delete on an input position is routed through the '.' path of
 				// HandleInputCharacter, which clears the current position and shifts the text to
 				// its right one place left.
-				HandleInputCharacter(new KeyPressEventArgs('.'));
+				if(!this.ReadOnly)
+					HandleInputCharacter(new KeyPressEventArgs('.'));
 				e.Handled = true;
 			}
 		}
@@ -802,6 +803,9 @@ namespace SharpLibrary.WinControls
 			set
 			{
 				SetWindowText(value,true,true);
+				ClearTokens();
+				string resultText;
+				GetValidInput(value == null ? string.Empty : value, out resultText, false, true);
 				UpdateText();
 			}
 		}
@@ -837,12 +841,12 @@ namespace SharpLibrary.WinControls
 				if(escapeBackSlash == true)
 					i++;
 
-				bool escapeMask = (c == '\\' && 
-					(i+1 < mask.Length && IsMaskCharacter(c)));
+				bool escapeMask = (!escapeBackSlash && c == '\\' && 
+					(i+1 < mask.Length && IsMaskCharacter(mask[i+1])));
 				if(escapeMask == true)
 					i++;
 
-				if(! (IsCasingCharacter(c) || escapeBackSlash || escapeMask) )
+				if(!IsCasingCharacter(c))
 				{
 					maxLength++;
 				}
@@ -860,6 +864,7 @@ namespace SharpLibrary.WinControls
 
 		private void CreateTokens()
 		{
+			tokens = new MaskTokenCollection();
 			if(this.Mask != string.Empty)
 			{
 				// MaxLength of the base box is tied to the number of mask positions, and to
@@ -1553,7 +1558,7 @@ namespace SharpLibrary.WinControls
 			{
 				MaskToken t = tokens[i] as MaskToken;
 
-				if(	!(t is LiteralToken) ||
+				if(	!(t is LiteralToken) &&
 					!(t is SpaceToken) )
 				{
 					char tokenInput = t.Char;
@@ -1609,10 +1614,9 @@ namespace SharpLibrary.WinControls
 				//escape
 				if(maskChar == '\\' && (i+1<mask.Length))
 				{
-					if(mask[i+1] == '\\' || IsMaskCharacter(maskChar))
+					if(mask[i+1] == '\\' || IsMaskCharacter(mask[i+1]))
 					{
 						i++;
-						continue;
 					}
 				}
 
@@ -1674,7 +1678,7 @@ namespace SharpLibrary.WinControls
 					}
 
 					//if input is invalid
-					if(!m.OnValidate(tokenInput) && (includePrompt && tokenInput != promptChar))
+					if(!m.OnValidate(tokenInput) && tokenInput != promptChar && (includePrompt || tokenInput != SPACE))
 					{
 						inputRejected = true;
 						if(fireInputRejectByChar)
@@ -1955,6 +1959,8 @@ namespace SharpLibrary.WinControls
 				SetClipboardText(DataFormats.UnicodeText,
 					this.Text.Substring(start, end-start));
 
+			if(this.ReadOnly) return;
+
 			char nullToken = SPACE;
 			
 			if(includePrompt)
@@ -1963,6 +1969,7 @@ namespace SharpLibrary.WinControls
 			}
 						
 			string replaceText = new string(nullToken, end - start);
+			if(GetMaskTrueLength() == 0) replaceText = string.Empty;
 			
 			this.PasteText(replaceText);
 		}
@@ -2015,6 +2022,12 @@ namespace SharpLibrary.WinControls
 			selection.Get(out start, out end);
 			
 			int maxTrueLength = GetMaskTrueLength();
+
+			if(maxTrueLength == 0)
+			{
+				this.SelectedText = pasteText;
+				return;
+			}
 
 			// The pasted text is laid over the mask from the caret to the end and the whole result
 			// is validated; invalid paste leaves the text unchanged.
