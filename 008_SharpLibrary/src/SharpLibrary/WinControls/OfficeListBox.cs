@@ -219,11 +219,14 @@ namespace SharpLibrary.WinControls
 
             bool drawArrowButton = false;
 
-            // The arrow hit area and its item index are reset on every paint and set again only
-            // when the selected entry is painted. This way mouse handling never uses the arrow of
-            // an entry that is no longer selected.
-            this.arrowBounds = Rectangle.Empty;
-            this.itemWidthArrowIndex = -1;
+            // The arrow hit area and its item index are reset when the entry that owns them is
+            // repainted and set again only when the selected entry is painted. This way mouse
+            // handling never uses the arrow of an entry that is no longer selected.
+            if (e.Index == this.itemWidthArrowIndex)
+            {
+                this.arrowBounds = Rectangle.Empty;
+                this.itemWidthArrowIndex = -1;
+            }
 
             // Only the selected entry of an enabled control gets the highlight and the drop-down
             // arrow. A selected entry in a disabled control falls through to the plain background
@@ -942,7 +945,7 @@ namespace SharpLibrary.WinControls
 
 		/// <summary>
 		/// Works like GetListBoxItemHeight for sub-lines, using SubItemFont and the sub-item image
-		/// list. The item passed in must have at least one sub-item.
+		/// list. The item passed in may have no sub-items.
 		/// </summary>
 		private int GetListBoxSubItemHeight(OfficeListBoxItem item)
 		{
@@ -950,7 +953,6 @@ namespace SharpLibrary.WinControls
 			Graphics g = Graphics.FromHwnd(this.Handle);
             int height = 0;
 
-            OfficeListBoxSubItem subItem = item.SubItems[0];
             SizeF fontSize = g.MeasureString(sampleText, this.subItemFont);
 
 			int odd = 0;
