@@ -174,11 +174,11 @@ namespace SharpLibrary.WinControls
 			}
 			set
 			{
-				// Assigning a value also divides by 100, so Double = 25 writes "0.25" to Text.
+				// Assigning a fraction multiplies by 100, so Double = 0.25 writes "25" to Text.
 				if (Double.ToString() != Text)
 				{
 					double dblResult = value;
-					dblResult = dblResult / 100.0;
+					dblResult = dblResult * 100.0;
 
 					Text = dblResult.ToString();
 					base.OnPropertyChanged(TextBoxNumericBaseProperty.Double);
@@ -205,11 +205,11 @@ namespace SharpLibrary.WinControls
 			}
 			set
 			{
-				// Assigning also divides by 100, e.g. Integer = 250 writes "2".
+				// Assigning multiplies by 100, e.g. Integer = 1 writes "100".
 				if (Integer.ToString() != Text)
 				{
 					int intResult = value;
-					intResult = intResult / 100;
+					intResult = intResult * 100;
 					Text = intResult.ToString();
 					OnPropertyChanged(TextBoxNumericBaseProperty.Integer);
 				}
@@ -239,7 +239,7 @@ namespace SharpLibrary.WinControls
 				if (Long.ToString() != Text)
 				{
 					long longResult = value;
-					longResult = longResult / 100;
+					longResult = longResult * 100;
 					Text = longResult.ToString();
 					base.OnPropertyChanged(TextBoxNumericBaseProperty.Long);
 				}
