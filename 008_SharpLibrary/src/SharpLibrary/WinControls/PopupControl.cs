@@ -773,10 +773,12 @@ namespace SharpLibrary.WinControls
             set
             {
                 // Null detaches the current child; any other control is attached. Setting a new
-                // child does not unhook the previous one, which keeps its handlers and stays on
-                // the form.
+                // child first detaches the previous one from the form and its handlers.
                 if (value != null)
                 {
+                    if (this.child != null && this.child != value)
+                        ChildControl = null;
+
                     child = value;
 
                     // Docking is cleared so the child keeps the explicit size that becomes the
@@ -798,6 +800,11 @@ namespace SharpLibrary.WinControls
                         child.Visible = false;
                         form.Controls.Add(child);
                     }
+
+                    child.Click -= new EventHandler(form.OnChildClick);
+                    child.DoubleClick -= new EventHandler(form.OnChildDoubleClick);
+                    child.KeyUp -= new KeyEventHandler(form.OnChildKeyUp);
+                    child.MouseUp -= new MouseEventHandler(form.OnChildMouseUp);
 
                     child.Click += new EventHandler(form.OnChildClick);
                     child.DoubleClick += new EventHandler(form.OnChildDoubleClick);
