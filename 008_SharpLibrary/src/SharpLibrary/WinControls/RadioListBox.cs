@@ -249,20 +249,21 @@ namespace SharpLibrary.WinControls
 			
 			set
 			{
-				// The guard tests the current index, not the new value, so any int is accepted
-				// while the old index is in range. Once checkedIndex is outside 0..Items.Count-1,
-				// for example 0 on an empty list, every later set is ignored.
-				if(checkedIndex != value && checkedIndex >= 0 && checkedIndex < Items.Count)
+				// The guard tests the new value, which must be -1 or an index within the list.
+				if(checkedIndex != value && value >= -1 && value < Items.Count)
 				{
 					int oldCheckedIndex = checkedIndex;
 					checkedIndex = value;
 					
-					// Without CheckOnSelection the click path in IsCheckBoxRectangle has already
-					// invalidated the old checked item.
-					if(checkOnSelection && oldCheckedIndex != -1 && oldCheckedIndex < Items.Count)
+					// Both the old and the new checked items are invalidated so their radio marks repaint.
+					if(oldCheckedIndex >= 0 && oldCheckedIndex < Items.Count)
 					{
 						Rectangle itemRect = GetItemRectangle(oldCheckedIndex);
 						Invalidate(itemRect);
+					}
+					if(checkedIndex >= 0)
+					{
+						Invalidate(GetItemRectangle(checkedIndex));
 					}
 					
 					OnPropertyChanged(RadioListBoxProperty.CheckedIndex);
