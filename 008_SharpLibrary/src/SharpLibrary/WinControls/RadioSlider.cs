@@ -170,7 +170,7 @@ namespace SharpLibrary.WinControls {
         private void Glyph_MouseMove(object sender, MouseEventArgs e) {
             // Moves are reported only while a left-button drag holds capture. Plain hovering is
             // ignored.
-            if (Glyph.Capture) {
+            if (Glyph.Capture && (e.Button & MouseButtons.Left) == MouseButtons.Left) {
                 m_delta.X = e.X - m_startMouse.X;
                 m_delta.Y = e.Y - m_startMouse.Y;
                 if (this.LMouseDrag != null) {
