@@ -220,6 +220,11 @@ namespace SharpLibrary.WinControls
             {
                 if (this.control != value)
                 {
+                    if (this.parent != null && this.control != null)
+                    {
+                        this.parent.Controls.Remove(this.control);
+                    }
+
                     this.control = value;
 
                     // The control joins the bar's Controls only if a parent is already set.
@@ -347,9 +352,9 @@ namespace SharpLibrary.WinControls
             }
             set
             {
-                if(this.tooltipText != value && this.tooltipText != null)
+                if(this.tooltipText != value)
                 {
-                    this.tooltipText = value;
+                    this.tooltipText = value ?? string.Empty;
                     this.OnPropertyChanged(StatusBarExPanelProperty.TooltipText);
                 }
             }
