@@ -90,8 +90,6 @@ namespace SharpLibrary.WinControls {
 
 		protected override void OnPaint(PaintEventArgs pe) {
 
-			base.OnPaint(pe);
-
 			Rectangle r = ClientRectangle;
 			// Note-style tabs with automatic back colour fill the page with the tab's own fill
 			// colour. The page's index picks the colour unless the style is OneNoteCustom.
@@ -117,6 +115,8 @@ namespace SharpLibrary.WinControls {
 				DrawXPThemeBackground(pe.Graphics);
 			}
 		
+			base.OnPaint(pe);
+
 			//only draw adornments at design time and if this tabpageex is the selected page
 			if (parentTabControl != null && DesignMode && parentTabControl.SelectedTab == this) {
 				DrawAdorments(pe.Graphics);
@@ -252,11 +252,11 @@ namespace SharpLibrary.WinControls {
 			//when this page is made visible..
 			else if (m.Msg == WM_SHOWWINDOW) {			
 
-				// WParam is nonzero when the window is being shown. FirstVisible is raised on
-				// every show here; only the WM_WINDOWPOSCHANGED path checks firstVisibleFired.
+				// WParam is nonzero when the window is being shown. FirstVisible is raised at
+				// most once, on the first show.
 				bool shown = (int)m.WParam != (int)0;		
 
-				if (FirstVisible != null) {
+				if (FirstVisible != null && !this.firstVisibleFired) {
 					if (shown) {
 						FirstVisible(this, EventArgs.Empty);
 						this.firstVisibleFired = true;
