@@ -494,6 +494,7 @@ namespace SharpLibrary.WinControls
         protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
         {
             bool ctrl = (ModifierKeys & Keys.Control) != 0; // Is Ctrl key pressed
+            Keys originalKeyData = keyData;
             // The Control bit is cleared so that keyData can be compared with Keys.V directly.
             keyData &= ~Keys.Control;
 
@@ -506,7 +507,7 @@ namespace SharpLibrary.WinControls
                     return true;
                 }
             }
-            return false;
+            return base.ProcessCmdKey(ref msg, originalKeyData);
         }
 
         protected virtual void OnTimeTextBoxPropertyChanged(TimeTextBoxProperty property)
@@ -1420,11 +1421,9 @@ namespace SharpLibrary.WinControls
             if (((show24Hour && ampm != "")) || (!show24Hour && (ampm != amDesignator && ampm != pmDesignator)))
                 return false;
 
-            if (!show24Hour && ampm == pmDesignator)
+            if (!show24Hour)
             {
-                hour += 12;
-                if (hour == 24)
-                    hour = 0;
+                hour = ConvertTo24Hour(hour, ampm);
             }
 
             // With seconds hidden, the minimum's seconds are used, so a time equal to the minimum
