@@ -450,10 +450,10 @@ namespace SharpLibrary.WinControls
 				if (initialDelay != value && value >= 0)
 				{
 					// Clearing auto makes CreateHandle send the three delays one by one instead of
-					// the automatic value. The new value only reaches the window on the next
-					// handle creation.
+					// the automatic value. A live window gets the new value at once.
 					auto = false;
 					initialDelay = value;
+					this.SetDelayTime(ToolTipDelays.TTDT_INITIAL, value);
 					this.OnPropertyChanged(TooTipExProperty.InitialDelay);
 				}
 			}
@@ -474,6 +474,7 @@ namespace SharpLibrary.WinControls
 				{
 					auto = false;
 					reshowDelay = value;
+					this.SetDelayTime(ToolTipDelays.TTDT_RESHOW, value);
 					this.OnPropertyChanged(TooTipExProperty.ReshowDelay);
 				}
 			}
@@ -494,6 +495,7 @@ namespace SharpLibrary.WinControls
 				{
 					auto = false;
 					autoPopDelay = value;
+					this.SetDelayTime(ToolTipDelays.TTDT_AUTOPOP, value);
 					this.OnPropertyChanged(TooTipExProperty.AutoPopDelay);
 				}
 			}
@@ -777,19 +779,12 @@ namespace SharpLibrary.WinControls
 				icex.dwICC =  CommonControlInitFlags.ICC_BAR_CLASSES | CommonControlInitFlags.ICC_COOL_CLASSES;
 				WindowsAPI.InitCommonControlsEx(icex);
 			}
-			// A failure to create the window is swallowed here. The following Handle reads then
-			// try to create it again on demand.
-			try
+			// A failure to create the window is passed on to the caller.
+			if (!recreate)
 			{	
-				if (!recreate)
-				{	
-					this.tooltipWindow.DestroyHandle();
-				}
-				this.tooltipWindow.CreateHandle(CreateParams);
+				this.tooltipWindow.DestroyHandle();
 			}
-			catch (Exception)
-			{
-			}
+			this.tooltipWindow.CreateHandle(CreateParams);
 			WindowsAPI.SetWindowPos(Handle, new IntPtr(HWND.HWND_TOPMOST), 0, 0, 0, 0, SetWindowPosFlags.SWP_NOACTIVATE | SetWindowPosFlags.SWP_NOMOVE | SetWindowPosFlags.SWP_NOSIZE);
 			Size size = SystemInformation.MaxWindowTrackSize;
 			WindowsAPI.SendMessage(this.Handle, ToolTipMessages.TTM_SETMAXTIPWIDTH, 0, size.Width);
@@ -1274,7 +1269,16 @@ namespace SharpLibrary.WinControls
 			else if (!setTooltip)
 			{
 				// Setting the text again replaces the helper, and with it the tracking flag.
+				bool created = contained && createdTools.Contains(target);
+				if (created)
+				{
+					this.DeleteTool(target);
+				}
 				tools[target] = new ToolHelper(target, tooltip, trackingToolTip);
+				if (created)
+				{
+					this.AddTool(target);
+				}
 			}
 			
 			// Event hooks are attached only on first registration. A control that already has a
