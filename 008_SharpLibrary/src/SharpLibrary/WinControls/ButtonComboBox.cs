@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Drawing;
 using System.Drawing.Drawing2D;
 using System.ComponentModel.Design;
@@ -61,6 +62,7 @@ namespace SharpLibrary.WinControls
         private TextBox textBox = new TextBox();
         // buttons array list
         private ButtonExCollection buttons = new ButtonExCollection();
+        private List<ButtonEx> hostedButtons = new List<ButtonEx>();
 
         public ButtonComboBox()
         {
@@ -461,6 +463,7 @@ namespace SharpLibrary.WinControls
         {
             ButtonEx button = (ButtonEx)value;
             button.PropertyChange += new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+            hostedButtons.Add(button);
 
             if(button.Parent != null)
             {
@@ -483,18 +486,21 @@ namespace SharpLibrary.WinControls
 
             ButtonEx button = (ButtonEx)value;
             button.PropertyChange -= new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+            hostedButtons.Remove(button);
 
             LayoutButtons();
         }
         
         private void OnButtonClearComplete()
         {
-            for(int i = 0; i < buttons.Count; i++)
+            for(int i = 0; i < hostedButtons.Count; i++)
             {
-                ButtonEx button = buttons[i];
+                ButtonEx button = hostedButtons[i];
                 button.PropertyChange -= new ButtonExPropertyChangedEventHandler(OnPropertyChange);
+                button.Visible = false;
                 WindowsAPI.SetParent(button.Handle, IntPtr.Zero);
             }  
+            hostedButtons.Clear();
             
           LayoutButtons();
         }
