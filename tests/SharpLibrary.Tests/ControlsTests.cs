@@ -276,7 +276,39 @@ namespace SharpLibrary.Tests
 				Call(share, "OnLostFocus", EventArgs.Empty);
 				Assert.Equal("100 %", share.Text);
 				Assert.Equal(1.0, share.PercentValue, 2);
+
+				share.Double = 0.25;
+				Assert.Equal(0.25, share.Double, 2);
 			});
+		}
+
+		[Fact]
+		public void MaskedTextBoxExKeepsWhatIsSetAndRefusesWhatItsMaskDoesNot()
+		{
+			MaskedTextBoxEx phone = new MaskedTextBoxEx { Mask = "000-0000" };
+			form.Controls.Add(phone);
+
+			phone.Text = "555-1234";
+			Assert.Equal("555-1234", phone.Text);
+
+			phone.IncludePrompt = false;
+			phone.InputText = "12a4567";
+			Assert.Equal("", phone.Text);
+
+			phone.Mask = "\\900-00";
+			phone.InputText = "1234";
+			Assert.Equal("912-34", phone.Text);
+		}
+
+		[Fact]
+		public void RadioListBoxRefusesACheckedIndexOutsideItsItems()
+		{
+			RadioListBox list = new RadioListBox();
+			form.Controls.Add(list);
+			list.Items.AddRange(new object[] { "Mono", "Stereo" });
+			list.CheckedIndex = 5;
+			list.CheckedIndex = 1;
+			Assert.Equal(1, list.CheckedIndex);
 		}
 
 		private static MouseEventArgs Left(Point point)
