@@ -1,709 +1,523 @@
 using System;
-using System.Collections.Generic;
 using System.Collections;
-using System.Drawing;
+using System.ComponentModel;
 using System.Windows.Forms;
-using System.Drawing.Drawing2D;
 using System.ComponentModel.Design;
-
-using SharpLibrary.General;
+using System.Drawing;
+using System.Drawing.Design;
+using SharpLibrary;
+using SharpLibrary.Native;
+using SharpLibrary.NamedObjectDesigner;
 using SharpLibrary.Win32;
 
 namespace SharpLibrary.WinControls
 {
-    ///<summary>
-    /// Represents a tuple with column index and specified color.
-    ///</summary>
-    public class CustomColorColumn
+    #region ListViewEx Supporting Declarations
+
+    /// <summary>
+    /// Defines the ListViewEx control properties that raise a PropertyChange event when changed
+    /// </summary>
+    public enum ListViewExProperty
     {
         /// <summary>
-        /// Both fields are always overwritten by the constructor and have no setters.
+        /// InitialSortedColumn Property that fires the ChangePropertyValue event when it is changed
         /// </summary>
-        int index = -1;
-        Color color = Color.Empty;
-
-        public CustomColorColumn(int index, Color color)
-        {
-            this.index = index;
-            this.color = color;
-        }
+        InitialSortedColumn,
 
         /// <summary>
-        /// Gets the column index this color is associated with
+        /// From here on members have no summaries. Their implicit values follow declaration order,
+        /// so new members belong at the end, after ForceLastPhysicalColumnIndex.
         /// </summary>
-        public int Index
-        {
-            get { return index; }
-        }
+        HeaderImageList,
+
+        HeaderBackColor,
+
+        FlatHeader,
+
+        FlatHeaderLineColor,
+
+        HeaderForeColor,
+
+        HeaderPressedColor,
+
+        SortOrder,
+
+        SortingEnabled,
+
+        CheckBookLookEnabled,
+
+        CheckBookOddRowBackColor,
+
+        CheckBookOddRowForeColor,
+
+        CheckBookEvenRowBackColor,
+
+        CheckBookEvenRowForeColor,
+
+        AutoSizeLastColumn,
+
+        SortedColumnBackColor,
+
+        PaintSortedColumnBackground,
 
         /// <summary>
-        /// Gets the color associated with this column
+        /// The AllowSortingEmpty and EmptyAreLesserValue members come in pairs per data kind: one
+        /// decides whether empty cells take part in sorting, the other where they sort.
         /// </summary>
-        public Color Color
-        {
-            get { return color; }
-        }
+        AllowSortingEmptyNumbers,
+
+        AllowSortingEmptyDates,
+
+        EmptyNumbersAreLesserValue,
+
+        EmptyDatesAreLesserValue,
+
+        EmptyStringsAreLesserValue,
+
+        SmallImageListEx,
+
+        HeaderNumberOfLines,
+
+        SelectedItemBackColor,
+
+        SelectedItemForeColor,
+
+        SelectedItemBorderColor,
+
+        SelectedItemUnfocusBackColor,
+
+        SelectedItemUnfocusForeColor,
+
+        ListViewItemNumberOfLines,
+
+        MultilineAlignment,
+
+        Font,
+
+        HeaderFont,
+
+        UseCustomDoubleBuffering,
+
+        SortArrowStyle,
+
+        FlatArrowColor,
+
+        UseListViewFontForItemsAndSubItems,
+
+        UseHeaderCustomDoubleBuffering,
+
+        SelectedRowAlwaysVisible,
+
+        GrabFocusWhenClickingOnChild,
+
+        UseXPThemedCheckBoxes,
+
+        UseXPThemedHeader,
+
+        EnhancedSelection,
+
+        CurrentSortedColumn,
+
+        /// <summary>
+        /// VirtualMode, VirtualItemCount, DrawSortGlyphInVirtualMode and SelectedVirtualItems are
+        /// reported separately, so a handler for virtual lists must watch all four.
+        /// </summary>
+        VirtualMode,
+
+        VirtualItemCount,
+
+        DrawSortGlyphInVirtualMode,
+
+        IgnoreScrollBarThumbTrack,
+
+        UseSystemImageList,
+
+        SelectedVirtualItems,
+
+        EmptyListText,
+
+        EmptyListTextPadding,
+
+        EmptyListImage,
+
+        EmptyListTextAlign,
+
+        /// <summary>
+        /// DisableColumnClickSorting Property that fires the ChangePropertyValue event when it is changed
+        /// </summary>
+        DisableColumnClickSorting,
+
+        /// <summary>
+        /// DisplayClippedItemTooltip Property that fires the ChangePropertyValue event when it is changed
+        /// </summary>
+        DisplayClippedItemTooltip,
+
+        /// <summary>
+        /// DrawRowFocus Property that fires the ChangePropertyValue event when it is changed
+        /// </summary>
+        DrawRowFocus,
+
+        ItemInfoCaching,
+
+        /// <summary>
+        /// This is the last member, so a new member added after it keeps every existing value
+        /// unchanged.
+        /// </summary>
+        ForceLastPhysicalColumnIndex,
     }
 
     /// <summary>
-    /// Represents information about the current item.
+    /// ListViewEx Delegate for PropertyChange event
     /// </summary>
-    public class ItemInfo
-    {
-        private Size textSize = Size.Empty;
-        private Image image;
-        private object tag;
-
-        public ItemInfo()
-        {
-        }
-
-        public Size TextSize
-        {
-            get { return textSize; }
-            set { textSize = value; }
-        }
-
-        public Image Image
-        {
-            get { return image; }
-            set { image = value; }
-        }
-
-        public Object Tag
-        {
-            get { return tag; }
-            set { tag = value; }
-        }
-    }
+    public delegate void ListViewExPropertyChangeEventHandler(ListViewEx lv, ListViewExProperty prop);
 
     /// <summary>
-    /// Handles position holder object that stores the physical and logical position of a column.
+    /// ListViewEx Delegate for CacheHint event
     /// </summary>
-    public class ColumnPositionHolder
+    public delegate void ListViewExCacheHintEventHandler(ListViewEx lv, int from, int to);
+
+    /// <summary>
+    /// ListViewEx Delegate for DrawItemText event
+    /// </summary>
+    public delegate void ListViewExDrawItemTextEventHandler(ListViewEx lv, Graphics g, ListViewItem.ListViewSubItem subItem, Rectangle bounds, int row, int col, out bool handled);
+
+    /// <summary>
+    /// ListViewEx Delegate for GetIconIndex event
+    /// </summary>
+    public delegate int ListViewExGetIconIndexEventHandler(ListViewEx lv, ListViewItem item);
+
+    /// <summary>
+    /// Delegate used to compare two ListViewItems when sorting
+    /// </summary>
+    public delegate int ListSortEvent(ListViewItem item1, ListViewItem item2);
+
+    /// <summary>
+    /// Defines the vertical alignment of multiline items
+    /// </summary>
+    public enum MultilineAlignment
     {
         /// <summary>
-        /// Physical is where the column is displayed and logical is its index in Columns. Both stay
-        /// -1 only until the constructor sets them.
+        /// Top is the zero value and so the default for an unset MultilineAlignment.
         /// </summary>
-        int physicalPosition = -1;
-        int logicalPosition = -1;
+        Top,
 
         /// <summary>
-        /// Constructor initializes <seealso cref="PhysicalPosition"/> and <seealso cref="LogicalPosition"/> properties.
+        /// Center places the multiline block vertically in the middle of the item bounds.
         /// </summary>
-        /// <param name="physicalPosition"></param>
-        /// <param name="logicalPosition"></param>
-        public ColumnPositionHolder(int physicalPosition, int logicalPosition)
+        Center,
+    }
+
+    #endregion //ListViewEx Supporting Declarations    
+
+    #region ListViewEx Class    
+    /// <summary>
+    /// A ListView that sorts its rows by the column whose header is clicked, alternating
+    /// descending and ascending, comparing the column's texts as strings, numbers or dates
+    /// (SetColumnSortFormat), or by a caller's ListSortEvent. On Windows its header window is
+    /// hooked (HeaderHook) for hot and pressed header items.
+    /// </summary>
+    [ToolboxItem(true)]
+    public class ListViewEx : ListView
+    {
+        private const int LVM_GETHEADER = 0x101F;
+
+        private HeaderHook headerHook;
+        private Hashtable rowSorterHelpers = new Hashtable();
+        private SortOrder sortOrder = SortOrder.None;
+        private int lastSortedColumn;
+        private bool sortingEnabled = true;
+        private bool disableColumnClickSorting;
+        private bool useXPThemedHeader;
+        private bool useHeaderCustomDoubleBuffering;
+        private Color headerBackColor = SystemColors.Control;
+        private int hotHeaderItem = -1;
+        private int pressedHeaderItem = -1;
+        private Point lastMousePosition = Point.Empty;
+        private bool tracking;
+        private bool firingColumnClick;
+
+        [Category("ListViewEx Events"), Description("Raised when a ListViewExProperty changes")]
+        public event ListViewExPropertyChangeEventHandler PropertyChange;
+
+        public ListViewEx()
         {
-            this.physicalPosition = physicalPosition;
-            this.logicalPosition = logicalPosition;
+            View = View.Details;
+            FullRowSelect = true;
         }
 
+        #region Properties
         /// <summary>
-        /// Gets or sets the physical position for the column
+        /// The order the rows were last sorted in; None until a header is clicked.
         /// </summary>
-        public int PhysicalPosition
+        [Category("ListViewEx Properties"), DefaultValue(SortOrder.None), Localizable(true)]
+        public SortOrder SortOrder
         {
-            get { return physicalPosition; }
-            set { physicalPosition = value; }
-        }
-
-        /// <summary>
-        /// Gets or sets the logical position (index) for the column
-        /// </summary>
-        public int LogicalPosition
-        {
-            get { return logicalPosition; }
-            set { logicalPosition = value; }
-        }
-    }
-
-    /// <summary>
-    /// Handles header icon helper object that is used to store the chosen header icon index and the respective (logical) header index.
-    /// </summary>
-    internal class HeaderIconHelper
-    {
-        int headerIndex;
-        int iconIndex;
-
-        public HeaderIconHelper(int HeaderIndex, int IconIndex)
-        {
-            headerIndex = HeaderIndex;
-            iconIndex = IconIndex;
-        }
-
-        public int HeaderIndex
-        {
-            get { return headerIndex; }
-            set { headerIndex = value; }
-        }
-
-        public int IconIndex
-        {
-            get { return iconIndex; }
-            set { iconIndex = value; }
-        }
-    }
-
-    /// <summary>
-    /// Handles a list view sub-item associated with a chosen icon index.
-    /// </summary>
-    internal class ListViewSubItemIconHelper
-    {
-        ListViewItem.ListViewSubItem subItem;
-        int iconIndex;
-
-        public ListViewSubItemIconHelper(ListViewItem.ListViewSubItem subItem, int iconIndex)
-        {
-            this.subItem = subItem;
-            this.iconIndex = iconIndex;
-        }
-
-        public ListViewItem.ListViewSubItem ListViewSubItem
-        {
-            get { return subItem; }
-            set { subItem = value; }
-        }
-
-        public int IconIndex
-        {
-            get { return iconIndex; }
-            set { iconIndex = value; }
-        }
-    }
-
-    /// <summary>
-    /// Handles a row sorter object used when the list view must sort a column with a specific format.
-    /// </summary>
-    internal class RowSorterHelper
-    {
-        int columnIndex;
-        SortedListViewFormatType format;
-        ListSortEvent sortEvent;
-
-        public RowSorterHelper(int columnIndex, SortedListViewFormatType format)
-        {
-            this.columnIndex = columnIndex;
-            this.format = format;
-        }
-
-        public RowSorterHelper(int columnIndex, SortedListViewFormatType format, ListSortEvent sortEvent)
-        {
-            this.columnIndex = columnIndex;
-            this.format = format;
-            this.sortEvent = sortEvent;
-        }
-
-        public int ColumnIndex
-        {
-            get { return columnIndex; }
-            set { columnIndex = value; }
-        }
-
-        public SortedListViewFormatType Format
-        {
-            get { return format; }
-            set { format = value; }
-        }
-
-        public ListSortEvent SortEvent
-        {
-            get { return sortEvent; }
-            set { sortEvent = value; }
-        }
-    }
-
-    /// <summary>
-    /// Handles a clipped item object used when the list view must has tooltip info attached on a sub-item (a text that has been clipped).
-    /// </summary>
-    internal class ClippedItem
-    {
-        int row = -1;
-        int col = -1;
-        bool clipped;
-        Rectangle bounds = Rectangle.Empty;
-        string tooltip = String.Empty;
-
-        public ClippedItem(int row, int col, bool clipped, Rectangle bounds, string tooltip)
-        {
-            this.row = row;
-            this.col = col;
-            this.clipped = clipped;
-            this.bounds = bounds;
-            this.tooltip = tooltip;
-        }
-
-        public override int GetHashCode()
-        {
-            // Rows and columns that swap values share a hash. For example, row 1 col 2 and row 2
-            // col 1 both give 3. Equals is not overridden, so lookups still match by reference.
-            return row ^ col;
-        }
-
-        public int Row
-        {
-            get { return row; }
-        }
-
-        public int Col
-        {
-            get { return col; }
-        }
-
-        public bool Clipped
-        {
-            get { return clipped; }
-        }
-
-        public Rectangle Bounds
-        {
-            get { return bounds; }
-            set { bounds = value; }
-        }
-
-        public string Tooltip
-        {
-            get { return tooltip; }
-        }
-    }
-
-    /// <summary>
-    /// Handles a header hook object that enables the owner-draw mode on the custom list view.
-    /// </summary>
-    internal class HeaderHook : NativeWindow
-    {
-        ListViewEx listView;
-        private bool gotLeftButtonDoubleClick = false;
-        DoubleBuffer doubleBuffer = null;
-        Graphics doubleBufferGraphics = null;
-
-        // Variable used to help to sort a column when the header is clicked.
-        Point mouseDownPos = Point.Empty;
-
-        public HeaderHook(ListViewEx lv)
-        {
-            listView = lv;
-        }
-
-        protected override void WndProc(ref Message m)
-        {
-            int msg = m.Msg;
-
-            const int WM_MOUSEMOVE = 0x200;
-            const int WM_LBUTTONUP = 0x202;
-            const int WM_LBUTTONDOWN = 0x201;
-            const int WM_LBUTTONDBLCLK = 0x203;
-            const int WM_MOUSELEAVE = 0x2A3;
-            const int WM_PAINT = 0x000F;
-            const int WM_SIZE = 0x0005;
-            const int WM_SETFONT = 0x0030;
-
-            // This stays at (0,0) for messages other than move, button down and button up.
-            Point mousePosition = new Point(0, 0);
-
-            // For mouse hovering effect.
-            if (msg == WM_MOUSEMOVE && listView != null)
+            get { return sortOrder; }
+            set
             {
-                // Hot tracking runs only with the themed header active. The leave request makes
-                // Windows send WM_MOUSELEAVE, which clears the hot item below.
-                if (listView.UseXPThemedHeader && WindowsAPI.IsWindowsXPThemeEnabled())
+                if (sortOrder != value)
                 {
-                    DrawUtil.RequestMouseLeaveMessage(m.HWnd);
-
-                    mousePosition = WindowsAPI.GetPointFromLPARAM(m.LParam.ToInt32());
-                    // Any hover move resets LastMousePosition. Only button down and button up
-                    // record a real point.
-                    listView.LastMousePosition = Point.Empty;
-                    for (int i = 0; i < listView.Columns.Count; i++)
-                    {
-                        Rectangle headerBounds = listView.GetHeaderItemRect(i);
-                        // The header is invalidated only when the hot column changes. Hovering
-                        // over no column leaves the previous hot item in place until the mouse
-                        // leaves.
-                        if (headerBounds.Contains(mousePosition) && listView.HotHeaderItem != i)
-                        {
-                            listView.HotHeaderItem = i;
-                            WindowsAPI.InvalidateRect(m.HWnd, IntPtr.Zero, 0);
-                            break;
-                        }
-                    }
+                    sortOrder = value;
+                    OnPropertyChanged(ListViewExProperty.SortOrder);
                 }
             }
+        }
 
-            // For mouse hovering effect (Part 2).
-            if (msg == WM_MOUSELEAVE && listView != null)
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public int LastSortedColumn
+        {
+            get { return lastSortedColumn; }
+            set { lastSortedColumn = value; }
+        }
+
+        [Category("ListViewEx Properties"), DefaultValue(true), Localizable(true)]
+        public bool SortingEnabled
+        {
+            get { return sortingEnabled; }
+            set
             {
-                if (listView.UseXPThemedHeader && WindowsAPI.IsWindowsXPThemeEnabled())
+                if (sortingEnabled != value)
                 {
-                    // Removing the hot track effect when the mouse leaves the control.
-                    if (listView.HotHeaderItem != -1)
-                    {
-                        listView.HotHeaderItem = -1;
-                        WindowsAPI.InvalidateRect(m.HWnd, IntPtr.Zero, 0);
-                    }
+                    sortingEnabled = value;
+                    OnPropertyChanged(ListViewExProperty.SortingEnabled);
                 }
             }
+        }
 
-            // Remembers a double click so that the following button release does not sort.
-            if (msg == WM_LBUTTONDBLCLK)
-            {
-                gotLeftButtonDoubleClick = true;
-            }
+        /// <summary>
+        /// Keeps a header click from sorting and from raising ColumnClick.
+        /// </summary>
+        [Category("ListViewEx Properties"), DefaultValue(false), Localizable(true)]
+        public bool DisableColumnClickSorting
+        {
+            get { return disableColumnClickSorting; }
+            set { disableColumnClickSorting = value; }
+        }
 
-            if (msg == WM_LBUTTONDOWN || msg == WM_LBUTTONUP)
-            {
-                mousePosition = WindowsAPI.GetPointFromLPARAM(m.LParam.ToInt32());
-                listView.LastMousePosition = mousePosition;
-            }
+        [Category("ListViewEx Properties"), DefaultValue(false), Localizable(true)]
+        public bool UseXPThemedHeader
+        {
+            get { return useXPThemedHeader; }
+            set { useXPThemedHeader = value; }
+        }
 
-            // A custom sorting code (with variable support).
-            // Used when the mouse left button is clicked in the header control, 
-            // except when the header control is simply being resized.
-            if (listView.SortingEnabled && msg == WM_LBUTTONDOWN && !listView.Tracking)
+        [Category("ListViewEx Properties"), DefaultValue(false), Localizable(true)]
+        public bool UseHeaderCustomDoubleBuffering
+        {
+            get { return useHeaderCustomDoubleBuffering; }
+            set { useHeaderCustomDoubleBuffering = value; }
+        }
+
+        [Category("ListViewEx Properties"), Localizable(true)]
+        public Color HeaderBackColor
+        {
+            get { return headerBackColor; }
+            set
             {
-                mouseDownPos = mousePosition;
-                for (int i = 0; i < listView.Columns.Count; i++)
+                if (headerBackColor != value)
                 {
-                    Rectangle headerBounds = listView.GetHeaderItemRect(i);
-                    if (headerBounds.Contains(mouseDownPos))
-                    {
-                        listView.PressedHeaderItem = i;
-                        WindowsAPI.InvalidateRect(m.HWnd, IntPtr.Zero, 0);
-                        break;
-                    }
+                    headerBackColor = value;
+                    OnPropertyChanged(ListViewExProperty.HeaderBackColor);
                 }
             }
-            // The release that follows a double click never sorts. The flag is cleared further
-            // down, after this check, so this check must run first.
-            if (listView.SortingEnabled && msg == WM_LBUTTONUP && !listView.Tracking && !gotLeftButtonDoubleClick)
+        }
+
+        /// <summary>
+        /// The header item under the mouse, -1 for none.
+        /// </summary>
+        internal int HotHeaderItem
+        {
+            get { return hotHeaderItem; }
+            set { hotHeaderItem = value; }
+        }
+
+        internal int PressedHeaderItem
+        {
+            get { return pressedHeaderItem; }
+            set { pressedHeaderItem = value; }
+        }
+
+        internal Point LastMousePosition
+        {
+            get { return lastMousePosition; }
+            set { lastMousePosition = value; }
+        }
+
+        /// <summary>
+        /// True while a column divider is dragged.
+        /// </summary>
+        internal bool Tracking
+        {
+            get { return tracking; }
+        }
+
+        internal bool DoingResizing
+        {
+            get { return tracking; }
+        }
+        #endregion
+
+        #region Sorting
+        /// <summary>
+        /// Compares the texts of the column as the format says when sorting by it.
+        /// </summary>
+        public void SetColumnSortFormat(int columnIndex, SortedListViewFormatType format)
+        {
+            rowSorterHelpers[columnIndex] = new RowSorterHelper(columnIndex, format);
+        }
+
+        /// <summary>
+        /// Compares the rows with sortEvent when sorting by the column.
+        /// </summary>
+        public void SetColumnSortFormat(int columnIndex, ListSortEvent sortEvent)
+        {
+            rowSorterHelpers[columnIndex] = new RowSorterHelper(columnIndex, SortedListViewFormatType.Custom, sortEvent);
+        }
+
+        internal RowSorterHelper GetRowSorterHelper()
+        {
+            return (RowSorterHelper)rowSorterHelpers[lastSortedColumn];
+        }
+
+        /// <summary>
+        /// Sorts the rows by LastSortedColumn in SortOrder; rows added later take their place.
+        /// </summary>
+        public new void Sort()
+        {
+            if (ListViewItemSorter is CompareListItems)
+                base.Sort();
+            else
+                ListViewItemSorter = new CompareListItems(this);
+        }
+
+        internal int DoCompareStrings(string x, string y, SortOrder order)
+        {
+            return Signed(string.Compare(x, y, StringComparison.CurrentCulture), order);
+        }
+
+        internal int DoCompareNumbers(string x, string y, SortOrder order)
+        {
+            double a, b;
+            if (!double.TryParse(x, out a) || !double.TryParse(y, out b))
+                return DoCompareStrings(x, y, order);
+            return Signed(a.CompareTo(b), order);
+        }
+
+        internal int DoCompareDates(string x, string y, SortOrder order)
+        {
+            DateTime a, b;
+            if (!DateTime.TryParse(x, out a) || !DateTime.TryParse(y, out b))
+                return DoCompareStrings(x, y, order);
+            return Signed(a.CompareTo(b), order);
+        }
+
+        private static int Signed(int result, SortOrder order)
+        {
+            return order == SortOrder.Descending ? -result : result;
+        }
+
+        /// <summary>
+        /// Sorting moves the rows, so controls placed over cells are hidden until placed again.
+        /// </summary>
+        internal void ForceEmbeddedControlsInvisible()
+        {
+            foreach (Control control in Controls)
+                control.Visible = false;
+        }
+        #endregion
+
+        #region Header
+        /// <summary>
+        /// The bounds of a column's header item in the header's coordinates.
+        /// </summary>
+        internal Rectangle GetHeaderItemRect(int index)
+        {
+            int left = 0;
+            foreach (ColumnHeader column in Columns)
             {
-                int columnTag = -1;
-
-                // The pressed look is cleared on every release before any hit test, so it never
-                // sticks when the sort is skipped.
-                listView.PressedHeaderItem = -1;
-                // When the mouse left button is pressed in a header and
-                // its picture is moved to the left or right,
-                // this leads to the header sorting being applied.
-                // Solution: if the X value is too big then just disable the header sorting.
-                bool isBig = Math.Abs(mousePosition.X - mouseDownPos.X) > 5 ? true : false;
-                // Request to disable the list view sorting? Don't continue...
-                if (!listView.DisableColumnClickSorting && !isBig)
-                {
-                    // There is no break here, so every column whose bounds contain the point sets
-                    // LastSortedColumn and calls ApplySortingLogic.
-                    for (int i = 0; i < listView.Columns.Count; i++)
-                    {
-                        Rectangle headerBounds = listView.GetHeaderItemRect(i);
-                        if (headerBounds.Contains(mousePosition))
-                        {
-                            listView.LastSortedColumn = i;
-                            columnTag = i;
-                            // Plays the same role as the MS ListView control. Sorting is applied here.
-                            ApplySortingLogic();
-                        }
-                    }
-                }
-                mouseDownPos = Point.Empty;
-                WindowsAPI.InvalidateRect(m.HWnd, IntPtr.Zero, 0);
-
-                // Fires the event to signal that the incoming column has been clicked in the header control.
-                if (!listView.DisableColumnClickSorting)
-                {
-                    // This fires even when no column was hit or the drift was too big. In that
-                    // case columnTag is still -1.
-                    listView.FireColumnClick(columnTag);
-                }
+                if (column.DisplayIndex < Columns[index].DisplayIndex)
+                    left += column.Width;
             }
-            // Sets this variable to false only if an incoming mouse button up event has been seen.
-            if (msg == WM_LBUTTONUP)
-            {
-                // This must stay after the sorting block. Clearing the flag earlier would let the
-                // release that ends a double click sort the column.
-                gotLeftButtonDoubleClick = false;
-            }
+            int height = Items.Count > 0 ? Items[0].Bounds.Top : Font.Height + 8;
+            return new Rectangle(left, 0, Columns[index].Width, height);
+        }
 
-            // WM_PAINT returns without the usual base call at the end.
-            // PaintDoubleBufferedHeaderControl already passes the message on with the buffer's DC.
-            // While DoingResizing is set, the message is dropped and nothing is painted.
-            if (msg == WM_PAINT && listView.UseHeaderCustomDoubleBuffering)
+        /// <summary>
+        /// Raises ColumnClick for a click the header hook saw.
+        /// </summary>
+        internal void FireColumnClick(int column)
+        {
+            firingColumnClick = true;
+            try
             {
-                if (listView.DoingResizing)
-                {
-                    return;
-                }
-                PaintDoubleBufferedHeaderControl(ref m);
+                OnColumnClick(new ColumnClickEventArgs(column));
+            }
+            finally
+            {
+                firingColumnClick = false;
+            }
+        }
+
+        /// <summary>
+        /// Without a hooked header (off Windows) the click sorts here, as the hook does.
+        /// </summary>
+        protected override void OnColumnClick(ColumnClickEventArgs e)
+        {
+            if (!firingColumnClick && headerHook != null && headerHook.Handle != IntPtr.Zero)
                 return;
-            }
-            else if (msg == WM_SIZE && listView.UseHeaderCustomDoubleBuffering)
+            if (!firingColumnClick)
             {
-                // The buffer is resized first, then the message still reaches the base handler
-                // below.
-                UpdateDoubleBuffer();
-            }
-
-            // Disable the Windows XP theme for the header control using the API below.
-            if (msg == WM_SETFONT && WindowsAPI.IsCommonCtrl6() && listView != null)
-            {
-                if (!listView.UseXPThemedHeader)
-                {
-                    WindowsAPI.DisableWindowsXPTheme(this.Handle);
-                }
-            }
-
-            base.WndProc(ref m);
-        }
-
-        /// <summary>
-        /// Programmatically paints the header control using double-buffering with the support
-        /// from the SharpLibrary.General.DoubleBuffer class implementation.
-        /// </summary>
-        /// <param name="m"></param>
-        private void PaintDoubleBufferedHeaderControl(ref Message m)
-        {
-            // Get the size of header control that we want to fill
-            PAINTSTRUCT ps = new PAINTSTRUCT();
-            WindowsAPI.BeginPaint(this.Handle, ref ps);
-
-            // If window is not visible, don't draw it or else it occasionally leave painting artifacts
-            if (ps.rcPaint.Width != 0 && ps.rcPaint.Height != 0)
-            {
-                // Get an managed graphic object in the control to draw to
-                Graphics formGraphics = Graphics.FromHdc(ps.hdc);
-
-                // The buffer is created lazily on the first paint if no WM_SIZE has built it yet.
-                if (doubleBuffer == null)
-                {
-                    UpdateDoubleBuffer();
-                }
-
-                // first fill the background if we are still not done
-                if (listView != null)
-                {
-                    if (listView.UseXPThemedHeader && WindowsAPI.IsWindowsXPThemeEnabled())
-                    {
-                        doubleBufferGraphics.Clear(SystemColors.Control);
-                    }
-                    else
-                    {
-                        doubleBufferGraphics.Clear(listView.HeaderBackColor);
-                    }
-                }
-
-                // This app doesn't draw over the background, GetHdc can be safely called
-                IntPtr hdc = doubleBufferGraphics.GetHdc();
-                // For WM_PAINT, common controls draw into the DC passed in WParam when it is
-                // non-zero. This makes the header render into the off-screen buffer instead of the
-                // screen.
-                m.WParam = hdc;
-
-                // Let the header control draw into the back buffer
-                base.WndProc(ref m);
-
-                // We are done drawing into the off-screen buffer, release the hDC
-                doubleBufferGraphics.ReleaseHdc(hdc);
-
-                Rectangle clientRect = WindowsAPI.GetClientRect(this.Handle);
-
-                // Draw the off-screen buffer with a single bitBlt operation into the target
-                doubleBuffer.PaintFastBuffer(formGraphics, clientRect, 0, 0);
-
-                // Release the forms graphics object after we are done with it
-                formGraphics.Dispose();
-            }
-
-            // Release all DC objects
-            WindowsAPI.EndPaint(this.Handle, ref ps);
-        }
-
-        internal void ApplySortingLogic()
-        {
-            // The cycle is None to Descending, Ascending to Descending, and Descending to
-            // Ascending. The first click on an unsorted list therefore sorts descending.
-            if (listView.SortOrder == SortOrder.None)
-            {
-                // Sorts the incoming column (descending)...
-                listView.SortOrder = SortOrder.Descending;
-                // Embedded controls are hidden before sorting, since their rows move.
-                listView.ForceEmbeddedControlsInvisible();
-                listView.Sort();
-            }
-            else
-            {
-                if (listView.SortOrder == SortOrder.Ascending)
-                {
-                    // Sorts the incoming column (descending)...
-                    listView.SortOrder = SortOrder.Descending;
-                }
-                else
-                {
-                    // Sorts the incoming column (ascending)...
-                    listView.SortOrder = SortOrder.Ascending;
-                }
-                listView.ForceEmbeddedControlsInvisible();
-                listView.Sort();
-            }
-        }
-
-        /// <summary>
-        /// Updates the DoubleBuffer object with a new available size.
-        /// </summary>
-        internal void UpdateDoubleBuffer()
-        {
-            Rectangle windowBounds = WindowsAPI.GetWindowRect(this.Handle);
-            // A zero or negative window size leaves the existing buffer and graphics untouched.
-            if (windowBounds.Width > 0 && windowBounds.Height > 0)
-            {
-                // Re-use at will. There is no need to create a brand new buffer.
-                if (doubleBuffer != null && doubleBuffer.DrawingSurface != null
-                    && doubleBuffer.DrawingSurface.Width == windowBounds.Width
-                    && doubleBuffer.DrawingSurface.Height == windowBounds.Height)
+                if (disableColumnClickSorting)
                     return;
-                // Free off the previous double buffer if we have one
-                if (doubleBuffer != null)
+                if (sortingEnabled)
                 {
-                    doubleBuffer.Dispose();
+                    lastSortedColumn = e.Column;
+                    SortOrder = sortOrder == SortOrder.Descending ? SortOrder.Ascending : SortOrder.Descending;
+                    ForceEmbeddedControlsInvisible();
+                    Sort();
                 }
-                // Create a new double buffer required to draw header control
-                doubleBuffer = new DoubleBuffer();
-                doubleBufferGraphics = doubleBuffer.RequestBuffer(windowBounds.Width, windowBounds.Height);
             }
+            base.OnColumnClick(e);
+        }
+
+        protected override void OnColumnWidthChanging(ColumnWidthChangingEventArgs e)
+        {
+            tracking = true;
+            base.OnColumnWidthChanging(e);
+        }
+
+        protected override void OnColumnWidthChanged(ColumnWidthChangedEventArgs e)
+        {
+            tracking = false;
+            base.OnColumnWidthChanged(e);
+        }
+
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            IntPtr header = new IntPtr(WindowsAPI.SendMessage(Handle, LVM_GETHEADER, 0, 0));
+            if (header != IntPtr.Zero)
+            {
+                headerHook = new HeaderHook(this);
+                headerHook.AssignHandle(header);
+            }
+        }
+
+        protected override void OnHandleDestroyed(EventArgs e)
+        {
+            if (headerHook != null)
+                headerHook.ReleaseHandle();
+            headerHook = null;
+            base.OnHandleDestroyed(e);
+        }
+        #endregion
+
+        protected virtual void OnPropertyChanged(ListViewExProperty property)
+        {
+            if (PropertyChange != null)
+                PropertyChange(this, property);
+            Invalidate();
         }
     }
-
-    /// <summary>
-    /// Helper class used to perform comparisons on list view items with support of variable type format (numbers, dates, reals etc.).
-    /// </summary>
-    internal class CompareListItems : IComparer
-    {
-        ListViewEx listView;
-
-        public CompareListItems(ListViewEx lv)
-        {
-            listView = lv;
-        }
-
-        public int Compare(object obj1, object obj2)
-        {
-            ListViewItem x = (ListViewItem)obj1;
-            ListViewItem y = (ListViewItem)obj2;
-            if (x == null || y == null)    // Quick check.
-            {
-                return 0;
-            }
-
-            // The helper is looked up again on every comparison, so a change to it during a sort
-            // affects the remaining comparisons.
-            RowSorterHelper rHelper = listView.GetRowSorterHelper();
-
-            // Declare a value that is the result of the method call.
-            string stringX = x.Text;
-            string stringY = y.Text;
-            int result = 0;
-            // Column 0 is compared through the item's own Text. Other columns use the matching
-            // sub-item text.
-            if (listView.LastSortedColumn != 0)
-            {
-                // If either row has too few sub-items or a null one, the pair counts as equal.
-                if (listView.LastSortedColumn >= x.SubItems.Count ||
-                    listView.LastSortedColumn >= y.SubItems.Count)
-                {
-                    return result;
-                }
-
-                if (x.SubItems[listView.LastSortedColumn] == null ||
-                    y.SubItems[listView.LastSortedColumn] == null)
-                {
-                    return result;
-                }
-
-                stringX = x.SubItems[listView.LastSortedColumn].Text;
-                stringY = y.SubItems[listView.LastSortedColumn].Text;
-            }
-
-            if (rHelper != null)
-            {
-                if (rHelper.Format == SortedListViewFormatType.String)
-                {
-                    // Compare the two items as strings.
-                    result = listView.DoCompareStrings(stringX, stringY, listView.SortOrder);
-                }
-                else if (rHelper.Format == SortedListViewFormatType.Numeric)
-                {
-                    // Compare the two items as numbers.
-                    result = listView.DoCompareNumbers(stringX, stringY, listView.SortOrder);
-                }
-                else if (rHelper.Format == SortedListViewFormatType.Date)
-                {
-                    // Compare the two items as dates.
-                    result = listView.DoCompareDates(stringX, stringY, listView.SortOrder);
-                }
-                else if (rHelper.Format == SortedListViewFormatType.Custom)
-                {
-                    // Compare the two items as defined by the user.
-                    if (rHelper.SortEvent != null)
-                    {
-                        // The delegate receives whole items, not the column text. A Custom format
-                        // with no delegate leaves every pair equal.
-                        result = rHelper.SortEvent.Invoke((ListViewItem)obj1, (ListViewItem)obj2);
-                        // Handle the delegate function result.
-                        if (listView.SortOrder == SortOrder.Descending)
-                        {
-                            // Under default unchecked arithmetic, int.MinValue times -1 is still
-                            // int.MinValue, so that result keeps its sign.
-                            result *= -1;
-                        }
-                    }
-                }
-            }
-            else
-            {
-                // With no helper registered, the column is sorted as text.
-                if (rHelper == null)
-                {
-                    // Compare the two items as strings.
-                    result = listView.DoCompareStrings(stringX, stringY, listView.SortOrder);
-                }
-            }
-            return result;
-        }
-    }
-
-    /// <summary>
-    /// Represents a list view item that will contain an embedded control.
-    /// </summary>
-    public class ListViewEmbeddedControl
-    {
-        System.Windows.Forms.Control control;
-
-        // This variable stores the current row of the control.
-        int row = -1;
-        /// <summary>
-        /// Both Row and Col start at -1 until they are assigned.
-        /// </summary>
-        int col = -1;
-
-        public ListViewEmbeddedControl(System.Windows.Forms.Control control)
-        {
-            this.control = control;
-        }
-
-        public Control Control
-        {
-            get { return control; }
-        }
-
-        public int Row
-        {
-            get { return row; }
-            set { row = value; }
-        }
-
-        public int Col
-        {
-            get { return col; }
-            set { col = value; }
-        }
-    }
+    #endregion //ListViewEx Class    
 }
