@@ -276,12 +276,6 @@ namespace SharpLibrary.WinControls
 				int width = this.XPThemed ? this.XPThemedTrackerWidth : this.trackerImageListValue.ImageSize.Width;
 				int height = this.XPThemed ? this.XPThemedTrackerHeight : this.trackerImageListValue.ImageSize.Height;
 
-				if (this.XPThemed)
-				{
-					width = this.XPThemedTrackerWidth;
-					height = this.XPThemedTrackerHeight;
-				}
-
 				int tpos = trackerPos;
 				// Keeps the whole thumb inside the client area near either edge instead of
 				// centring it on trackerPos.
