@@ -108,7 +108,7 @@ Public Class MyWebClient
                 mResponse = Nothing
                 Return Nothing
             End If
-            ' The response is cached, so Exists, Check, LastModified and the downloads share one
+            ' The response is cached, so Exists, Check, LastModified and the next download share one
             ' GET.
             If (mResponse Is Nothing) Then
                 DoThread(AddressOf DoGetResponse)
@@ -131,6 +131,7 @@ Public Class MyWebClient
     '   Try not to use this
     Public ReadOnly Property LastModified() As DateTime
         Get
+            If Response Is Nothing Then Return Nothing
             Return Response.LastModified
         End Get
     End Property
@@ -159,13 +160,16 @@ Public Class MyWebClient
         ElseIf Response Is Nothing Then
             Log("Bad Request for " & mURL)
         Else
+            Dim serverTime As DateTime = mResponse.LastModified
             DoThread(AddressOf DoDownload)
+            mResponse = Nothing
+            mRequest = Nothing
             ' DownloadOK starts True and is only ever set False, so after one failure this
             ' instance reports False on every later download.
             If DownloadOK Then
                 Dim fi As New FileInfo(mFile)
                 ' The local file takes the server's Last-Modified time as its write time.
-                fi.LastWriteTime = Response.LastModified
+                fi.LastWriteTime = serverTime
             End If
             Return DownloadOK
         End If
@@ -176,13 +180,17 @@ Public Class MyWebClient
             Return Nothing
         Else
             DoThread(AddressOf DoDownloadToString)
+            mResponse = Nothing
+            mRequest = Nothing
             Return mData
         End If
     End Function
     Private Sub DoDownload()
+        Dim mInStream As Stream = Nothing
+        Dim mOutStream As FileStream = Nothing
         Try
-            Dim mInStream As Stream = mResponse.GetResponseStream
-            Dim mOutStream As New FileStream(mFile, FileMode.Create, FileAccess.Write)
+            mInStream = mResponse.GetResponseStream
+            mOutStream = New FileStream(mFile, FileMode.Create, FileAccess.Write)
             Dim nCount As Integer
 
             ' VB arrays are declared by upper bound, so this holds 1025 bytes, and reads use 1024
@@ -199,8 +207,13 @@ Public Class MyWebClient
             mOutStream.Dispose()
         Catch ex As Exception
             DownloadOK = False
-            Log("Error downloading " & mURL, ex)
+            LastError = "Error downloading " & mURL & vbCrLf & ex.Message
         Finally
+            Try
+                If mInStream IsNot Nothing Then mInStream.Close()
+                If mOutStream IsNot Nothing Then mOutStream.Dispose()
+            Catch
+            End Try
             ThreadDone = True
         End Try
     End Sub
@@ -211,16 +224,18 @@ Public Class MyWebClient
             mData = ""
             Dim mInStream As Stream = mResponse.GetResponseStream
             Dim arrBytes(1024) As Byte ' Same as VB6
+            Dim mBuffer As New MemoryStream
             Dim nCount As Integer
             nCount = mInStream.Read(arrBytes, 0, 1024)
             While nCount > 0
-                mData &= Encoding.UTF8.GetString(arrBytes, 0, nCount)
+                mBuffer.Write(arrBytes, 0, nCount)
                 nCount = mInStream.Read(arrBytes, 0, 1024)
             End While
             mInStream.Close()
+            mData = Encoding.UTF8.GetString(mBuffer.ToArray)
         Catch ex As Exception
             mData = Nothing
-            Log("Error downloading " & mURL, ex)
+            LastError = "Error downloading " & mURL & vbCrLf & ex.Message
         Finally
             ThreadDone = True
         End Try
