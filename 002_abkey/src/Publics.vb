@@ -79,7 +79,9 @@ Module Publics
                 If (System.IO.File.Exists(MapPath("C:\AMPS\Log\LogLevel.txt"))) Then
                     Dim oMRsP As New System.IO.FileInfo(MapPath("C:\AMPS\Log\LogLevel.txt"))
                     ' Only the first line is read, and it must be an integer such as 4 for Debug.
-                    LogLevel = CType(Integer.Parse(oMRsP.OpenText.ReadLine), LogLevels)
+                    Using sr As StreamReader = oMRsP.OpenText
+                        LogLevel = CType(Integer.Parse(sr.ReadLine), LogLevels)
+                    End Using
                     bLogLevelRead = True
                 End If
             Catch ex As System.Exception
