@@ -144,8 +144,8 @@ Public Class SongPlayObject
 		If spo.PlayMode = PlayModeEnum.PlayLoop Then
 			spo.Play()
 		Else
-			Me.SoundNum = 0
-			mState = SongPlayState.Ready
+			spo.SoundNum = 0
+			spo.mState = SongPlayState.Ready
 			spo.mDone.Invoke()
 		End If
     End Sub
@@ -340,7 +340,7 @@ Public Class SongPlayObject
             Else
                 outString = mPitchBend / 10
             End If
-            If (mPitchBend Mod 5) = 0 Then outString &= ".0"
+            If (mPitchBend Mod 10) = 0 Then outString &= ".0"
             Return outString
         End Get
     End Property
@@ -353,7 +353,7 @@ Public Class SongPlayObject
             Else
                 outString = mPitchDelta / 10
             End If
-            If (mPitchDelta Mod 5) = 0 Then outString &= ".0"
+            If (mPitchDelta Mod 10) = 0 Then outString &= ".0"
             Return outString
         End Get
     End Property
