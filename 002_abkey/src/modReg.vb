@@ -47,11 +47,15 @@ Module modReg
     Private Function fnGetSubKey(ByVal regKey As RegistryKey, ByVal strKey As String) As RegistryKey
         Dim keyRoot As RegistryKey
 
-        ' Only the first path segment is opened here. The rest of the path is handed to
-        ' fnGetAddSubKey.
+        ' Only the first path segment is opened here. The rest of the path is opened by a
+        ' recursive call.
         If InStr(strKey, "\") > 0 Then
             keyRoot = regKey.OpenSubKey(Left(strKey, InStr(strKey, "\") - 1))
-            keyRoot = fnGetAddSubKey(keyRoot, Mid(strKey, InStr(strKey, "\") + 1))
+            If Not keyRoot Is Nothing Then
+                Dim keyPart As RegistryKey = keyRoot
+                keyRoot = fnGetSubKey(keyPart, Mid(strKey, InStr(strKey, "\") + 1))
+                keyPart.Close()
+            End If
         Else
             keyRoot = regKey.OpenSubKey(strKey)
         End If
@@ -61,6 +65,7 @@ Module modReg
     Private Function fnGetAddSubKey(ByVal regKey As RegistryKey, _
                              ByVal strKey As String) As RegistryKey
         Dim keyRoot As RegistryKey
+        Dim keyPart As RegistryKey
 
         ' The path is walked one segment per call. For "A\B\C", "A" is opened or created, then the
         ' call recurses on "B\C".
@@ -69,14 +74,19 @@ Module modReg
             If fnSubKeyExist(regKey, Left(strKey, InStr(strKey, "\") - 1)) Then
                 ' The key is opened writable so that the key finally returned can take SetValue.
                 keyRoot = regKey.OpenSubKey(Left(strKey, InStr(strKey, "\") - 1), True)
-                keyRoot = fnGetAddSubKey(keyRoot, Mid(strKey, InStr(strKey, "\") + 1))
+                keyPart = keyRoot
+                keyRoot = fnGetAddSubKey(keyPart, Mid(strKey, InStr(strKey, "\") + 1))
+                keyPart.Close()
             Else
                 keyRoot = regKey.CreateSubKey(Left(strKey, InStr(strKey, "\") - 1))
-                keyRoot = fnGetAddSubKey(keyRoot, Mid(strKey, InStr(strKey, "\") + 1))
+                keyPart = keyRoot
+                keyRoot = fnGetAddSubKey(keyPart, Mid(strKey, InStr(strKey, "\") + 1))
+                keyPart.Close()
             End If
         Else
             '-----------------No subkeys
             keyRoot = regKey.OpenSubKey(strKey)
+            If Not keyRoot Is Nothing Then keyRoot.Close()
             If fnSubKeyExist(regKey, strKey) Then
                 keyRoot = regKey.OpenSubKey(strKey, True)
             Else
@@ -103,7 +113,12 @@ Module modReg
 
         ' A missing value makes CStr return Nothing, which VB treats as equal to "", so missing
         ' and empty values both give strDef.
-        strData = CStr(regKey.GetValue(strItem))
+        If regKey Is Nothing Then
+            strData = ""
+        Else
+            strData = CStr(regKey.GetValue(strItem))
+            regKey.Close()
+        End If
         If strData = "" Then strData = strDef
         fnGetRegKey = strData
     End Function
@@ -123,5 +138,6 @@ Module modReg
         End Select
         ' regKey comes from fnGetAddSubKey, so every segment of strKey exists by this point.
         regKey.SetValue(strItem, strVal)
+        regKey.Close()
     End Sub
 End Module
