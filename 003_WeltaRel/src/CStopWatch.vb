@@ -55,12 +55,17 @@ Friend Class CStopWatch
         Call timeEndPeriod(MINRES)
     End Sub
 
+    Protected Overrides Sub Finalize()
+        Class_Term()
+        MyBase.Finalize()
+    End Sub
+
     Public ReadOnly Property Elapsed() As Integer
         Get
             Dim t As Integer
             ' Pick up the current time and grab the difference in milliseconds
             t = timeGetTime()
-            Return t - m_StartTime
+            Return CInt(((CLng(t) - m_StartTime + &H80000000L) And &HFFFFFFFFL) - &H80000000L)
         End Get
     End Property
 
