@@ -167,7 +167,8 @@ Module DBStuff
             ' A known file only gets its dates and size refreshed, and its tags and Valid stay as
             ' they are. A new file is inserted with Valid 0. ExistsAccess takes its own pooled
             ' connection while this one is held.
-            If ExistsAccess(myFSO) Then
+            Dim bUpdate As Boolean = ExistsAccess(myFSO)
+            If bUpdate Then
                 myCmd.commandtext = "update MyMedia set Created=@p3, Modified=@p4, FileSize=@p5 where FilePath=@p1 and FileName=@p2 and FileExt=@p6"
             Else
                 myCmd.commandtext = "insert into MyMedia (FilePath, FileName, Created, Modified, FileSize, FileExt, Valid) Values (@p1,@p2,@p3,@p4,@p5,@p6,0)"
@@ -182,6 +183,15 @@ Module DBStuff
             ' The extension is stored in lower case, so ".MP3" and ".mp3" give the same stored
             ' value.
             myCmd.Parameters.Add("@p6", OleDb.OleDbType.VarChar).Value = VB.LCase(myFSO.ext)
+            ' The update names its placeholders in the order @p3,@p4,@p5,@p1,@p2,@p6, so path and
+            ' name move behind the size to follow that position order.
+            If bUpdate Then
+                For i As Integer = 1 To 2
+                    Dim p As Object = myCmd.Parameters(0)
+                    myCmd.Parameters.RemoveAt(0)
+                    myCmd.Parameters.Insert(4, p)
+                Next
+            End If
 
             Return myCmd.ExecuteScalar
 
@@ -474,8 +484,11 @@ Module DBStuff
         myCmd.Parameters.Add("@p12", vText).Value = myTag.Channels
         myCmd.Parameters.Add("@p13", vText).Value = myTag.Encoder
         myCmd.Parameters.Add("@p14", vText).Value = myTag.FileFormat
-        myCmd.ExecuteNonQuery()
-        con.Release()
+        Try
+            myCmd.ExecuteNonQuery()
+        Finally
+            con.Release()
+        End Try
 
     End Sub
 
@@ -499,8 +512,11 @@ Module DBStuff
         myCmd.Parameters.Add("@p5", vDate).Value = myFile.dtCreated
         myCmd.Parameters.Add("@p6", vDate).Value = myFile.dtModified
         myCmd.Parameters.Add("@p7", vBig).Value = myFile.Bytes
-        myCmd.ExecuteNonQuery()
-        con.Release()
+        Try
+            myCmd.ExecuteNonQuery()
+        Finally
+            con.Release()
+        End Try
     End Sub
 
     Private Sub dbSaveFileInfoSQL(ByVal index As Integer, ByVal myFile As clsFile)
