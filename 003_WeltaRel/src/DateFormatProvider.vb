@@ -85,6 +85,7 @@ Public Class MsgSizeFormatProvider
        Implements System.ICustomFormatter.Format
 
         If arg Is Nothing Then Return ""
+        If IsDBNull(arg) Then Return ""
         'Return filesize in either Decimal (0.00) =KB or megabytes with just the number.
 
         Dim l As Long = CLng(arg)
