@@ -27,7 +27,7 @@ Public Class PooledConnection
     Private Shared DBConn1 As IDbConnection = Nothing
     Public Shared Property DatabaseType As DatabaseTypeEnum = DatabaseTypeEnum.MSAccess
     ''' <summary>
-    ''' Taken only in MakeNew, around the Pool and Outstanding changes made there.
+    ''' Taken in MakeNew and Release, around the Pool and Outstanding changes made there.
     ''' </summary>
     Private Shared mutex As New System.Threading.Mutex()
 
@@ -131,17 +131,20 @@ Public Class PooledConnection
         ' Gets a connection from the pool, or creates one if none available in the pool'
         mutex.WaitOne()
         Dim rtn As PooledConnection
-        If Pool.Count > 0 Then
-            ' Collection is 1-based, so this takes the oldest released instance first.
-            rtn = CType(Pool.Item(1), PooledConnection)
-            Pool.Remove(1)
-        Else
-            rtn = New PooledConnection
-        End If
-        ' Collect a stack trace for debug purposes
-        rtn.st = New StackTrace
-        Outstanding.Add(rtn, rtn.ID.ToString)
-        mutex.ReleaseMutex()
+        Try
+            If Pool.Count > 0 Then
+                ' Collection is 1-based, so this takes the oldest released instance first.
+                rtn = CType(Pool.Item(1), PooledConnection)
+                Pool.Remove(1)
+            Else
+                rtn = New PooledConnection
+            End If
+            ' Collect a stack trace for debug purposes
+            rtn.st = New StackTrace
+            Outstanding.Add(rtn, rtn.ID.ToString)
+        Finally
+            mutex.ReleaseMutex()
+        End Try
         Return rtn
     End Function
 
@@ -295,16 +298,21 @@ Public Class PooledConnection
     ''' </summary>
     Public Sub Release()
         '' Releases a connection, or returns it to the pool
-        Outstanding.Remove(ID.ToString)
-        ' Closed here so the next user of this command does not find an open reader.
-        If reader IsNot Nothing Then
-            reader.Close()
-            reader = Nothing
-        End If
-        command.Parameters.Clear()
-        command.CommandText = ""
-        ' Instances are never destroyed, so the pool grows to the peak number checked out at once.
-        Pool.Add(Me)
+        mutex.WaitOne()
+        Try
+            Outstanding.Remove(ID.ToString)
+            ' Closed here so the next user of this command does not find an open reader.
+            If reader IsNot Nothing Then
+                reader.Close()
+                reader = Nothing
+            End If
+            command.Parameters.Clear()
+            command.CommandText = ""
+            ' Instances are never destroyed, so the pool grows to the peak number checked out at once.
+            Pool.Add(Me)
+        Finally
+            mutex.ReleaseMutex()
+        End Try
     End Sub
 
 End Class
