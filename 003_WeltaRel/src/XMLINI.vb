@@ -49,10 +49,9 @@ Public Class XMLINI
     End Function
     Public Function GetSetting(ByVal Section As String, ByVal Key As String, ByVal DefaultValue As String) As String
         Try
-            ' Section and key go inside quotes in the XPath, so an apostrophe in either makes the
-            ' query fail and "" is returned instead of DefaultValue. An item without a value
-            ' attribute does the same.
-            Dim selnode As XmlNode = doc.SelectSingleNode("/sections/section[@name='" & Section & "']/item[@key='" & Key & "']")
+            ' An item without a value attribute makes this fail, and "" is returned instead of
+            ' DefaultValue.
+            Dim selnode As XmlNode = doc.SelectSingleNode("/sections/section[@name=" & XPathLiteral(Section) & "]/item[@key=" & XPathLiteral(Key) & "]")
             If selnode Is Nothing Then
                 Return DefaultValue
             Else
@@ -70,7 +69,7 @@ Public Class XMLINI
         Dim section As String = CStr(Split(0))
         Dim key As String = CStr(Split(1))
         Try
-            Dim selnode As XmlNode = doc.SelectSingleNode("/sections/section[@name='" & section & "']/item[@key='" & key & "']")
+            Dim selnode As XmlNode = doc.SelectSingleNode("/sections/section[@name=" & XPathLiteral(section) & "]/item[@key=" & XPathLiteral(key) & "]")
             If selnode Is Nothing Then
                 Return DefaultValue
             Else
@@ -84,7 +83,7 @@ Public Class XMLINI
         ' Errors are swallowed, so a failed save leaves no trace. When sections share a name, the
         ' first one gets the item.
         Try
-            Dim newsection As XmlNode = doc.SelectSingleNode("/sections/section[@name='" & Section & "']")
+            Dim newsection As XmlNode = doc.SelectSingleNode("/sections/section[@name=" & XPathLiteral(Section) & "]")
             If newsection Is Nothing Then
                 newsection = doc.SelectSingleNode("/sections")
                 Dim addsection As XmlNode = doc.CreateElement("section")
@@ -92,9 +91,9 @@ Public Class XMLINI
                 sectName.Value = Section
                 addsection.Attributes.Append(sectName)
                 newsection.AppendChild(addsection)
-                newsection = doc.SelectSingleNode("/sections/section[@name='" & Section & "']")
+                newsection = doc.SelectSingleNode("/sections/section[@name=" & XPathLiteral(Section) & "]")
             End If
-            Dim sel As XmlNode = doc.SelectSingleNode("/sections/section[@name='" & Section & "']/item[@key='" & Key & "']")
+            Dim sel As XmlNode = doc.SelectSingleNode("/sections/section[@name=" & XPathLiteral(Section) & "]/item[@key=" & XPathLiteral(Key) & "]")
             If sel Is Nothing Then
                 Dim item As XmlNode = doc.CreateElement("item")
                 Dim keyAttr As XmlAttribute = doc.CreateAttribute("key")
@@ -105,10 +104,16 @@ Public Class XMLINI
                 item.Attributes.Append(keyAttr)
                 newsection.AppendChild(item)
             Else
+                If sel.Attributes("value") Is Nothing Then sel.Attributes.Append(doc.CreateAttribute("value"))
                 sel.Attributes("value").Value = NewValue
             End If
         Catch ex As Exception
 
         End Try
     End Sub
+    Private Shared Function XPathLiteral(ByVal s As String) As String
+        If Not s.Contains("'") Then Return "'" & s & "'"
+        If Not s.Contains("""") Then Return """" & s & """"
+        Return "concat('" & s.Replace("'", "',""'"",'") & "')"
+    End Function
 End Class
