@@ -93,8 +93,8 @@ Public Class FilterRule
     Public Function ToXML() As String
         Return _
           "<FilterRule" & _
-          " DataName=""" & Me.DataName & """" & _
-          " DataColumn=""" & Me.DataCol & """" & _
+          " DataName=""" & HttpUtility.HtmlAttributeEncode(Me.DataName) & """" & _
+          " DataColumn=""" & HttpUtility.HtmlAttributeEncode(Me.DataCol) & """" & _
           " RuleType =""" & [Enum].GetName(_Rule.GetType, Me.Rule) & """" & _
           ">" & HttpUtility.HtmlEncode(Me.DataValue) & _
           "</FilterRule>"
