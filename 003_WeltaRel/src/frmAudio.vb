@@ -129,7 +129,7 @@ Public Class frmAudio
         ' This converts the click x into a position in iTrackLength units. A click at 160 of 320
         ' px on a 200000 track gives 100000.
         Dim mPosition As Integer = CDec(e.X / PlayProgressBar1.Width) * iTrackLength
-        AxABAX1.SetPlayPosition(CShort(mySoundNumber), mPosition, 1)
+        If mySoundNumber >= 10 Then AxABAX1.SetPlayPosition(CShort(mySoundNumber), mPosition, 1)
     End Sub
 
     Private Sub btnPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlay.Click
