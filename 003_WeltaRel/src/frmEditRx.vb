@@ -109,7 +109,7 @@ Public Class frmEditRx
         _FilterRule = index
         Select Case index
             Case 0 ' Regular Expression
-                txtValue.Text = ""
+                txtValue.Text = _FilterValue
                 txtValue.Top = rbRegEx.Top - 1
                 txtValue.ReadOnly = False
                 lblRegExSamples.Visible = True
