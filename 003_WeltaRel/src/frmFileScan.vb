@@ -187,6 +187,7 @@ Public Class frmFileScan
     End Sub
 
     Private Sub DoKickOff()
+        bAutoFireWizard = False
         lblProgressInfo.Visible = True
         lblStatus.Text = ""
         ' Options are read once here and locked, so they cannot change during a scan.
