@@ -38,11 +38,13 @@ Public Class frmHelp
     End Sub
     ''' <summary>
     ''' Click fires only on user action, so setting Checked in Load never writes the setting. Only
-    ''' unchecking writes; checking again stores nothing.
+    ''' unchecking or checking again writes the setting.
     ''' </summary>
     Private Sub chkShow_Click(sender As Object, e As System.EventArgs) Handles chkShow.Click
         If Not Me.chkShow.Checked Then
             My.Settings.bShowHelp = False
+        Else
+            My.Settings.bShowHelp = True
         End If
     End Sub
 
