@@ -99,6 +99,9 @@ Partial Public Class frmMain
     End Sub
     Private Sub bgwData_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         DoSearch()
+        If bgwData.CancellationPending = True Then
+            e.Cancel = True
+        End If
     End Sub
     ''' <summary>
     ''' Runs on the worker thread and only writes bShown, one flag per grid row position; row
@@ -244,6 +247,8 @@ Partial Public Class frmMain
                         ' A group with no shown tracks under it is hidden.
                         If iGroupCount(rRow.Level) < 1 Then
                             rRow.Visible = False
+                        Else
+                            rRow.Visible = True
                         End If
                         ' The label is rebuilt from Tag each time, so counts do not pile up on
                         ' repeated searches.
