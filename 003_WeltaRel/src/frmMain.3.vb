@@ -247,7 +247,10 @@ Partial Public Class frmMain
         bDictionaryReady = False
         If backgroundDictionary.IsBusy Then
             backgroundDictionary.CancelAsync()
-            Application.DoEvents()
+            Do While backgroundDictionary.IsBusy
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
         End If
         ' Autocomplete is detached while the dictionary is rebuilt in the background.
         txtTagArtist.AutoCompleteSource = AutoCompleteSource.None
