@@ -298,7 +298,7 @@ Partial Public Class frmMain
             Case Is = 2 'Custom
                 Dim sPlayer As String = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayerPath", "")
                 ' %file% in the stored parameters is replaced with the track path.
-                sTarget = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayParams", "0")
+                sTarget = fnGetRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayParams", """%file%""")
                 sTarget = sTarget.Replace("%file%", sFile)
                 MediaPlay2(sPlayer, sTarget)
                 Exit Sub
@@ -524,11 +524,20 @@ Partial Public Class frmMain
         modCCD.ccdAlbum.Clear()
 
         If Not (bAutoAlbum Or bAutoArtist) Then Exit Sub
+        ' The grid rows are read on the UI thread.
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf AddGridRowsToDictionaries))
+        Else
+            AddGridRowsToDictionaries()
+        End If
+
+    End Sub
+
+    Private Sub AddGridRowsToDictionaries()
         For Each myrow As iGRow In iGridLibrary.Rows
             If bAutoAlbum Then modCCD.DictionaryAlbumAdd(myrow.Cells("tag_Album").Text)
             If bAutoArtist Then modCCD.DictionaryArtistAdd(myrow.Cells("tag_Artist").Text)
         Next
-
     End Sub
 
     ''' <summary>
