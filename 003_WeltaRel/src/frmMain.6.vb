@@ -16,6 +16,7 @@ Partial Public Class frmMain
         bBulkHelpBusy = True
         Dim fBulk2 As New frmBulkHelp
         fBulk2.ShowDialog()
+        fBulk2.Dispose()
     End Sub
 #End Region
 
