@@ -71,15 +71,17 @@ Public Class frmNewDatabase
         Dim dbPath As String = myPath
 
         ' Only library files (.mdb, .db3 for SQLite) directly in the folder are listed, not subfolders.
-        For Each foundFile As String In My.Computer.FileSystem.GetFiles( _
-                    dbPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & LibraryExtension())
+        If My.Computer.FileSystem.DirectoryExists(dbPath) Then
+            For Each foundFile As String In My.Computer.FileSystem.GetFiles( _
+                        dbPath, FileIO.SearchOption.SearchTopLevelOnly, "*" & LibraryExtension())
 
-            Dim newRow As iGRow = iGrid.Rows.Add()
-            newRow.Cells("Name").Value = modTasks.TrimFSOName(foundFile)
-            ' The full path stays in the hidden Database column while Name shows the trimmed form.
-            newRow.Cells("Database").Value = foundFile
-            iCountLibraries += 1
-        Next foundFile
+                Dim newRow As iGRow = iGrid.Rows.Add()
+                newRow.Cells("Name").Value = modTasks.TrimFSOName(foundFile)
+                ' The full path stays in the hidden Database column while Name shows the trimmed form.
+                newRow.Cells("Database").Value = foundFile
+                iCountLibraries += 1
+            Next foundFile
+        End If
 
         ' End stops the whole application at once, not just this dialog, so a workstation with no
         ' library database cannot go on to create one.
@@ -129,9 +131,9 @@ Public Class frmNewDatabase
         Dim text As String = input.Trim()
         ' Only letters, digits, backslash and hyphen survive, so "My Lib.v2" becomes "MyLibv2".
         text = System.Text.RegularExpressions.Regex.Replace(text, "[^A-Za-z0-9\\-]", "")
-        ' A name longer than 50 characters is cut to its first 49.
+        ' A name longer than 50 characters is cut to its first 50.
         If text.Length > 50 Then
-            text = text.Substring(0, 49)
+            text = text.Substring(0, 50)
         End If
         Return text
     End Function
