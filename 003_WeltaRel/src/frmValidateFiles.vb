@@ -22,10 +22,10 @@ Public Class frmValidateFiles
         iMaxCount = 0
         lblProgressInfo.Visible = False
 
-        ' Counts visible rows of every type, while the scan skips rows that are not Normal.
+        ' Counts visible Normal rows only, matching the rows the scan visits.
         For Each gRow As TenTec.Windows.iGridLib.iGRow In _
             frmMain.iGridLibrary.Rows
-            If gRow.Visible Then
+            If gRow.Visible AndAlso gRow.Type = TenTec.Windows.iGridLib.iGRowType.Normal Then
                 iMaxCount += 1
             End If
         Next
