@@ -5,7 +5,7 @@ Module modCheckSet
         ' RootPath must end with a backslash, since subfolder names are appended directly.
         Dim sRoot As String = _
               modReg.fnGetRegKey(modReg.enRegRoot.HKEY_LOCAL_MACHINE, _
-              "SOFTWARE\SYMEDOR\AMPS4\General", "RootPath", _
+              "SOFTWARE\SYMEDOR\WeltaRel\General", "RootPath", _
               "C:\AMPS\")
         ' Root first, then each subfolder; folders that already exist are left alone.
         sTmp = MapPath(sRoot)
