@@ -161,8 +161,13 @@ Module modCommon
 		bufferLength = 100
 
 		' The return value is the count of characters written, and zero on failure. Zero makes
-		' Left return an empty string.
+		' Left return an empty string. A result above the buffer size is the size needed, so the
+		' buffer is enlarged and the call repeated.
 		bufferLength = GetShortPathName(sourcePath, pathBuffer, bufferLength)
+		If bufferLength > 100 Then
+			pathBuffer = Space(bufferLength)
+			bufferLength = GetShortPathName(sourcePath, pathBuffer, bufferLength)
+		End If
 		safePath = Left(pathBuffer, bufferLength)
 
 		Return safePath
@@ -186,7 +191,7 @@ Module modCommon
 	End Function
 
 
-	Private sShellTargetPath As String
+	<ThreadStatic()> Private sShellTargetPath As String
 
 	'Media Player Launcher
 	Public Sub MediaPlay(ByVal sTargetPath As String)
@@ -194,10 +199,11 @@ Module modCommon
 		'Plays the selected media file
 		If sTargetPath <> Nothing Then
 			' A thread start delegate takes no arguments, so the path is handed to DoShell through
-			' this module field.
-			sShellTargetPath = sTargetPath
-			Dim thrDoBackgroundShell As New System.Threading.Thread( _
-				AddressOf DoBackgroundShell)
+			' this module field, which each thread holds its own copy of.
+			Dim thrDoBackgroundShell As New System.Threading.Thread(Sub()
+				sShellTargetPath = sTargetPath
+				DoBackgroundShell()
+			End Sub)
 			' The launch runs on its own thread, so the caller does not wait for Process.Start. A
 			' failure shows a message box from that thread and does not raise an exception to the
 			' caller.
@@ -223,19 +229,20 @@ Module modCommon
 	End Sub
 
 	Private sShellTarget2 As String
-	Private sShellTarget2Params As String
+	<ThreadStatic()> Private sShellTarget2Params As String
 
 	'Media Player Launcher with parameters
 	Public Sub MediaPlay2(ByVal sTargetPath As String, ByVal sTargetParams As String)
 
 		'Plays the selected media file
 		If sTargetPath <> Nothing Then
-			sShellTargetPath = sTargetPath
-			' Both fields are set before the thread starts, so DoShell2 reads the path and its
-			' parameters together.
-			sShellTarget2Params = sTargetParams
-			Dim thrDoBackgroundShell As New System.Threading.Thread( _
-				AddressOf DoBackgroundShell2)
+			' Both fields are set on the new thread, so DoShell2 reads the path and its parameters
+			' together.
+			Dim thrDoBackgroundShell As New System.Threading.Thread(Sub()
+				sShellTargetPath = sTargetPath
+				sShellTarget2Params = sTargetParams
+				DoBackgroundShell2()
+			End Sub)
 			thrDoBackgroundShell.Start()
 		End If
 
