@@ -20,24 +20,27 @@ Module modDataAccess
 
         cmd = New OleDbCommand(strSQL, ad)
         ad.Open()
-        Dim cmd2 As New OleDbCommand(strSQL, ad)
-        cmd2.ExecuteNonQuery()
+        Try
+            Dim cmd2 As New OleDbCommand(strSQL, ad)
+            cmd2.ExecuteNonQuery()
 
-        ' Each index needs the table created above, so keep this order. ID is a COUNTER
-        ' (autonumber) and becomes the primary key here.
-        strSQL = "CREATE UNIQUE INDEX idindex ON myMedia(ID) WITH PRIMARY"
-        cmd2 = New OleDbCommand(strSQL, ad)
-        cmd2.ExecuteNonQuery()
+            ' Each index needs the table created above, so keep this order. ID is a COUNTER
+            ' (autonumber) and becomes the primary key here.
+            strSQL = "CREATE UNIQUE INDEX idindex ON myMedia(ID) WITH PRIMARY"
+            cmd2 = New OleDbCommand(strSQL, ad)
+            cmd2.ExecuteNonQuery()
 
-        strSQL = "CREATE INDEX FilePathIndex ON MyMedia(FilePath)"
-        cmd2 = New OleDbCommand(strSQL, ad)
-        cmd2.ExecuteNonQuery()
+            strSQL = "CREATE INDEX FilePathIndex ON MyMedia(FilePath)"
+            cmd2 = New OleDbCommand(strSQL, ad)
+            cmd2.ExecuteNonQuery()
 
-        strSQL = "CREATE INDEX FileNameIndex ON MyMedia(FileName)"
-        cmd2 = New OleDbCommand(strSQL, ad)
-        cmd2.ExecuteNonQuery()
+            strSQL = "CREATE INDEX FileNameIndex ON MyMedia(FileName)"
+            cmd2 = New OleDbCommand(strSQL, ad)
+            cmd2.ExecuteNonQuery()
 
-        ad.Close()
+        Finally
+            ad.Close()
+        End Try
     End Sub
 
     ''' <summary>
