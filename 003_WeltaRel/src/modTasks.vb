@@ -294,6 +294,7 @@ Module modTasks
         safe = safe.Replace("*", "")
         safe = safe.Replace("|", "")
         safe = safe.Replace("/", "")
+        safe = safe.Replace("\", "")
         safe = safe.Replace(":", "")
         safe = safe.Replace("""", "")
         safe = safe.Replace("<", "")
