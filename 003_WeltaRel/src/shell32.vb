@@ -15,12 +15,12 @@ Public Module shell32
       <MarshalAs(UnmanagedType.LPTStr)> Dim lpParameters As String
       <MarshalAs(UnmanagedType.LPTStr)> Dim lpDirectory As String
       Dim nShow As Integer
-      Dim hInstApp As Integer
+      Dim hInstApp As IntPtr
       Dim lpIDList As IntPtr
       <MarshalAs(UnmanagedType.LPTStr)> Dim lpClass As String
       Dim hkeyClass As IntPtr
       Dim dwHotKey As Integer
-      Dim hIcon As Integer
+      Dim hIcon As IntPtr
       Dim hProcess As IntPtr
    End Structure
 
