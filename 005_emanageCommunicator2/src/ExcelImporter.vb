@@ -77,7 +77,7 @@ Public Class ExcelImporter
 
         Cursor.Current = Cursors.WaitCursor
 
-        ' Any exception leaves the dialog open with nothing added.
+        ' Any exception is shown and leaves the dialog open with nothing added.
         Try
             ar = New ArrayList()
             For Each Row As Janus.Windows.GridEX.GridEXRow In GridEX1.GetRows
@@ -85,7 +85,7 @@ Public Class ExcelImporter
                 ' For the two lookup prefixes, the prefix depends on the value: one ending in a
                 ' digit gets the first prefix, any other gets the second.
                 If KeepType = "http://www.dnsstuff.com/tools/whois.ch?ip=" Or KeepType = "http://www.dnsstuff.com/tools/ptr.ch?ip=" Then
-                    If IsNumeric(Mid(Row.Cells.Item(TextComboBox1.Text).Value, Len(Row.Cells.Item(TextComboBox1.Text).Value), 1)) Then
+                    If IsNumeric(Microsoft.VisualBasic.Right(Row.Cells.Item(TextComboBox1.Text).Value & "", 1)) Then
                         IPAddr = New System.Windows.Forms.ListViewItem("http://www.dnsstuff.com/tools/whois.ch?ip=" & RTrim(Row.Cells.Item(TextComboBox1.Text).Value & ""))
                     Else
                         IPAddr = New System.Windows.Forms.ListViewItem("http://www.dnsstuff.com/tools/ptr.ch?ip=" & RTrim(Row.Cells.Item(TextComboBox1.Text).Value & ""))
@@ -106,6 +106,7 @@ Public Class ExcelImporter
             Me.Close()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
