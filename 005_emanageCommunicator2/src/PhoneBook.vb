@@ -19,7 +19,8 @@ Public Class PhoneBook
                         entryBoxVal = entryBoxVal & Val(Mid(entryBox.Text, tempChar, 1))
                     End If
                 Next tempChar
-                entryBox.Text = Format(entryBoxVal, "(###) ###-####")
+                If entryBoxVal >= 10000000000 And entryBoxVal < 20000000000 Then entryBoxVal = entryBoxVal - 10000000000
+                If entryBoxVal <> 0 Then entryBox.Text = Format(entryBoxVal, "(###) ###-####")
             End If
         End If
     End Sub
@@ -40,7 +41,7 @@ Public Class PhoneBook
         If TextBoxEx1.Text <> "" And TextBoxEx2.Text <> "" And TextBoxEx3.Text <> "" Then
             Dim zero As Integer = 0
             ' Spaces become "+" so multi-word names and cities stay one query value.
-            Dim brwse1 As New brwse(CShort(zero), "http://yellowpages.superpages.com/listings.jsp?SRC=&STYPE=S&PG=L&CB=&R=N&C=&N=" & Replace(TextBoxEx1.Text, " ", "+") & "&T=" & Replace(TextBoxEx2.Text, " ", "+") & "&S=" & TextBoxEx3.Text & "&PS=15&search=Find+It", Nothing)
+            Dim brwse1 As New brwse(CShort(zero), "http://yellowpages.superpages.com/listings.jsp?SRC=&STYPE=S&PG=L&CB=&R=N&C=&N=" & Replace(Uri.EscapeDataString(TextBoxEx1.Text), "%20", "+") & "&T=" & Replace(Uri.EscapeDataString(TextBoxEx2.Text), "%20", "+") & "&S=" & TextBoxEx3.Text & "&PS=15&search=Find+It", Nothing)
             'here owner is explicitly set to current form
             brwse1.Owner = Me
             brwse1.Show()
