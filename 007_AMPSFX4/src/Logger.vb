@@ -35,6 +35,7 @@ Module Logger
             If LogFile Is Nothing Then
                 sApplicationLogName = Application.ProductName
                 Dim LogDirectory As DirectoryInfo = New DirectoryInfo("c:\AMPS\LOG\")
+                LogDirectory.Create()
                 ' The name carries the date of the first write, so a run past midnight keeps
                 ' writing to that first file.
                 LogFile = New FileInfo("c:\AMPS\LOG\" & sApplicationLogName & "-" & DateTime.Now.ToString("yyyyMMdd") & ".log")
@@ -69,12 +70,10 @@ Module Logger
             ' default stays.
             Try
                 Dim LogLevelFile As FileInfo = New FileInfo("C:\AMPS\Log\LogLevel.txt")
-                Dim tr As StreamReader
-
-                tr = LogLevelFile.OpenText
-
-                myLogLevel = tr.ReadLine()
-                LogLevel = CType(Int32.Parse(myLogLevel), LogLevels)
+                Using tr As StreamReader = LogLevelFile.OpenText
+                    myLogLevel = tr.ReadLine()
+                    LogLevel = CType(Int32.Parse(myLogLevel), LogLevels)
+                End Using
 
                 bLogLevelRead = True
 
