@@ -138,11 +138,13 @@ Partial Public Class frmCustDisplay
             uFont2.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Left
             uFont3.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Left
             uFont4.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Left
+            uFont5.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Left
         Else
             uFont1.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Right
             uFont2.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Right
             uFont3.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Right
             uFont4.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Right
+            uFont5.DropDownButtonAlignment = Infragistics.Win.ButtonAlignment.Right
         End If
     End Sub
 
@@ -276,7 +278,7 @@ Partial Public Class frmCustDisplay
     End Sub
 
     Private Sub TabsLock()
-        bDirtyFonts = True
+        If Not bFLDNC Then bDirtyFonts = True
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -401,7 +403,9 @@ Partial Public Class frmCustDisplay
     Private Sub cmdClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdClear.Click
         txtLogoPath.Text = ""
         ' Clearing the text means SaveValues stores an empty logo path.
+        Dim oldImage As Image = panelDJLogo.BackgroundImage
         panelDJLogo.BackgroundImage = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
@@ -426,13 +430,14 @@ Partial Public Class frmCustDisplay
 
     Private Sub CheckLoadLogo(ByVal fullpath As String)
         Try
+            Dim oldImage As Image = panelDJLogo.BackgroundImage
             panelDJLogo.BackgroundImage = Image.FromFile(fullpath)
-            ' The path is recorded only after the image loads. On failure the text is cleared, but
-            ' the panel keeps the image it showed before.
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+            ' The path is recorded only after the image loads. On failure the text and the panel
+            ' keep what they showed before.
             txtLogoPath.Text = fullpath
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "File Error")
-            txtLogoPath.Text = ""
         End Try
     End Sub
 
