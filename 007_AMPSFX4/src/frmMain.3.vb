@@ -34,6 +34,7 @@ Partial Public Class frmMain
 
 			.Rows.Clear()
 			.Cols.Clear()
+			.ResumeLayout()
 		End With
 
 		With Me.iGridFX
@@ -382,16 +383,19 @@ Partial Public Class frmMain
 
 
 	Private Sub SetPicture(ByVal pb As System.Windows.Forms.PictureBox, ByVal sGraphic As String)
-		If sGraphic = "" Then pb.Image = Nothing : Exit Sub
+		Dim oOld As System.Drawing.Image = pb.Image
+		pb.Image = Nothing
+		If oOld IsNot Nothing Then oOld.Dispose()
+		If sGraphic = "" Then Exit Sub
 		Dim sPath As String
 		sPath = sGraphic
 
 		' A name without a folder is resolved against the current working directory.
-		If Not System.IO.File.Exists(sPath) Then pb.Image = Nothing : Exit Sub
+		If Not System.IO.File.Exists(sPath) Then Exit Sub
 
 		Try
 			' Image.FromFile keeps the file locked while the image is in use. If loading fails,
-			' the box keeps whatever picture it already had.
+			' the box is left empty.
 			pb.Image = System.Drawing.Image.FromFile(sPath)
 		Catch ex As Exception
 			'Do nothing
@@ -531,7 +535,7 @@ Partial Public Class frmMain
 			HistoryEvent("Reset to Primary Sound Driver (0)")
 			iniAmpsFX.SaveSetting("Options", "AudioDevice", "0")
 			iDevice = 0
-			sDevice = "Primary Sound Driver)"
+			sDevice = "Primary Sound Driver"
 		Else
 			sDevice = sNewDevice
 		End If
