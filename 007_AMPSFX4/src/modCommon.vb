@@ -15,7 +15,7 @@ Module modCommon
     Public iniAmpsFx As New XMLINI
     Public sBasePath As String
 
-    Private sShellTargetPath As String
+    <ThreadStatic()> Private sShellTargetPath As String
 
     Public bUseDJLogo As Boolean = False
     Public bRTL As Boolean = False
@@ -51,6 +51,11 @@ Module modCommon
         ' Get short path name
         ShortPath = Space(100)
         resultLen = GetShortPathName(sourcePath, ShortPath, 100)
+        If resultLen > 100 Then
+            ' Buffer too small: the call returned the needed size, so retry with that size.
+            ShortPath = Space(resultLen)
+            resultLen = GetShortPathName(sourcePath, ShortPath, resultLen)
+        End If
         ' A failed call returns length 0, so the result is "". This happens for example when the
         ' path does not exist.
         result = Left(ShortPath, resultLen)
@@ -125,10 +130,11 @@ Module modCommon
             Exit Sub
         End If
 
-        ' Set global target path
-        sShellTargetPath = sTargetPath
-        ' Create new thread
-        NewThread = New Thread(AddressOf DoBackgroundShell)
+        ' Create new thread; it sets its own copy of the target path
+        NewThread = New Thread(Sub()
+                                   sShellTargetPath = sTargetPath
+                                   DoBackgroundShell()
+                               End Sub)
         ' Start the new thread
         NewThread.Start()
 
