@@ -129,8 +129,8 @@ Public Class frmNewDatabase
     Private Function SafeFileName(ByVal input As String) As String
 
         Dim text As String = input.Trim()
-        ' Only letters, digits, backslash and hyphen survive, so "My Lib.v2" becomes "MyLibv2".
-        text = System.Text.RegularExpressions.Regex.Replace(text, "[^A-Za-z0-9\\-]", "")
+        ' Only letters, digits and hyphen survive, so "My Lib.v2" becomes "MyLibv2".
+        text = System.Text.RegularExpressions.Regex.Replace(text, "[^A-Za-z0-9-]", "")
         ' A name longer than 50 characters is cut to its first 50.
         If text.Length > 50 Then
             text = text.Substring(0, 50)
