@@ -29,7 +29,7 @@ Public Class frmFileScan
         'get max number of rows to scan
         Dim aRow As TenTec.Windows.iGridLib.iGRow
         For Each aRow In frmMain.iGridLibrary.Rows
-            If aRow.Visible Then
+            If aRow.Visible AndAlso aRow.Type = TenTec.Windows.iGridLib.iGRowType.Normal Then
                 iMaxCount = iMaxCount + 1
             End If
         Next

@@ -39,11 +39,10 @@ Public Class frmTrackAnalyze
         bAnalyzeLength = CBool(My.Settings.Item("DoAnalyzeLength"))
         chkAnalyzeLength.Checked = bAnalyzeLength
 
-        ' All visible rows are counted here, but DoScan only processes visible rows of type
-        ' Normal.
+        ' Only visible rows of type Normal are counted, the rows that DoScan processes.
         For Each grCurrTrack As iGRow In frmMain.iGridLibrary.Rows
             ' Count pattern matching rows
-            If grCurrTrack.Visible Then
+            If grCurrTrack.Visible AndAlso grCurrTrack.Type = iGRowType.Normal Then
                 iMaxCount += 1
             End If
         Next
