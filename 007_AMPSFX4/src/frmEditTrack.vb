@@ -423,7 +423,9 @@ Friend Class frmEditTrack
             ThisTrack.GraphicPath = path
             txtGraphic.Text = modCommon.ParseGraphic(path)
             Try
+                Dim oldImage As Image = pbGraphic.BackgroundImage
                 pbGraphic.BackgroundImage = Image.FromFile(path)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
                 pbGraphic.BackgroundImage = Nothing
             End Try

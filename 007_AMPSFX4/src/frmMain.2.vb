@@ -219,7 +219,9 @@ Partial Public Class frmMain
             'We are using a DJ Logo
             Try
                 bZeroLogo = False
+                Dim oldImage As System.Drawing.Image = panelDJLogo.BackgroundImage
                 panelDJLogo.BackgroundImage = System.Drawing.Image.FromFile(sDJLogo)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
                 bZeroLogo = True
             End Try
