@@ -405,6 +405,18 @@ Public Class PlayerTests
         Assert.Equal(StyleButtons(5), main.Bank0.ButtonStyle)
         Assert.Equal(StyleButtons(5), main.Button9.ButtonStyle)
         Assert.Equal("12|True|{Width=40, Height=20}|270", main.Section0.Font.Size & "|" & main.lblComments0.Font.Bold & "|" & main.panelDJLogo.BackgroundImage.Size.ToString() & "|" & main.SplitContainer1.Height)
+
+        ' A file picked that is no image leaves the logo as it was.
+        File.WriteAllText(sRoot & "notes.txt", "not an image")
+        Answer(Sub() main.mnuCustDisplay.PerformClick(),
+               Sub(f)
+                   Dim display As frmCustDisplay = CType(f, frmCustDisplay)
+                   display.uTabConfig.SelectedIndex = 3
+                   Answer(Sub() display.btnBrowse.PerformClick(), Sub(d) ChooseFile(d, sRoot & "notes.txt"), Sub(m) Click(m, "OK"))
+                   display.btnClose.PerformClick()
+               End Sub)
+
+        Assert.Equal(sLogo, iniAmpsFx.GetSetting("Display/ScreenLogo", ""))
     End Sub
 
     <Fact>

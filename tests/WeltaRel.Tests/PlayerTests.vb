@@ -74,6 +74,14 @@ Public Class PlayerTests
         Assert.True(Library.WaitFor(Function() File.Exists(sPlayed)))
         Assert.False(fAudio.Visible)
         Assert.True(library.main.bAudioReady)
+
+        ' Without stored parameters the player gets the track.
+        fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayerPath", "gzip")
+        fnSaveRegKey(enRegRoot.HKEY_LOCAL_MACHINE, "SOFTWARE\SYMEDOR\WeltaRel\Programs", "PlayParams", "")
+
+        library.main.btnPlay.PerformClick()
+
+        Assert.True(Library.WaitFor(Function() File.Exists(Path.Combine(library.sFolder, "a.m4a.gz"))))
     End Sub
 
     <Fact>

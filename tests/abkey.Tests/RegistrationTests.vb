@@ -183,6 +183,39 @@ Public Class RegistrationTests
     End Sub
 
     <Fact>
+    Public Sub TheWebClientDownloadsAFileThenItsTextAndReportsAFileItCannotWrite()
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim sUrl As String = "http://127.0.0.1:" & CType(probe.LocalEndpoint, IPEndPoint).Port & "/"
+        probe.Stop()
+        ' The two bytes of the last character fall on either side of a 1024-byte read.
+        Dim sText As String = New String("a"c, 1023) & "é"
+        Using listener As New HttpListener()
+            listener.Prefixes.Add(sUrl)
+            listener.Start()
+            Dim serving As New Thread(Sub()
+                                          Try
+                                              Do
+                                                  Dim context As HttpListenerContext = listener.GetContext()
+                                                  Dim body As Byte() = Text.Encoding.UTF8.GetBytes(sText)
+                                                  context.Response.OutputStream.Write(body, 0, body.Length)
+                                                  context.Response.Close()
+                                              Loop
+                                          Catch ex As Exception
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+            serving.Start()
+
+            Dim sFile As String = Path.Combine(sHome, "notes.txt")
+            Dim client As New MyWebClient(sUrl & "notes.txt", sFile)
+            Assert.True(client.Download())
+            Assert.Equal(sText, File.ReadAllText(sFile))
+            Assert.Equal(sText, client.DownloadString())
+            Assert.False(New MyWebClient(sUrl & "notes.txt", Path.Combine(sHome, "missing", "notes.txt")).Download())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MachineIDAcceptsOnlyARecordOfThisComputer()
         Dim mach As New MachineID()
         Dim mine As New Collection

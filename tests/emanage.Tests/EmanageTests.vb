@@ -65,6 +65,12 @@ Public Class EmanageTests
 
         Assert.Equal("(555) 123-4567", pb.TextBoxEx4.Text)
         Assert.Equal("http://find.person.superpages.com/search/Reverse_Phone?phone=(555) 123-4567", Opened(Of brwse)().txtAddress.Text)
+
+        ' A leading country code 1 is not part of the number.
+        pb.TextBoxEx4.Focus()
+        pb.TextBoxEx4.Text = "1-555-123-4567"
+        pb.Button2.Focus()
+        Assert.Equal("(555) 123-4567", pb.TextBoxEx4.Text)
     End Sub
 
     <Fact>
@@ -147,6 +153,25 @@ Public Class EmanageTests
         frmImport.ButtonX1.PerformClick()
 
         Assert.Equal({sWhoIs & "192.0.2.10", "http://www.dnsstuff.com/tools/ptr.ch?ip=example.org"},
+                     frmTools.ListViewEx1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+    End Sub
+
+    <Fact>
+    Public Sub ExcelImportTakesABlankCellOfALookupColumnAsAnEmptyValue()
+        Dim frmTools As New IPTools
+        frmTools.Show()
+        frmTools.ButtonX4.PerformClick()
+        Dim frmImport As ExcelImporter = Opened(Of ExcelImporter)()
+        frmImport.CheckBoxX1.Checked = True
+        frmImport.OpenFileDialog1.FileName = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hosts.xls")
+        frmImport.ButtonX2.PerformClick()
+        frmImport.AxAeEntrybox4.SelectedItem = "Hosts"
+        frmImport.TextComboBox1.SelectedItem = "Host"
+        ' As a sheet with a blank row below its hosts.
+        CType(frmImport.GridEX1.DataSource, DataTable).Rows.Add()
+        frmImport.ButtonX1.PerformClick()
+
+        Assert.Equal({sWhoIs & "192.0.2.10", "http://www.dnsstuff.com/tools/ptr.ch?ip=example.org", "http://www.dnsstuff.com/tools/ptr.ch?ip="},
                      frmTools.ListViewEx1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
     End Sub
 
