@@ -77,9 +77,9 @@ Module Publics
             Try
                 ' Check LogLevel.txt exists
                 If (System.IO.File.Exists(MapPath("C:\AMPS\Log\LogLevel.txt"))) Then
-                    Dim oMRsP As New System.IO.FileInfo(MapPath("C:\AMPS\Log\LogLevel.txt"))
+                    Dim LogLevelFile As New System.IO.FileInfo(MapPath("C:\AMPS\Log\LogLevel.txt"))
                     ' Only the first line is read, and it must be an integer such as 4 for Debug.
-                    Using sr As StreamReader = oMRsP.OpenText
+                    Using sr As StreamReader = LogLevelFile.OpenText
                         LogLevel = CType(Integer.Parse(sr.ReadLine), LogLevels)
                     End Using
                     bLogLevelRead = True

@@ -4,7 +4,7 @@ Partial Public Class frmPreferences
 
     'Required by the Windows Form Designer
 
-    Private bFLDNC As Boolean = True
+    Private bLoading As Boolean = True
     Public bFontRestyle As Boolean = False
     Private bLockEdit As Boolean = False
     Private iTabCurrent As Integer = 0

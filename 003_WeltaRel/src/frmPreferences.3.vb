@@ -153,7 +153,7 @@ Partial Public Class frmPreferences
 		' after the page set-up.
 		CheckSetLanguage()
 
-		bFLDNC = False
+		bLoading = False
 
 		sliderAlpha.Value = modTasks.GetScrollAlpha()
 

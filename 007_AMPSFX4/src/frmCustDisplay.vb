@@ -59,7 +59,7 @@ Partial Public Class frmCustDisplay
     ''' <summary>
     ''' Set True only while TabsPrepare pushes saved font values into the controls.
     ''' </summary>
-    Private bFLDNC As Boolean
+    Private bLoading As Boolean
     ''' <summary>
     ''' Set by TabsLock on any font or style change and checked by btnClose_Click.
     ''' </summary>
@@ -79,7 +79,7 @@ Partial Public Class frmCustDisplay
         CheckSetLanguage()
         LoadValues()
         TabsPrepare(0)
-        bFLDNC = False
+        bLoading = False
     End Sub
 
     Private iStyleID As Integer
@@ -149,13 +149,13 @@ Partial Public Class frmCustDisplay
     End Sub
 
     Private Sub TabsPrepare(ByVal index As Integer)
-        ' Every path out of TabsPrepare clears bFLDNC again at the end.
-        bFLDNC = True
+        ' Every path out of TabsPrepare clears bLoading again at the end.
+        bLoading = True
         Dim FontName As String
         Dim FontBold As Boolean
         Dim FontSize As Integer
         Select Case index
-            ' Only index 0 fills anything. Other indexes just set and clear bFLDNC.
+            ' Only index 0 fills anything. Other indexes just set and clear bLoading.
             Case 0  'about
                 ' Str pads positive numbers with a leading space, so 32 gives " 32". With a 1920 x
                 ' 1040 working area the label reads "1920 x 1040  32 bit color". WorkingArea
@@ -190,7 +190,7 @@ Partial Public Class frmCustDisplay
                 chkBold5.Checked = FontBold
                 ProcessTitleFont()
         End Select
-        bFLDNC = False
+        bLoading = False
     End Sub
 
     Private Sub ProcessButtonFont()
@@ -278,7 +278,7 @@ Partial Public Class frmCustDisplay
     End Sub
 
     Private Sub TabsLock()
-        If Not bFLDNC Then bDirtyFonts = True
+        If Not bLoading Then bDirtyFonts = True
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
