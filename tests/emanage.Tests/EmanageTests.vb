@@ -137,15 +137,23 @@ Public Class EmanageTests
         Assert.Equal(0, frmTools.ListViewEx1.Items.Count)
     End Sub
 
-    <Fact>
-    Public Sub ExcelImportFillsTheToolsListWithThePrefixedValuesOfAColumn()
-        Dim frmTools As New IPTools
+    ''' <summary>
+    ''' Shows the tools list and opens its Excel import on hosts.xls, whose first row names the columns.
+    ''' </summary>
+    Private Shared Function OpenHostsImport(ByVal frmTools As IPTools) As ExcelImporter
         frmTools.Show()
         frmTools.ButtonX4.PerformClick()
         Dim frmImport As ExcelImporter = Opened(Of ExcelImporter)()
         frmImport.CheckBoxX1.Checked = True
         frmImport.OpenFileDialog1.FileName = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hosts.xls")
         frmImport.ButtonX2.PerformClick()
+        Return frmImport
+    End Function
+
+    <Fact>
+    Public Sub ExcelImportFillsTheToolsListWithThePrefixedValuesOfAColumn()
+        Dim frmTools As New IPTools
+        Dim frmImport As ExcelImporter = OpenHostsImport(frmTools)
         ' Both sheets have a column Host: the column list is filled again for the second one.
         frmImport.AxAeEntrybox4.SelectedItem = "More"
         frmImport.AxAeEntrybox4.SelectedItem = "Hosts"
@@ -159,12 +167,7 @@ Public Class EmanageTests
     <Fact>
     Public Sub ExcelImportTakesABlankCellOfALookupColumnAsAnEmptyValue()
         Dim frmTools As New IPTools
-        frmTools.Show()
-        frmTools.ButtonX4.PerformClick()
-        Dim frmImport As ExcelImporter = Opened(Of ExcelImporter)()
-        frmImport.CheckBoxX1.Checked = True
-        frmImport.OpenFileDialog1.FileName = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "hosts.xls")
-        frmImport.ButtonX2.PerformClick()
+        Dim frmImport As ExcelImporter = OpenHostsImport(frmTools)
         frmImport.AxAeEntrybox4.SelectedItem = "Hosts"
         frmImport.TextComboBox1.SelectedItem = "Host"
         ' As a sheet with a blank row below its hosts.
