@@ -73,20 +73,14 @@ Module modReg
             '-----------------Sub keys exist in that format
             If fnSubKeyExist(regKey, Left(strKey, InStr(strKey, "\") - 1)) Then
                 ' The key is opened writable so that the key finally returned can take SetValue.
-                keyRoot = regKey.OpenSubKey(Left(strKey, InStr(strKey, "\") - 1), True)
-                keyPart = keyRoot
-                keyRoot = fnGetAddSubKey(keyPart, Mid(strKey, InStr(strKey, "\") + 1))
-                keyPart.Close()
+                keyPart = regKey.OpenSubKey(Left(strKey, InStr(strKey, "\") - 1), True)
             Else
-                keyRoot = regKey.CreateSubKey(Left(strKey, InStr(strKey, "\") - 1))
-                keyPart = keyRoot
-                keyRoot = fnGetAddSubKey(keyPart, Mid(strKey, InStr(strKey, "\") + 1))
-                keyPart.Close()
+                keyPart = regKey.CreateSubKey(Left(strKey, InStr(strKey, "\") - 1))
             End If
+            keyRoot = fnGetAddSubKey(keyPart, Mid(strKey, InStr(strKey, "\") + 1))
+            keyPart.Close()
         Else
             '-----------------No subkeys
-            keyRoot = regKey.OpenSubKey(strKey)
-            If Not keyRoot Is Nothing Then keyRoot.Close()
             If fnSubKeyExist(regKey, strKey) Then
                 keyRoot = regKey.OpenSubKey(strKey, True)
             Else

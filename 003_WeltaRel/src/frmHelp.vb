@@ -41,11 +41,7 @@ Public Class frmHelp
     ''' unchecking or checking again writes the setting.
     ''' </summary>
     Private Sub chkShow_Click(sender As Object, e As System.EventArgs) Handles chkShow.Click
-        If Not Me.chkShow.Checked Then
-            My.Settings.bShowHelp = False
-        Else
-            My.Settings.bShowHelp = True
-        End If
+        My.Settings.bShowHelp = Me.chkShow.Checked
     End Sub
 
 

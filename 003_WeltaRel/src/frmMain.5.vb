@@ -524,12 +524,8 @@ Partial Public Class frmMain
         modCCD.ccdAlbum.Clear()
 
         If Not (bAutoAlbum Or bAutoArtist) Then Exit Sub
-        ' The grid rows are read on the UI thread.
-        If Me.InvokeRequired Then
-            Me.Invoke(New MethodInvoker(AddressOf AddGridRowsToDictionaries))
-        Else
-            AddGridRowsToDictionaries()
-        End If
+        ' This runs on the worker thread, so the grid rows are read on the UI thread.
+        Me.Invoke(New MethodInvoker(AddressOf AddGridRowsToDictionaries))
 
     End Sub
 
